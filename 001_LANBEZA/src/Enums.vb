@@ -1,0 +1,51 @@
+''' <summary>
+''' Zero, so an unset ListTypes reads as NoList.
+''' </summary>
+Public Enum ListTypes
+    NoList = 0
+    SongList = 1
+    MeetingList = 2
+    ContactList = 3
+    ResourceList = 4
+    RosterList = 5
+    CustomMessagesList = 6
+End Enum
+''' <summary>
+''' Windows new-window bit flags; values must stay as listed.
+''' </summary>
+Public Enum NWMF
+    NWMF_UNLOADING = 1
+    NWMF_USERINITED = 2
+    NWMF_FIRST_USERINITED = 4
+    NWMF_OVERRIDEKEY = 8
+    NWMF_SHOWHELP = 16
+    NWMF_HTMLDIALOG = 32
+    NWMF_FROMPROXY = 64
+End Enum
+''' <summary>
+''' Bit values set by the Windows connection-state API; test with And and keep the numbers
+''' unchanged.
+''' </summary>
+Public Enum INTERNET_Flags
+    INTERNET_CONNECTION_MODEM = 1
+    INTERNET_CONNECTION_LAN = 2
+    INTERNET_CONNECTION_PROXY = 4
+    INTERNET_CONNECTION_MODEM_BUSY = 8
+    INTERNET_CONNECTION_CONFIGURED = 64
+    INTERNET_CONNECTION_OFFLINE = 32
+End Enum
+Public Enum TextPosition
+    HTopLeft = 0
+    HTopCenter = 1
+    HTopRight = 2
+    HBottomLeft = 3
+    HBottomCenter = 4
+    HBottomRight = 5
+    VTopLeft = 6
+    VMiddleLeft = 7
+    VBottomLeft = 8
+    VTopRight = 9
+    VMiddleRight = 10
+    VBottomRight = 11
+    WaterMark = 12
+End Enum

@@ -1,0 +1,49 @@
+Partial Class frmMDIMain
+    Inherits LANBEZA.frmBaseForm
+
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSongPopupUsage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSongPopupLyrics As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents tbrMeetingItems As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmdDeleteItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdClearItems As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdMoveItemUp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdMoveItemDown As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lstMeetingItems As LANBEZA.ctlListBoxPlus
+    Friend WithEvents lblItemTitle As System.Windows.Forms.Label
+    Friend WithEvents tbrMeetingTeam As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmdDeleteTeamMember As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdClearTeamList As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdMoveTeamMemberUp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdMoveTeamMemberDown As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lstMeetingTeam As LANBEZA.ctlListBoxPlus
+    Friend WithEvents lblTeamTitle As System.Windows.Forms.Label
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents mnuContactPopup As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuContactPopupPhone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuContactPopupMobile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuContactPopupEmail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblItemTime As System.Windows.Forms.Label
+    Friend WithEvents lblItemNotes As System.Windows.Forms.Label
+    Friend WithEvents txtItemNotes As ctlTextBoxPlus
+    Friend WithEvents lblItemHeader As System.Windows.Forms.Label
+    Friend WithEvents lblTimeHeader As System.Windows.Forms.Label
+    Friend WithEvents lblTimeTotal As System.Windows.Forms.Label
+    Friend WithEvents lblMeetingTitle2 As System.Windows.Forms.Label
+    Friend WithEvents tsMeetingItem As LANBEZA.ctlTimeSelector
+    Friend WithEvents cmdEnhanced As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdBookmarkSongItems As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdBookmarkContacts As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuHelpUpdates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminMaintThemes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminMaintResourceTypes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminMaintRoleTypes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminMaintMeetingTypes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminMaintItemTypes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminClearSongs As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmMDIMain
+    Inherits LANBEZA.frmBaseForm
+
+    Friend WithEvents mnuAdminClearMeetings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminClearContacts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminClearResources As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecentFilesClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecentFilesSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAdminCompact As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminSep3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents imlAttach As System.Windows.Forms.ImageList
+    Friend WithEvents txtItemEdit As ctlTextBoxPlus
+    Friend WithEvents pnlSongList As System.Windows.Forms.Panel
+    Friend WithEvents lblSongListHeader As LANBEZA.ctlGradientLabel
+    Friend WithEvents pnlMeetingList As System.Windows.Forms.Panel
+    Friend WithEvents lblMeetingListHeader As LANBEZA.ctlGradientLabel
+    Friend WithEvents pnlResourceList As System.Windows.Forms.Panel
+    Friend WithEvents lblResourceListHeader As LANBEZA.ctlGradientLabel
+    Friend WithEvents pnlContactList As System.Windows.Forms.Panel
+    Friend WithEvents lblContactListHeader As LANBEZA.ctlGradientLabel
+    Friend WithEvents CCLIToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCCLIUpdateReferences As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCCLIDownload As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCCLIUpdateUsage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCCLISep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCCLIOpenWebPortal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCCLIOpenSongSearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdMeetingItemsSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdMeetingTeamSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuAdminGrouping As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents imlGlyphs As System.Windows.Forms.ImageList
+    Friend WithEvents tmrProcessKeyPress As System.Windows.Forms.Timer
+    Friend WithEvents mnuAdminEmailHistory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblUpdates As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents mnuHelpHomePage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpSendFeedBack As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuOverheadsCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StackView1 As LANBEZA.StackView
+    Friend WithEvents tmrPostStart As System.Windows.Forms.Timer
+    Friend WithEvents mnuViewSearchAdv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdminBible As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboBibleList As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuAdminQuery As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewRosters As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewRostersMaintenance As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewRostersSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Splitter2 As System.Windows.Forms.Splitter
+    Friend WithEvents pnlMeetingDetails As System.Windows.Forms.Panel
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents pnlLists As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmOverheadDisplay
+    Inherits LANBEZA.frmBaseForm
+
+    Friend WithEvents mnuBlackDefault As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdInterrupt As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents cmdStop As System.Windows.Forms.ToolStripButton
+    Public WithEvents cmdNextSong As System.Windows.Forms.ToolStripButton
+    Public WithEvents cmdNextPage As System.Windows.Forms.ToolStripButton
+    Public WithEvents cmdPreviousPage As System.Windows.Forms.ToolStripButton
+    Public WithEvents cmdPreviousSong As System.Windows.Forms.ToolStripButton
+    Public WithEvents pbSequenceBox As System.Windows.Forms.Panel
+    Public WithEvents rtfLyrics As System.Windows.Forms.RichTextBox
+    Public WithEvents pbCanvas As System.Windows.Forms.PictureBox
+    Public WithEvents lblLyrics As System.Windows.Forms.Label
+    Public WithEvents tbrNavigate As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmdBlackMulti As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents mnuBlackFull As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdUnstretch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdStretch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdGotoEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdGotoStart As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdContinue As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdPause As System.Windows.Forms.ToolStripButton
+    Friend WithEvents gtbPosition As gTrackBar
+    Friend WithEvents gtbVolume As gTrackBar
+    Friend WithEvents cmdMute As System.Windows.Forms.Button
+    Friend WithEvents tbrMediaPlaying As System.Windows.Forms.ToolStrip
+    Friend WithEvents pnlMediaControls As ctlCustomPanel
+    Friend WithEvents pnlDisplaying As ctlCustomPanel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents lblSequence As System.Windows.Forms.Label
+    Friend WithEvents txtRTFOutline As ctlTextBoxPlus
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Splitter2 As System.Windows.Forms.Splitter
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents pnlPreview As ctlCustomPanel
+    Friend WithEvents lblItemSelection As System.Windows.Forms.Label
+    Friend WithEvents scrPreview As System.Windows.Forms.VScrollBar
+    Friend WithEvents lblSampleHeader As System.Windows.Forms.Label
+    Friend WithEvents Splitter3 As System.Windows.Forms.Splitter
+    Friend WithEvents tabSelected As System.Windows.Forms.TabControl
+    Friend WithEvents tabSelectedSongs As System.Windows.Forms.TabPage
+    Public WithEvents tbrSelected As System.Windows.Forms.ToolStrip
+    Public WithEvents cmdDeleteItem As System.Windows.Forms.ToolStripButton
+    Public WithEvents cmdClearList As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents cmdMoveUp As System.Windows.Forms.ToolStripButton
+    Public WithEvents cmdMoveDown As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdDisplay As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdOverheadOptions As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdPPExport As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,61 @@
+Partial Class frmOverheadDisplay
+    Inherits LANBEZA.frmBaseForm
+
+    Public WithEvents chkKeypress As CheckBox
+    Public WithEvents chkBlack As System.Windows.Forms.CheckBox
+    Public WithEvents lstOverheads As LANBEZA.ctlListBoxPlus
+    Friend WithEvents tabMonitors As System.Windows.Forms.TabPage
+    Friend WithEvents pbMonitorSelect As System.Windows.Forms.Panel
+    Public WithEvents pbMonitorContainer As System.Windows.Forms.Panel
+    Public WithEvents cboDisplayType As System.Windows.Forms.ComboBox
+    Public WithEvents lblMonitor As System.Windows.Forms.Label
+    Public WithEvents scrMonitors As System.Windows.Forms.VScrollBar
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents tabSections As TabControl
+    Friend WithEvents tabSongs As TabPage
+    Friend WithEvents ctlList As LANBEZA.ctlListControl
+    Friend WithEvents pnlMedia As LANBEZA.ctlCustomPanel
+    Friend WithEvents tbrMedia As ToolStrip
+    Friend WithEvents cmdOpenMedia As ToolStripButton
+    Friend WithEvents cmdAddMediaFile As ToolStripButton
+    Friend WithEvents txtEnd As LANBEZA.ctlTextBoxPlus
+    Friend WithEvents txtStart As LANBEZA.ctlTextBoxPlus
+    Friend WithEvents lblEnd As Label
+    Friend WithEvents lblStart As Label
+    Friend WithEvents txtMediaFile As LANBEZA.ctlTextBoxPlus
+    Friend WithEvents lblMedia As System.Windows.Forms.Label
+    Friend WithEvents pnlBibleReference As LANBEZA.ctlCustomPanel
+    Friend WithEvents txtBibleReference As LANBEZA.ctlTextBoxPlus
+    Friend WithEvents lblBibleReference As System.Windows.Forms.Label
+    Public WithEvents cmdBibleReference As System.Windows.Forms.Button
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents tbrViewing As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmdAllSongs As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdMeetings As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tabWelcome As System.Windows.Forms.TabPage
+    Friend WithEvents Splitter4 As System.Windows.Forms.Splitter
+    Friend WithEvents pnlMessageDetails As LANBEZA.ctlCustomPanel
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtName As LANBEZA.ctlTextBoxPlus
+    Friend WithEvents txtSubTitle As LANBEZA.ctlTextBoxPlus
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtTitle As LANBEZA.ctlTextBoxPlus
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents tbrCommands As ToolStrip
+    Friend WithEvents cmdNew As ToolStripButton
+    Friend WithEvents cmdSave As ToolStripButton
+    Friend WithEvents cmdDelete As ToolStripButton
+    Friend WithEvents sepCustom As ToolStripSeparator
+    Friend WithEvents cmdRefreshCustomMessages As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents cmdAddCustomMessage As ToolStripButton
+    Friend WithEvents cmdMessageOptions As Button
+    Friend WithEvents lblEnding As Label
+    Public WithEvents txtMessage As LANBEZA.ctlTextBoxPlus
+    Friend WithEvents pnlMessageList As LANBEZA.ctlCustomPanel
+    Friend WithEvents lstItems As System.Windows.Forms.ListBox
+    Friend WithEvents lblWelcome As System.Windows.Forms.Label
+
+End Class

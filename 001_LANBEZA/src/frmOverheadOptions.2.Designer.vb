@@ -1,0 +1,57 @@
+Partial Class frmOverheadOptions
+    Inherits frmBaseForm
+
+    Friend WithEvents chkSongBackgroundDefault As System.Windows.Forms.CheckBox
+    Public WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents ctlFontPreChorus As ctlFontSelector
+    Friend WithEvents ctlFontDefault As ctlFontSelector
+    Friend WithEvents ctlFontBridge As ctlFontSelector
+    Friend WithEvents ctlFontChorus As ctlFontSelector
+    Friend WithEvents ctlFontLyrics As ctlFontSelector
+    Friend WithEvents ctlFontAuthor As ctlFontSelector
+    Friend WithEvents ctlFontTitle As ctlFontSelector
+    Public WithEvents pbColourEnding As System.Windows.Forms.PictureBox
+    Friend WithEvents lblCopyrightHeader As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ctlDefaultBackground As ctlBackground
+    Friend WithEvents chkCustomBackgroundDefault As System.Windows.Forms.CheckBox
+    Friend WithEvents ctlSongBackground As ctlBackground
+    Friend WithEvents ctlCustomBackground As ctlBackground
+    Friend WithEvents chkBibleBackgroundDefault As System.Windows.Forms.CheckBox
+    Friend WithEvents ctlBibleBackground As ctlBackground
+    Friend WithEvents ctlFontEnding As ctlFontSelector
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cboCopyrightDisplay As System.Windows.Forms.ComboBox
+    Public WithEvents cmdColourEnding As System.Windows.Forms.Button
+    Friend WithEvents lblTextAlignOptions As System.Windows.Forms.Label
+    Public WithEvents pbColourCustomTitle As System.Windows.Forms.PictureBox
+    Public WithEvents lblEnding As System.Windows.Forms.Label
+    Public WithEvents pbColourPreChorus As System.Windows.Forms.PictureBox
+    Public WithEvents lblWelcome As System.Windows.Forms.Label
+    Public WithEvents cmdColourCustomTitle As System.Windows.Forms.Button
+    Public WithEvents cmdColourPreChorus As System.Windows.Forms.Button
+    Friend WithEvents ctlSample As ctlDisplay
+    Public WithEvents lblEndingMessage As System.Windows.Forms.Label
+    Friend WithEvents ctlFontCustom As ctlFontSelector
+    Public WithEvents pbColourCustom As System.Windows.Forms.PictureBox
+    Public WithEvents cmdColourCustom As System.Windows.Forms.Button
+    Public WithEvents lblPreChorus As System.Windows.Forms.Label
+    Public WithEvents pbColourBridge As System.Windows.Forms.PictureBox
+    Public WithEvents cmdColourBridge As System.Windows.Forms.Button
+    Public WithEvents lblBridge As System.Windows.Forms.Label
+    Public WithEvents pbColourLyrics As System.Windows.Forms.PictureBox
+    Public WithEvents pbColourAuthor As System.Windows.Forms.PictureBox
+    Public WithEvents pbColourChorus As System.Windows.Forms.PictureBox
+    Public WithEvents pbColourTitle As System.Windows.Forms.PictureBox
+    Friend WithEvents ctlFontBible As ctlFontSelector
+    Public WithEvents lblBible As System.Windows.Forms.Label
+    Public WithEvents cmdColourBible As System.Windows.Forms.Button
+    Public WithEvents pbColourBible As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlAlignment As ctlCustomPanel
+    Friend WithEvents ctlFontCustomTitle As ctlFontSelector
+    Public WithEvents lblTitle As System.Windows.Forms.Label
+    Public WithEvents cmdColourTitle As System.Windows.Forms.Button
+End Class

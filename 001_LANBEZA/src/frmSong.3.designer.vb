@@ -1,0 +1,56 @@
+Partial Class frmSong
+    Inherits LANBEZA.frmBaseForm
+
+    Friend WithEvents optLyricsEdit As System.Windows.Forms.RadioButton
+    Public WithEvents lblLyrics As System.Windows.Forms.Label
+    Friend WithEvents tbrSong As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmdSongNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSongSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSongDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSongGrouping As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuSongGroupAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSongGroupSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdSongBookmark As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdSongDisplay As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSongPrint As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuSongPrintLyrics As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSongPrintChords As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdSongCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSongSpellCheck As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdSongAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSongAddGroup As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents cmdSongAddBookmarked As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdSongCCLI As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuCCLIUpdateDigital As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCCLIUpdatePrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCCLIUpdateRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCCLIUpdateMusic As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdSongPerformed As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSongAttach As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuSongAttachAddNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSongAttachSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSongAttachItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdSongChords As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSongBackgrounds As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblSongTitle As System.Windows.Forms.Label
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents lstDatesUsed As LANBEZA.ctlListBoxPlus
+    Public WithEvents txtURL As LANBEZA.ctlTextBoxPlus
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents cmdURL As System.Windows.Forms.Button
+    Friend WithEvents udTranslation As System.Windows.Forms.NumericUpDown
+    Public WithEvents lblCCLIMusic As System.Windows.Forms.Label
+    Public WithEvents lblCCLIRecord As System.Windows.Forms.Label
+    Public WithEvents lblCCLIPrint As System.Windows.Forms.Label
+    Public WithEvents lblCCLIDigital As System.Windows.Forms.Label
+    Public WithEvents lblCCLITranslation As System.Windows.Forms.Label
+    Friend WithEvents mnuCCLIUpdateTranslation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlSongTitle As System.Windows.Forms.Panel
+    Friend WithEvents lnkEditThemes As System.Windows.Forms.LinkLabel
+    Friend WithEvents cmdSongPaste As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+End Class

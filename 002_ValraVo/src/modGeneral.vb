@@ -1,0 +1,57 @@
+Module modGeneral
+    Public LinkedApp As String = ""
+
+    Public Function GetSubElement(ByVal pstrLine As String, ByVal pstrElement As String) As String
+        ' Skips one character after the key (the opening quote) and returns up to the next quote,
+        ' searched from one past that. With key "href=", "href=\"abc\"" gives "abc". The closing
+        ' quote must be present or Substring throws.
+        Return pstrLine.Substring(pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1, pstrLine.IndexOf(Chr(34), pstrLine.IndexOf(pstrElement) + pstrElement.Length + 2) - (pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1))
+    End Function
+
+    Public Function GetSubElement(ByVal pstrLine As String, ByVal pstrElement As String, pstrEnd As String) As String
+        Return pstrLine.Substring(pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1, pstrLine.IndexOf(pstrEnd, pstrLine.IndexOf(pstrElement) + pstrElement.Length + 2) - (pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1))
+    End Function
+
+    Public Function ValInt(ByVal pstrText As String) As Integer
+        Dim val As Integer
+        ' The leading run kept by TrimCharacters may hold a decimal separator, so "12.5" fails to
+        ' parse and gives 0, while "12px" gives 12.
+        If Integer.TryParse(TrimCharacters(pstrText), val) = False Then val = 0
+        Return val
+    End Function
+
+    Public Function TrimCharacters(ByVal pstrText As String) As String
+
+        Dim myText As String = pstrText
+
+        Dim loacT As Integer
+        Dim breakAt As Integer = -1
+        For loacT = 0 To myText.Length - 1
+            If ("-0123456789" & Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator).Contains(myText(loacT).ToString) = False Then
+                breakAt = loacT
+                Exit For
+            End If
+        Next loacT
+        If breakAt <> -1 Then
+            myText = pstrText.Substring(0, breakAt)
+        End If
+
+        Return myText
+    End Function
+
+
+End Module
+
+''' <summary>
+''' Powers of two, so values combine as bit flags.
+''' </summary>
+Public Enum NWMF As Integer
+
+    NWMF_UNLOADING = 1
+    NWMF_USERINITED = 2
+    NWMF_FIRST_USERINITED = 4
+    NWMF_OVERRIDEKEY = 8
+    NWMF_SHOWHELP = 16
+    NWMF_HTMLDIALOG = 32
+    NWMF_FROMPROXY = 64
+End Enum
