@@ -41,17 +41,3 @@ Module modGeneral
 
 
 End Module
-
-''' <summary>
-''' Powers of two, so values combine as bit flags.
-''' </summary>
-Public Enum NWMF As Integer
-
-    NWMF_UNLOADING = 1
-    NWMF_USERINITED = 2
-    NWMF_FIRST_USERINITED = 4
-    NWMF_OVERRIDEKEY = 8
-    NWMF_SHOWHELP = 16
-    NWMF_HTMLDIALOG = 32
-    NWMF_FROMPROXY = 64
-End Enum

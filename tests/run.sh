@@ -1,0 +1,20 @@
+#!/usr/bin/env bash
+# Builds both programs and the tests, runs the tests under Mono and Xvfb, and ends with "N passed, N failed".
+set -uo pipefail
+cd "$(dirname "$0")/.."
+export MONO_IOMAP=all
+dotnet build tests/LANBEZA.Tests/LANBEZA.Tests.vbproj -v q -nologo || exit 1
+runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+log=$(mktemp)
+xvfb-run -a -s "+xinerama -screen 0 1024x768x24 -screen 1 800x600x24" \
+  mono "$runner" tests/LANBEZA.Tests/bin/Debug/net48/LANBEZA.Tests.dll -noshadow -parallel none 2>&1 | tee "$log"
+status=${PIPESTATUS[0]}
+total=$(grep -oE 'Total: [0-9]+' "$log" | tail -1 | grep -oE '[0-9]+')
+failed=$(grep -oE 'Failed: [0-9]+' "$log" | tail -1 | grep -oE '[0-9]+')
+errors=$(grep -oE 'Errors: [0-9]+' "$log" | tail -1 | grep -oE '[0-9]+')
+skipped=$(grep -oE 'Skipped: [0-9]+' "$log" | tail -1 | grep -oE '[0-9]+')
+rm -f "$log"
+total=${total:-0}; failed=$(( ${failed:-0} + ${errors:-0} )); skipped=${skipped:-0}
+[ "$total" -gt 0 ] || status=1
+echo "$(( total - ${failed} - skipped )) passed, ${failed} failed"
+exit $status
