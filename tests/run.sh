@@ -4,10 +4,12 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 dotnet build tests/LANBEZA.Tests/LANBEZA.Tests.vbproj -v q -nologo || exit 1
-runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+# The runner sits beside the programs, so that Application.StartupPath is their folder (DefaultData.xml, help/).
+cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* bin/
+export XDG_CONFIG_HOME=$(mktemp -d) XDG_DATA_HOME=$(mktemp -d)
 log=$(mktemp)
 xvfb-run -a -s "+xinerama -screen 0 1024x768x24 -screen 1 800x600x24" \
-  mono "$runner" tests/LANBEZA.Tests/bin/Debug/net48/LANBEZA.Tests.dll -noshadow -parallel none 2>&1 | tee "$log"
+  mono bin/xunit.console.exe bin/LANBEZA.Tests.dll -noshadow -parallel none 2>&1 | tee "$log"
 status=${PIPESTATUS[0]}
 total=$(grep -oE 'Total: [0-9]+' "$log" | tail -1 | grep -oE '[0-9]+')
 failed=$(grep -oE 'Failed: [0-9]+' "$log" | tail -1 | grep -oE '[0-9]+')

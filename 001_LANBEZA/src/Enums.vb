@@ -9,18 +9,17 @@ Public Enum ListTypes
     ResourceList = 4
     RosterList = 5
     CustomMessagesList = 6
-End Enum
-''' <summary>
-''' Windows new-window bit flags; values must stay as listed.
-''' </summary>
-Public Enum NWMF
-    NWMF_UNLOADING = 1
-    NWMF_USERINITED = 2
-    NWMF_FIRST_USERINITED = 4
-    NWMF_OVERRIDEKEY = 8
-    NWMF_SHOWHELP = 16
-    NWMF_HTMLDIALOG = 32
-    NWMF_FROMPROXY = 64
+    ' List maintenance lists; 6 to 9 are taken by the grouping lists (5 + a section).
+    ItemTypes = 10
+    Themes = 11
+    MeetingTypes = 12
+    RoleTypes = 13
+    ResourceTypes = 14
+    ItemType = ItemTypes
+    Theme = Themes
+    MeetingType = MeetingTypes
+    RoleType = RoleTypes
+    ResourceType = ResourceTypes
 End Enum
 ''' <summary>
 ''' Bit values set by the Windows connection-state API; test with And and keep the numbers

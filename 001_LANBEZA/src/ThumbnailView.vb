@@ -119,7 +119,7 @@ Public Class ThumbnailView
     ''' <summary>
     ''' Gets the number of images within the control.
     ''' </summary>
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     Public ReadOnly Property FileCount() As Integer
         Get
@@ -133,7 +133,7 @@ Public Class ThumbnailView
     ''' <summary>
     ''' Gets/sets the filename of the selected image.
     ''' </summary>
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     <Bindable(False)> _
     Public Property SelectedFileName() As String
@@ -216,7 +216,7 @@ Public Class ThumbnailView
     ''' These Overloads forward to the base properties unchanged. The attributes only hide them
     ''' from the designer and IntelliSense.
     ''' </summary>
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     <Bindable(False)> _
     Public Overloads Property AllowDrop() As Boolean
@@ -228,7 +228,7 @@ Public Class ThumbnailView
         End Set
     End Property
 
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     <Bindable(False)> _
     Public Overloads Property AutoScroll() As Boolean
@@ -240,7 +240,7 @@ Public Class ThumbnailView
         End Set
     End Property
 
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     <Bindable(False)> _
     Public Overloads Property AutoScrollMargin() As Size
@@ -252,7 +252,7 @@ Public Class ThumbnailView
         End Set
     End Property
 
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     <Bindable(False)> _
     Public Overloads Property AutoScrollMinSize() As Size
@@ -264,7 +264,7 @@ Public Class ThumbnailView
         End Set
     End Property
 
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     <Bindable(False)> _
     Public Overloads Property BackgroundImage() As System.Drawing.Image
@@ -276,7 +276,7 @@ Public Class ThumbnailView
         End Set
     End Property
 
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     <Bindable(False)> _
     Public Overloads Property CausesValidation() As Boolean
@@ -288,7 +288,7 @@ Public Class ThumbnailView
         End Set
     End Property
 
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <Browsable(False)> _
     <Bindable(False)> _
     Public Overloads Property Cursor() As System.Windows.Forms.Cursor

@@ -396,11 +396,12 @@ Public Class clsBookmarks
         Dim lngCount As Integer
         Dim objRS As SQLite.SQLiteDataReader
 
-        ' These three lists restart as one zero slot, so a type with no rows ends up empty. The
+        ' These four lists restart as one zero slot, so a type with no rows ends up empty. The
         ' first row read overwrites that slot.
         ReDim mlngSongMarked(0)
         ReDim mlngMeetingMarked(0)
         ReDim mlngContactMarked(0)
+        ReDim mlngResourceMarked(0)
 
         LoadRecords = False
 

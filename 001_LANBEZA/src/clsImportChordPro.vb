@@ -64,6 +64,7 @@ Public Class clsImportChordPro
 				For intL = 0 To lstItems.Items.Count - 1
 
 					If lstItems.GetItemChecked(intL) Then
+						strLocation = CType(lstItems.Items(intL), clsListItem).Value
 						' Read in all the file's contents, placing line breaks where necessary
 						' for later processing. First replace any existing line breaks with
 						' unique character strings to protect their identity from the things
@@ -263,10 +264,10 @@ Public Class clsImportChordPro
 		End If
 
 		' Display error message if required
-		If Abort Then
+		If Abort And Not gblnSuppressMessages Then
 			ImportErrorEmail("ChordPro", strLocation, strMessage)
 
-		Else
+		ElseIf Not Abort And Not gblnSuppressMessages Then
 			' longCount counts only checked items. Zero or one item gives the singular "File".
 			MessageBox.Show("File" & IIf(longCount > 1, "s", "").ToString & " imported successfully!", "Import ChordPro Songs", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -296,8 +297,8 @@ Public Class clsImportChordPro
 						Case "destination"
 							Dim rule As New ChordProImportRule
 							' Process flags if available
-							If xFields.Attributes.Item("flags") IsNot Nothing AndAlso xFields.Attributes.Item("flags").InnerText <> "" Then
-								rule.Flags = xFields.Attributes.Item("flags").InnerText.Trim()
+							If xFields.Attributes("flags") IsNot Nothing AndAlso xFields.Attributes("flags").InnerText <> "" Then
+								rule.Flags = xFields.Attributes("flags").InnerText.Trim()
 							End If
 
 							rule.Markers = New List(Of String)
@@ -660,13 +661,16 @@ Public Class clsImportChordPro
 			' Start of chorus
 			If strLines(longLine).ToLower.StartsWith("{soc}") Or strLines(longLine).ToLower.StartsWith("{start_of_chorus}") Then
 				bolInChorus = True
+				' The chorus lines are kept under the Chorus lyric section heading.
+				Chords_ProcessFile &= "Chorus" & Environment.NewLine
+				blnIsMetadata = True
 			End If
 
 			' End of chorus
 			If strLines(longLine).ToLower.StartsWith("{eoc}") Or strLines(longLine).ToLower.StartsWith("{end_of_chorus}") Then
 				bolInChorus = False
-				' The end marker must be flagged as metadata because bolInChorus is already False
-				' here. Without this the "{eoc}" line itself would be written out.
+				' The end marker is flagged as metadata so the "{eoc}" line itself is not written
+				' out.
 				blnIsMetadata = True
 			End If
 
@@ -707,7 +711,7 @@ Public Class clsImportChordPro
 
 			' Not field-specific
 			' No field marker - we have chords/words and/or notes information
-			If Not blnIsMetadata And Not bolInChorus And Not bolInTab Then
+			If Not blnIsMetadata And Not bolInTab Then
 				If strNote <> "" Then
 					' A pending note followed by a content line is prefixed in square brackets on
 					' that line. ImportData later turns "[note]" into the note text followed by a

@@ -66,7 +66,7 @@ Public Class clsImportContactLANBEZA
         ' Frees memory before the whole file is read into one string. An OutOfMemoryException
         ' falls back to AlternateFileReader.
         GC.Collect()
-        GC.WaitForFullGCComplete()
+        GC.WaitForPendingFinalizers()
         Try
             ' Splitting on the closing tag turns
             ' "<contacts><contact>A</contact><contact>B</contact></contacts>" into

@@ -63,7 +63,7 @@ Public Class clsImportCustomMsgLANBEZA
         ' Frees memory before the whole file is read as one string. An OutOfMemoryException falls
         ' back to AlternateFileReader.
         GC.Collect()
-        GC.WaitForFullGCComplete()
+        GC.WaitForPendingFinalizers()
         Try
             ' "<customMessages><customMessage>A</customMessage></customMessages>" splits into
             ' "<customMessages><customMessage>A" and "</customMessages>", and the second piece

@@ -42,7 +42,7 @@ Public Class clsImportMeetingCSV
                     Abort = True
                 Else
                     If AddBookmark Then
-                        gcBookmarks.AddContact(cMeeting.MeetingID)
+                        gcBookmarks.AddMeeting(cMeeting.MeetingID)
                     End If
                     ' The group is added after the first save, so the record is saved again to
                     ' store it.

@@ -115,7 +115,7 @@ Public Class clsImportMeetingLANBEZA
         ' Frees memory before the whole file is loaded. If loading still runs out of memory, the
         ' line reader takes over.
         GC.Collect()
-        GC.WaitForFullGCComplete()
+        GC.WaitForPendingFinalizers()
 
         Try
             strMeetingList = System.Text.RegularExpressions.Regex.Split(System.IO.File.ReadAllText(mstrFile, Me.TextEncoding), "</meeting>")

@@ -66,9 +66,9 @@ Public Class clsImportOpenLyrics
         Else
             EndTransaction()
         End If
-        If Abort Then
+        If Abort And Not gblnSuppressMessages Then
             ImportErrorEmail("OpenLyrics", strLastItem, sError)
-        Else
+        ElseIf Not Abort And Not gblnSuppressMessages Then
             ' With more than one file the message reads "Files imported successfully!".
             MessageBox.Show("File" & CStr(IIf(iCount > 1, "s", "")) & " imported successfully!", "Import OpenLyrics Songs", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If

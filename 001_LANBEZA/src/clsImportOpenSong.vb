@@ -348,9 +348,9 @@ Public Class clsImportOpenSong
             modDB.EndTransaction()
         End If
 
-        If Abort Then
+        If Abort And Not gblnSuppressMessages Then
             ImportErrorEmail("OpenSong", strCurrentFile, strError)
-        Else
+        ElseIf Not Abort And Not gblnSuppressMessages Then
             ' The message says "Files" when more than one song was imported.
             MessageBox.Show("File" & IIf(intItems > 1, "s", "").ToString & " imported successfully!", "Import OpenSong Songs", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -371,7 +371,7 @@ Public Class clsImportOpenSong
         Dim reader As StreamReader
 
         ' Only files with no extension in the chosen folder are read; subfolders are not searched.
-        For Each strFile In Directory.GetFiles(mstrPath, "*.", SearchOption.TopDirectoryOnly)
+        For Each strFile In Directory.GetFiles(mstrPath, "*", SearchOption.TopDirectoryOnly).Where(Function(strName) Path.GetExtension(strName) = "")
             reader = New StreamReader(strFile)
             blnIsSongFile = False
 
@@ -437,7 +437,7 @@ Public Class clsImportOpenSong
         If fbd.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim strFiles() As String
 
-            strFiles = Directory.GetFiles(fbd.SelectedPath, "*.")
+            strFiles = Directory.GetFiles(fbd.SelectedPath, "*").Where(Function(strName) Path.GetExtension(strName) = "").ToArray
 
             If strFiles.Length = 0 Then
                 MessageBox.Show("No OpenSong files were found in the selected folder", "No OpenSong files found.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -129,13 +129,18 @@ Public Class clsImportPresenter
 
         Catch e As Exception
             strError = e.Message
+            Abort = True
         End Try
 
         ' Close up
         If istm IsNot Nothing Then istm.Dispose()
         ' Abort decides between rollback and commit for the whole batch.
         If Abort Then TerminateTransaction() Else EndTransaction()
-        If Abort Then ImportErrorEmail("Presenter", strCurrent, strError) Else MessageBox.Show("File imported successfully!", "Import Presenter Songs", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If Abort And Not gblnSuppressMessages Then
+            ImportErrorEmail("Presenter", strCurrent, strError)
+        ElseIf Not Abort And Not gblnSuppressMessages Then
+            MessageBox.Show("File imported successfully!", "Import Presenter Songs", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
         Raise_ImportComplete()
 
     End Sub

@@ -51,7 +51,7 @@ Public Class clsImportResourceCSV
                     (ImportDefinition.RawTable.Rows(intLoop)("NextMaintenance").ToString.Trim <> "" And DateTime.TryParse(ImportDefinition.RawTable.Rows(intLoop)("NextMaintenance").ToString.Trim, dtValue)) Then objResource.NextMaintenance = DateTime.Parse(ImportDefinition.RawTable.Rows(intLoop)("NextMaintenance").ToString.Trim)
                 If ImportDefinition.RawTable.Columns("SerialNumber") IsNot Nothing Then objResource.SerialNumber = ImportDefinition.RawTable.Rows(intLoop)("SerialNumber").ToString.Trim
                 If ImportDefinition.RawTable.Columns("Copies") IsNot Nothing Then objResource.Copies = CInt(ImportDefinition.RawTable.Rows(intLoop)("Copies").ToString.Trim)
-                If ImportDefinition.RawTable.Columns("Info") IsNot Nothing Then objResource.Notes = ImportDefinition.RawTable.Rows(intLoop)("Info").ToString.Trim
+                If ImportDefinition.RawTable.Columns("Notes") IsNot Nothing Then objResource.Notes = ImportDefinition.RawTable.Rows(intLoop)("Notes").ToString.Trim
 
                 If Not objResource.SaveRecord() Then
                     Abort = True

@@ -74,7 +74,7 @@ Public Class clsImportResourceLANBEZA
             ' A full collection is forced before the whole file is read into memory. If the read
             ' still runs out of memory, AlternateFileReader splits the file instead.
             System.GC.Collect()
-            System.GC.WaitForFullGCComplete()
+            System.GC.WaitForPendingFinalizers()
             Try
                 ' Splitting on the closing tag removes it from every piece, so it is added back
                 ' below.

@@ -68,7 +68,7 @@ Public Class clsImportRosterLANBEZA
             ' Frees memory before the whole file is read into one string. If that still runs out,
             ' AlternateFileReader reads the file instead and may set Abort.
             GC.Collect()
-            GC.WaitForFullGCComplete()
+            GC.WaitForPendingFinalizers()
             Try
                 strImportArray = System.Text.RegularExpressions.Regex.Split(File.ReadAllText(mstrFile, TextEncoding), "</roster>")
             Catch oErr As OutOfMemoryException
@@ -98,7 +98,7 @@ Public Class clsImportRosterLANBEZA
                 End If
                 strBuffer = ""
                 intCount += 1
-                Raise_ImportProgress(intCount)
+                Raise_PreloadProgress(intCount)
                 If Abort Then
                     Exit For
                 End If

@@ -152,6 +152,8 @@ Public Class clsImportSongCSV
             Using CSVDialog As New frmImportCSV
                 CSVDialog.ImportDefinition = ImportDefinition
                 CSVDialog.Filename = strFile
+                CSVDialog.ListType = frmMDIMain.SelectedSection
+                mstrFile = strFile
                 ' Cancelling the CSV dialog ends here without importing. Using disposes the form
                 ' either way.
                 If CSVDialog.ShowDialog <> System.Windows.Forms.DialogResult.OK Then

@@ -62,7 +62,7 @@ Public Class clsImportSongLANBEZA
 
         If mstrFile <> "" Then
             GC.Collect()
-            GC.WaitForFullGCComplete()
+            GC.WaitForPendingFinalizers()
             Try
                 strImportArray = System.Text.RegularExpressions.Regex.Split(File.ReadAllText(mstrFile, TextEncoding), "</song>")
             Catch oErr As OutOfMemoryException
@@ -212,6 +212,7 @@ Public Class clsImportSongLANBEZA
                 Else
                     ' We have an OpenLyrics file --> reroute import procedure
                     Dim impOpenLyrics As New clsImportOpenLyrics
+                    AddHandler impOpenLyrics.PostLoadUpdate, AddressOf SubImportComplete
                     ' The OpenLyrics importer receives the folder that holds the file, not the
                     ' file itself.
                     impOpenLyrics.PassControl(IO.Path.GetDirectoryName(strFile))

@@ -814,7 +814,7 @@ Public Class clsMeeting
     lobjMember.ContactID = plngContactID
     lobjMember.Role = pstrRole
     lobjMember.RoleID = plngRoleID
-    lobjMember.Sequence = lngSequence
+    lobjMember.Sequence = lngSequence + 1
     MeetingTeam.Add(lobjMember)
 
   End Sub

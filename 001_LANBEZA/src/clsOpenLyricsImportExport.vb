@@ -371,10 +371,10 @@ Public Class clsOpenLyricsImportExport
 
         'Source
         If Not m_objSong.Source = "" Then
-            m_objXML.AppendLine("    <sourcebooks>")
+            m_objXML.AppendLine("    <songbooks>")
             ' The entry attribute is left out when SourceNumber is zero or less.
             m_objXML.AppendLine("      <songbook name=""" & XMLFix(m_objSong.Source) & """" & IIf(m_objSong.SourceNumber > 0, " entry=""" & (m_objSong.SourceNumber).ToString & """", "").ToString & "/>")
-            m_objXML.AppendLine("    </sourcebooks>")
+            m_objXML.AppendLine("    </songbooks>")
         End If
 
         'Themes

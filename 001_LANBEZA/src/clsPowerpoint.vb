@@ -65,11 +65,10 @@ Public Class clsPowerpoint
 
         Try
             'Create the PowerPoint application
-            propType = Type.GetTypeFromProgID("PowerPoint.Application")
             ' PowerPoint is created late-bound from its ProgID, and every call goes through
             ' InvokeMember. No interop assembly is needed, but member names are checked only at
             ' run time.
-            mpptApp = Activator.CreateInstance(propType)
+            mpptApp = CreateObject("PowerPoint.Application")
 
             'Make visible
             ReDim arrPowerPointSettings(0)
@@ -209,7 +208,7 @@ Public Class clsPowerpoint
 
         msngPowerPointVersion = 0
         Try
-            objPowerPoint = Activator.CreateInstance(Type.GetTypeFromProgID("PowerPoint.Application"))
+            objPowerPoint = CreateObject("PowerPoint.Application")
             msngPowerPointVersion = ValSng(objPowerPoint.GetType.InvokeMember("Version", Reflection.BindingFlags.GetProperty, Nothing, objPowerPoint, Nothing).ToString())
             objPowerPoint.GetType.InvokeMember("Quit", Reflection.BindingFlags.InvokeMethod, Nothing, objPowerPoint, Nothing)
             objPowerPoint = Nothing
@@ -590,8 +589,8 @@ Public Class clsPowerpoint
                                 If strImage <> "" Then
                                     Dim strExtension As String = System.IO.Path.GetExtension(strImage).ToLower.Replace(".", "")
                                     ' Extensions other than jpg and jpeg need a Default
-                                    ' content-type entry, which is inserted at the "###" marker.
-                                    If strExtension <> "jpg" And strExtension <> "jpeg" Then
+                                    ' content-type entry, inserted once at the "###" marker.
+                                    If strExtension <> "jpg" And strExtension <> "jpeg" And Not strContentTypes.Contains("<Default Extension=""" & strExtension & """") Then
                                         'Have to add the extension to the contents type
                                         strContentTypes = strContentTypes.Replace("###", "<Default Extension=""" & strExtension & """ ContentType=""image/" & strExtension & """/>###")
                                     End If

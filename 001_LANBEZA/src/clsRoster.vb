@@ -300,6 +300,7 @@ Public Class clsRoster
         End If
 
         'start a transaction
+        Dim blnOwnTransaction As Boolean = Not InTransaction() 'inside a sync or import run the caller commits
         BeginTransaction()
 
         'roster data
@@ -343,7 +344,7 @@ Public Class clsRoster
         Next
 
         'end the transaction
-        EndTransaction()
+        If blnOwnTransaction Then EndTransaction()
 
         blnResult = True
 

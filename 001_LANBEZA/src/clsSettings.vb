@@ -165,13 +165,14 @@ Public Class clsSettings
         varINI.WriteString("Window Settings", "OHD Media Expanded", IIf(MediaExpanded, "-1", "0").ToString)
         varINI.WriteString("Window Settings", "OHD BibleRef Expanded", IIf(BibleRefExpanded, "-1", "0").ToString)
         'only write to INI when difference to default value
-        If Not INIFile.FontName = "Tahoma" Or Not INIFile.FontSize = 8.25 Then
+        If Not FontName = "Tahoma" Or Not FontSize = 8.25 Then
             varINI.WriteString("Window Settings", "FontName", FontName)
             varINI.WriteString("Window Settings", "FontSize", FontSize.ToString)
         End If
         varINI.WriteString("Settings", "Data Name", DataName)
         varINI.WriteString("Settings", "Data Path", DataPath)
         varINI.WriteString("Settings", "Image Path", ImagePath)
+        varINI.WriteString("Settings", "Admin Mode", IIf(AdminMode, "-1", "0").ToString)
         varINI.WriteString("Settings", "Church Name", ChurchName)
         varINI.WriteString("Settings", "CCLI Number", CCLI.Number)
         varINI.WriteString("Settings", "CCLI Photocopy Licence", IIf(CCLI.PhotocopyLicence, "-1", "0").ToString)
@@ -492,12 +493,12 @@ Public Class clsSettings
         DocumentSettings.DocumentMarginLeft = ValSng(varINI.ReadString("Document", "Left Margin", "25"))
         DocumentSettings.DocumentMarginRight = ValSng(varINI.ReadString("Document", "Right Margin", "25"))
         DocumentSettings.DocumentPaperType = varINI.ReadString("Document", "Paper Type", "A4")
-        DocumentOutputFullSequence = IIf(varINI.ReadString("Document", "Output Full Sequence", "0") = "0", False, False)
+        DocumentOutputFullSequence = IIf(varINI.ReadString("Document", "Output Full Sequence", "0") = "0", False, True)
         RosterEmailText = varINI.ReadString("Rosters", "Email Text", "Hi, <firstname>,~~Your roster for the period until <enddate> is:~<roster>~~Let me know if there are any problems.")
         RosterEmailSubject = varINI.ReadString("Rosters", "Email Subject", "Roster Information")
         RosterEmailAttach = IIf(varINI.ReadString("Rosters", "Attach", "-1") = "-1", True, False)
         EmailZipAttachments = IIf(varINI.ReadString("Email", "ZIP Attachments", "-1") = "-1", True, False)
-        EmailIndividualFiles = IIf(varINI.ReadString("Email", "Individual Files", "0") = "0", False, False)
+        EmailIndividualFiles = IIf(varINI.ReadString("Email", "Individual Files", "0") = "0", False, True)
         EmailTimeout = varINI.ReadString("Email", "Email Timeout", "10")
 
         UTF16 = CBool(varINI.ReadString("DB", "UseUTF16", "0"))
@@ -601,7 +602,7 @@ Public Class clsSettings
                 cWelcomeMsg.Include = CBool(varINI.ReadString("Settings", "OHD WelcomeMessage Include", "0"))
                 cWelcomeMsg.IncludeRule = "At start~{any}"
             End If
-            If varINI.ReadString("Settings", "OHD WelcomeMessage Text", "old") <> "old then" Then
+            If varINI.ReadString("Settings", "OHD WelcomeMessage Text", "old") <> "old" Then
                 cWelcomeMsg.Content = ConvertText(varINI.ReadString("Settings", "OHD WelcomeMessage Text", ""), False)
             End If
 
@@ -697,7 +698,7 @@ Public Class clsSettings
                 cEndingMsg.Include = CBool(varINI.ReadString("Settings", "OHD EndingMessage Include", "0"))
                 cEndingMsg.IncludeRule = "At end~{any}"
             End If
-            If varINI.ReadString("Settings", "OHD EndingMessage Text", "old") <> "old then" Then
+            If varINI.ReadString("Settings", "OHD EndingMessage Text", "old") <> "old" Then
                 cEndingMsg.Content = ConvertText(varINI.ReadString("Settings", "OHD EndingMessage Text", ""), False)
             End If
 

@@ -641,8 +641,8 @@ Public Class clsSong
 			LoadRecord = True
 		End If
 		rsData.Close()
-		' Files are appended to the existing list rather than replacing it, so loading twice into
-		' one instance lists each file twice.
+		' The list is refilled, so loading twice into one instance lists each file once.
+		Files.Clear()
 		rsData = DBDataReader("select ID, FileName from Files where SourceIDType='SONG' and SourceID=" & SongID, False)
 		Do While rsData.Read
 			Dim lcFile As New clsFile
@@ -1142,11 +1142,11 @@ Public Class clsSong
 
 		'strip off any carriage returns from front and back
 		While strHold.StartsWith(System.Environment.NewLine)
-			' Environment.NewLine is two characters on Windows, so each pass drops one CR LF.
-			strHold = strHold.Substring(2)
+			' Each pass drops one line break, whatever its length on this platform.
+			strHold = strHold.Substring(System.Environment.NewLine.Length)
 		End While
 		While strHold.EndsWith(System.Environment.NewLine)
-			strHold = LeftStr(strHold, strHold.Length - 2)
+			strHold = LeftStr(strHold, strHold.Length - System.Environment.NewLine.Length)
 		End While
 		' Each pass turns triple line breaks into doubles, so a page break always ends up as
 		' exactly one blank line.
@@ -1701,6 +1701,7 @@ Public Class clsSong
 			CCLIRecord = ValInt(GetItemData(pstrData, "<CCLIRecord>"))
 			CCLITranslation = ValInt(GetItemData(pstrData, "<CCLITranslation>"))
 			CCLIMusic = ValInt(GetItemData(pstrData, "<CCLIMusic>"))
+			CCLIReported = (GetItemData(pstrData, "<CCLIReported>") = "-1")
 			WebLink = GetItemData(pstrData, "<webLink>")
 			OHDOrder = LeftStr(GetItemData(pstrData, "<OHDOrder>"), 100)
 			Timing = LeftStr(GetItemData(pstrData, "<timing>"), 8)
@@ -1725,7 +1726,7 @@ Public Class clsSong
 				lstrData = lstrData.Replace("<line />", "")
 			End If
 			Words = ExtraTrim(lstrData)
-			BackgroundImages = GetItemData(pstrData, "<OHDBackgroundImages>")
+			BackgroundImages = GetItemData(pstrData, "<backgroundImages>")
 			SyncData.ProcessXML(pstrData)
 			If lstrGroups.Length <> 0 Then mcGroups.ProcessXML(lstrGroups, "SONG")
 
@@ -2021,7 +2022,7 @@ Public Class clsSong
 		strHoldSong = RenderChordSheet(False)
 
 		While strHoldSong.EndsWith(System.Environment.NewLine)
-			strHoldSong = LeftStr(strHoldSong, strHoldSong.Length - 2)
+			strHoldSong = LeftStr(strHoldSong, strHoldSong.Length - System.Environment.NewLine.Length)
 		End While
 		If strHoldSong = "" Then Exit Sub
 

@@ -213,7 +213,7 @@ Public Class clsSyncCustomMessage
                      "GradientColor = " & Background.GradientColor.ToString & ", " & _
                      "GradientDirection = '" & Background.GradientDirection.ToString & "', " & _
                      "ImageFile = '" & Background.ImageFile.Replace("'", "''") & "' " & _
-                     SyncData.SaveExistingRecord(IDTypes.Contact) & _
+                     SyncData.SaveExistingRecord(IDTypes.CustomMessage) & _
                      "where ID = " & MessageID.ToString
         End If
         DBExecute(strSQL)

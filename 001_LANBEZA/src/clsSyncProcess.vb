@@ -406,7 +406,7 @@ Public Class clsSyncProcess
 
                 LogMessage(".loading " & GetFileName(objFile.FileName) & "...", True)
                 GC.Collect()
-                GC.WaitForFullGCComplete()
+                GC.WaitForPendingFinalizers()
                 Try
                     strData = File.ReadAllText(objFile.FileName, Encoding.Default)
                 Catch ex As OutOfMemoryException
@@ -1893,7 +1893,7 @@ Public Class clsSyncProcess
                     If mblnAbort Then Exit Sub
 
                     ' Custom Messages
-                    If mblnSyncContacts Then
+                    If mblnSyncCustomMessages Then
                         ProcessIDList("select ID from CustomMessages where ChangeDate > SyncDate", alIDs)
                         If alIDs.Count <> 0 Then
                             LogMessage(".Adding custommessages...", True)
@@ -2105,7 +2105,7 @@ Public Class clsSyncProcess
                     If mblnAbort Then Exit Sub
 
                     ' Custom Messages
-                    If mblnSyncContacts Then
+                    If mblnSyncCustomMessages Then
                         ProcessIDList("select ID from CustomMessages where ChangeDate > SyncDate", alIDs)
                         If alIDs.Count <> 0 Then
                             LogMessage(".Adding custommessages...", True)
@@ -2417,8 +2417,8 @@ Public Class clsSyncProcess
         If Not mblnSyncSongs Then asTables(0) = ""
         If Not mblnSyncMeetings Then asTables(1) = ""
         If Not mblnSyncContacts Then asTables(2) = ""
-        If Not mblnSyncResources Then asTables(3) = ""
-        If Not mblnSyncRosters Then asTables(4) = ""
+        If Not mblnSyncResources Then asTables(4) = ""
+        If Not mblnSyncRosters Then asTables(5) = ""
         For iPos = 0 To asTables.Length - 1
             If asTables(iPos) <> "" Then
                 Call DBExecute("update " & asTables(iPos) & " set SyncDate = ChangeDate where ChangeDate > SyncDate")

@@ -64,7 +64,7 @@ Public Class clsSyncResource
         rs = DBDataReader("select ContactID from _sync_ResourceUsers where ResourceID=" & Me.ResourceID, False)
         While rs.Read
             Dim newContact As clsSyncContact = New clsSyncContact
-            newContact.LoadRecord(rs("ContactID"))
+            newContact.LoadRecord(CInt(rs("ContactID")))
             Me.Contacts.Add(newContact)
             newContact = Nothing
         End While

@@ -197,6 +197,7 @@ Public Class clsSyncRoster
         End If
 
         'begin the transaction
+        Dim blnOwnTransaction As Boolean = Not InTransaction() 'inside a sync or import run the caller commits
         BeginTransaction()
 
         'save roster
@@ -211,7 +212,7 @@ Public Class clsSyncRoster
         Else
             'replace existing record
             DBExecute("update _sync_Rosters set RosterName = '" & Me.RosterName.Replace("'", "''") & "', " & _
-                      "Selected = " & IIf(Me.Selected = True, "-1", "0").ToString & Me.SyncData.SaveExistingRecord(IDTypes.Meeting) & "where ID = " & Me.RosterID.ToString)
+                      "Selected = " & IIf(Me.Selected = True, "-1", "0").ToString & Me.SyncData.SaveExistingRecord(IDTypes.Roster) & "where ID = " & Me.RosterID.ToString)
         End If
 
         'save roster items
@@ -223,7 +224,7 @@ Public Class clsSyncRoster
         Next
 
         'commit the changes
-        EndTransaction()
+        If blnOwnTransaction Then EndTransaction()
 
         bReturn = True
 

@@ -552,7 +552,7 @@ Public Class clsSyncSong
          End If
          Words = ExtraTrim(mstrField)
 
-         BackgroundImages = GetItemData(pstrData, "<OHDBackgroundImages>")
+         BackgroundImages = GetItemData(pstrData, "<backgroundImages>")
 
          ' Do the sync variables
          SyncData.ProcessXML(pstrData)

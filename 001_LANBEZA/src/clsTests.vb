@@ -372,6 +372,7 @@ Public Class clsTests
         t_06_NewRoster = False
         mstrError = gstrError
       End If
+      mintRoster = .RosterID
     End With
 
   End Function

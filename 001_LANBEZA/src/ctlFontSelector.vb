@@ -160,14 +160,14 @@ Public Class ctlFontSelector
         objStringFormat.LineAlignment = StringAlignment.Center
         ' The sample is always bold. IIf returns Object, so CInt is needed before Or-ing in
         ' Italic.
-        objFont = New Font(mcFont.GetFontName, intPointSize, FontStyle.Bold Or CInt(IIf(mcFont.GetItalic, FontStyle.Italic, 0)))
+        objFont = New Font(mcFont.GetFontName, intPointSize, CType(FontStyle.Bold Or CInt(IIf(mcFont.GetItalic, FontStyle.Italic, 0)), FontStyle))
         If gr.MeasureString(strText, objFont).Width > Me.Bounds.Width - cmdShow.Width Then
             ' The size drops one point at a time until the name fits. A name too wide even at 1
             ' point takes the size to 0, which Font rejects.
-            Do Until gr.MeasureString(strText, New Font(mcFont.GetFontName, intPointSize, FontStyle.Bold Or CInt(IIf(mcFont.GetItalic, FontStyle.Italic, 0)))).Width <= Me.Bounds.Width - cmdShow.Width
+            Do Until gr.MeasureString(strText, New Font(mcFont.GetFontName, intPointSize, CType(FontStyle.Bold Or CInt(IIf(mcFont.GetItalic, FontStyle.Italic, 0)), FontStyle))).Width <= Me.Bounds.Width - cmdShow.Width
                 intPointSize = intPointSize - 1
             Loop
-            objFont = New Font(mcFont.GetFontName, intPointSize, FontStyle.Bold Or CInt(IIf(mcFont.GetItalic, FontStyle.Italic, 0)))
+            objFont = New Font(mcFont.GetFontName, intPointSize, CType(FontStyle.Bold Or CInt(IIf(mcFont.GetItalic, FontStyle.Italic, 0)), FontStyle))
         End If
         ' Both offsets are 0, so every rectangle starts at the bitmap origin and the offsets below
         ' are relative to it.

@@ -118,7 +118,7 @@ Public Class frmBackup
                     AddMessage("Complete")
 
                     ' Re-open the database
-                    DBConnect(False)
+                    DBConnect(True)
 
                     MessageBox.Show("Backup completed successfully.", "Success", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Catch ex As Exception

@@ -78,9 +78,9 @@ Public Class frmCCLIDetails
         If e.ColumnIndex = 1 Then
             ' This silences navigation sounds for the whole process, not just this browser.
             URLSecurityZoneAPI.InternetSetFeatureEnabled(URLSecurityZoneAPI.InternetFeaturelist.DISABLE_NAVIGATION_SOUNDS, URLSecurityZoneAPI.SetFeatureOn.PROCESS, True)
-            ' WebRegion becomes the first part of the host name, so it must be set before a
-            ' Details click.
-            WebBrowser1.Navigate("http://" & mstrRegion & ".search.ccli.com/songs/" & grdResults.Rows(e.RowIndex).Cells("colCCLI").Value.ToString)
+            ' The song's page on CCLI SongSelect, the site the search ran on (as frmCCLIDownload
+            ' links to it).
+            WebBrowser1.Navigate("https://songselect.ccli.com/Songs/" & grdResults.Rows(e.RowIndex).Cells("colCCLI").Value.ToString)
         End If
         If e.ColumnIndex = 0 Then
             ' Setting DialogResult closes a modal form. CCLI stays 0 if the user closes without

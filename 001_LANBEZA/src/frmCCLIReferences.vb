@@ -26,7 +26,7 @@ Public Class frmCCLIReferences
 
     Private mstrRegion As String
 
-    Private mblnDebug As Boolean = True
+    Private mblnDebug As Boolean = False
     Private mstrHTML As String = ""
 
     Public ReadOnly Property UpdateMain As Boolean
@@ -600,8 +600,8 @@ Public Class frmCCLIReferences
             '// A search for the title has yet to be done, so let's add that ..
             mblnSearchTitle = True
             lblStatus.Text = "Searching for title..."
-            Me.WebBrowser1.Document.GetElementById("SearchTerm").SetAttribute("Value", grdSongs.Rows(mintCurrent).Cells("colTitle").Value.ToString)
-            Me.WebBrowser1.Document.GetElementsByTagName("button")(GetElementIndexByKey("button", "#SearchTerm")).InvokeMember("Click")
+            Me.WebBrowser1.Document.GetElementById("SearchText").SetAttribute("Value", grdSongs.Rows(mintCurrent).Cells("colTitle").Value.ToString)
+            Me.WebBrowser1.Document.GetElementsByTagName("button")(GetElementIndexByKey("button", "#SearchText")).InvokeMember("Click")
             Return True
 
         ElseIf mblnSearchTitle = True And mblnSearchFirstLine = False Then
@@ -612,8 +612,8 @@ Public Class frmCCLIReferences
             If grdSongs.Rows(mintCurrent).Cells("colFirstLine").Value.ToString.ToLower <> grdSongs.Rows(mintCurrent).Cells("colTitle").Value.ToString.ToLower And _
                 grdSongs.Rows(mintCurrent).Cells("colFirstLine").Value.ToString.Trim <> "" Then
                 lblStatus.Text = "Searching for first line..."
-                Me.WebBrowser1.Document.GetElementById("SearchTerm").SetAttribute("Value", grdSongs.Rows(mintCurrent).Cells("colFirstLine").Value.ToString)
-                Me.WebBrowser1.Document.GetElementsByTagName("button")(GetElementIndexByKey("button", "#SearchTerm")).InvokeMember("Click")
+                Me.WebBrowser1.Document.GetElementById("SearchText").SetAttribute("Value", grdSongs.Rows(mintCurrent).Cells("colFirstLine").Value.ToString)
+                Me.WebBrowser1.Document.GetElementsByTagName("button")(GetElementIndexByKey("button", "#SearchText")).InvokeMember("Click")
                 Return True
             End If
         End If

@@ -22,7 +22,7 @@ Public Class frmCreateDocument
     Private mblnOverride As Boolean                     'Override when loading from song edit screen
     Private mblnMeetings As Boolean                     'Is dealing with meetings rather than songs
     Private mcList As New List(Of Integer)              'List of documents to be used for Create CCLI function
-    Private mDocSettings As DocSettings = INIFile.DocumentSettings     'Settings to control the song document layout
+    Private mDocSettings As DocSettings = DeepCloneHelper.DeepClone(INIFile.DocumentSettings)     'Settings to control the song document layout
 
     Private mPagePreview As DocumentPreview             'Preview registers onto document
     ''' <summary>
@@ -528,8 +528,9 @@ Public Class frmCreateDocument
             Try
                 printDoc.Print()
                 mblnDone = True
-                ' This is reached only if Print did not throw. Each selected item is then recorded
-                ' once per print.
+                ' This is reached only if Print did not throw. Each selected song is then recorded
+                ' once per print; a meeting document prints no song words, so nothing is recorded.
+                If Not mblnMeetings Then
                 For Each ccli As clsListItem In lstSelected.Items
                     ' This compares against the designer text of the combo item, so renaming
                     ' "Chord sheet document" would record chord sheets as "Print".
@@ -539,6 +540,7 @@ Public Class frmCreateDocument
                         gcUpdateCCLI.Update(ccli.IntegerValue, "Print", True)
                     End If
                 Next
+                End If
             Catch ex As Exception
                 MessageBox.Show("An error occurred while trying to print: " & ex.Message, "Printing Error")
             End Try

@@ -112,7 +112,7 @@ Public Class frmEmail
 
     End Sub
 
-    Private Sub cmdAdd_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdAdd.MouseUp
+    Private Sub cmdAdd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAdd.Click
 
         Dim pblnAddAll As Boolean = False
         Dim pintLoop As Integer
@@ -645,6 +645,7 @@ Public Class frmEmail
 
                         If pblnXMLData = True Then
                             XMLfile.WriteLine("</" & pstrType & "s>")
+                            XMLfile.WriteLine("</songs>")
                             XMLfile.Close()
                             XMLfile.Dispose()
                             If chkZIP.Checked = True Then

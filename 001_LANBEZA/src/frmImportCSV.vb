@@ -18,7 +18,7 @@ Public Class frmImportCSV
 
             mintType = Value
 
-            cboImportType.SelectedIndex = ValInt(ChooseItem(mintType, "1", "2", "3", "4", "-1").ToString)
+            cboImportType.SelectedIndex = ValInt(ChooseItem(mintType, "0", "1", "2", "3", "-1") & "")
 
         End Set
         Get

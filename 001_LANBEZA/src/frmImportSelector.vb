@@ -170,7 +170,7 @@ Public Class frmImportSelector
 	End Sub
 
 
-	Private Sub AbortProcess()
+	Private Sub AbortProcess() Handles mcImport.AbortProcess
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 	End Sub

@@ -19,7 +19,7 @@ Public Class frmInterruptMessage
         IntTime += CInt(INIFile.OHD.Interrupt.Time.Split(":")(1)) * 60
         IntTime += CInt(INIFile.OHD.Interrupt.Time.Split(":")(0)) * 3600
 
-        Me.Font = New Font(INIFile.OHD.Fonts.Item("Interrupt").GetFontName, INIFile.OHD.Interrupt.FontSize, FontStyle.Bold Or CInt(IIf(INIFile.OHD.Fonts.Item("Interrupt").GetItalic, FontStyle.Italic, 0)))
+        Me.Font = New Font(INIFile.OHD.Fonts.Item("Interrupt").GetFontName, INIFile.OHD.Interrupt.FontSize, CType(FontStyle.Bold Or CInt(IIf(INIFile.OHD.Fonts.Item("Interrupt").GetItalic, FontStyle.Italic, 0)), FontStyle))
 
         Dim r As Single = curG.MeasureString(INIFile.OHD.Interrupt.Message, Me.Font, Me.Width).Height
 

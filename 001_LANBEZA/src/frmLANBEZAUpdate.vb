@@ -15,7 +15,12 @@ Public Class frmLANBEZAUpdate
       tmrStart.Enabled = False
 
       'start download
-      mstrVersion = WC.DownloadString("http://www.updates-host.example/updates/version.txt").Trim
+      Try
+         mstrVersion = WC.DownloadString("http://www.updates-host.example/updates/version.txt").Trim
+      Catch
+         DownloadFailed()
+         Exit Sub
+      End Try
       lblTitle.Text = "Downloading version " & mstrVersion & "..."
 
       WC.DownloadFileAsync(New Uri("http://www.updates-host.example/" & mstrFile), Path.Combine(Path.GetTempPath(), mstrFile))
@@ -24,6 +29,7 @@ Public Class frmLANBEZAUpdate
 
    Private Sub WC_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles WC.DownloadFileCompleted
       If mblnCancel = False Then
+         If e.Error IsNot Nothing Then DownloadFailed() : Exit Sub
          If MessageBox.Show("The installation file has been downloaded. Do you want to install this version now?" & Environment.NewLine & Environment.NewLine & _
                            "If you choose Yes to install now, the application will close." & Environment.NewLine & _
                            "If you choose No, you can always run the install package from the 'Help>Install New Version...' menu", "Install New Version", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.No Then
@@ -55,6 +61,12 @@ Public Class frmLANBEZAUpdate
          Close()
 
       End If
+   End Sub
+
+   Private Sub DownloadFailed()
+      MessageBox.Show("An error occurred while trying to download the new version. Make sure your Internet connection is active and try again.", "Network Connection Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+      DialogResult = Windows.Forms.DialogResult.Cancel
+      Close()
    End Sub
 
    Private Sub WC_DownloadProgressChanged(ByVal sender As Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles WC.DownloadProgressChanged

@@ -302,6 +302,8 @@ Partial Public Class frmMDIMain
                 mfrmSong.udPrint.Value = sar.CCLIPrint
                 mfrmSong.udDigital.Value = sar.CCLIDigital
                 mfrmSong.udRecord.Value = sar.CCLIRecord
+                mfrmSong.udTranslation.Value = sar.CCLITranslation
+                mfrmSong.udMusic.Value = sar.CCLIMusic
                 mfrmSong.chkCCLIReported.Checked = sar.CCLIReported
                 sar = Nothing
                 mfrmSong.SongControls.SaveRequired = blnDirty

@@ -258,7 +258,11 @@ Partial Public Class frmMDIMain
                 ' the other extended styles are kept.
                 Dim lngWindowLong As Integer = GetWindowLong(thisControl.Handle, GWL_EXSTYLE)
                 lngWindowLong = lngWindowLong And Not &H200
-                SetWindowLong(thisControl.Handle, GWL_EXSTYLE, lngWindowLong)
+                Try
+                    SetWindowLong(thisControl.Handle, GWL_EXSTYLE, lngWindowLong)
+                Catch ex As EntryPointNotFoundException
+                    ' not there outside Windows (Mono): the client edge stays
+                End Try
                 ' A form has only one MDI client, so the search stops at the first match.
                 Exit For
             End If

@@ -617,9 +617,9 @@ Partial Public Class frmMDIMain
 		ctlResourceControl.List.SelectedIndex = -1
 
 		' Clear the meeting, resource and group structures
-		frmMeeting.ClearCopy()
-		frmResource.ClearCopy()
-		frmContact.ClearCopy()
+		mfrmMeeting?.ClearCopy()
+		mfrmResource?.ClearCopy()
+		mfrmContact?.ClearCopy()
 
 		' Clear the details on the screen
 		lblMeetingTitle1.Text = ""

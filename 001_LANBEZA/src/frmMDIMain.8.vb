@@ -188,6 +188,7 @@ Partial Public Class frmMDIMain
         ' return a list of types and indentify those which
         ' have a base class of clsImportDefinition
         asm = System.Reflection.Assembly.GetExecutingAssembly()
+        mImportList = New List(Of clsImportDefinition)
 
 
         For Each mtypChildType In asm.GetTypes

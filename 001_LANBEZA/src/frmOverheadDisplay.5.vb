@@ -497,36 +497,6 @@ Partial Public Class frmOverheadDisplay
 
     End Sub
 
-    Private Function ThumbnailBitmap(ByVal filename As String) As Bitmap
-        Dim srcImg As Image = Image.FromFile(filename)
-        Dim dummy As Integer
-        Dim dstWidth As Integer = srcImg.Width
-        Dim dstHeight As Integer = srcImg.Height
-        Dim result As Bitmap
-
-        ' The longer side is scaled to 100 and the other side keeps the aspect ratio, then 10 is
-        ' taken off both. For example, 800x600 gives a 90x65 thumbnail, and a square image gives
-        ' 90x90.
-        If dstWidth > dstHeight Then
-            dstHeight = CInt(100 * (dstHeight / dstWidth))
-            dstWidth = 100
-        ElseIf dstHeight > dstWidth Then
-            dstWidth = CInt(100 * (dstWidth / dstHeight))
-            dstHeight = 100
-        Else
-            dstWidth = 100
-            dstHeight = 100
-        End If
-
-        'Create a bitmap with the image in it
-        result = DirectCast(srcImg.GetThumbnailImage(dstWidth - 10, dstHeight - 10, Nothing, CType(dummy, IntPtr)).Clone, Bitmap)
-
-        ' Dispose of supplied bitmap
-        srcImg.Dispose()
-
-        Return result
-
-    End Function
 
     Private Sub pnlPreview_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pnlPreview.Resize
 

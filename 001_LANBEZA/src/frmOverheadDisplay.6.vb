@@ -256,7 +256,10 @@ Partial Public Class frmOverheadDisplay
         ' Adjust media parameters
         Dim intIndex As Integer = CInt(CType(mnuMediaPopup.Tag.ToString.Split(",")(0), String))
         Using media As New frmSelectMedia
-            media.Populate(mnuMediaPopup.Tag.ToString.Split(",")(1), True)
+            ' The media string follows the first comma of the Tag; a volume is added when it has none.
+            Dim strMedia As String = mnuMediaPopup.Tag.ToString.Substring(mnuMediaPopup.Tag.ToString.IndexOf(",") + 1)
+            If strMedia.Split("|"c).Length = 3 Then strMedia &= "|" & INIFile.OHD.MediaVolume.ToString
+            media.Populate(strMedia, True)
             If media.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' Update the list item
                 ' Build the media item

@@ -183,13 +183,13 @@ Partial Public Class frmOverheadOptions
     ''' <summary>
     ''' Drops the temporary settings copy built by UpdateTempSettings.
     ''' </summary>
-    Private Sub frmOverheadOptions_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmOverheadOptions_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If mtINI IsNot Nothing Then
             mtINI = Nothing
         End If
     End Sub
 
-    Private Sub frmOverheadOptionsAlt_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmOverheadOptionsAlt_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         ' Ctrl+1 to Ctrl+7 pick the preview type in the order of the option buttons. Checking one
         ' raises DisplayType_CheckedChanged, which redraws the preview.
         If e.Control Then
@@ -214,7 +214,7 @@ Partial Public Class frmOverheadOptions
         End If
     End Sub
 
-    Private Sub frmOverheadOptions_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmOverheadOptions_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim intCount As Integer
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 

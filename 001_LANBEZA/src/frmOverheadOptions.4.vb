@@ -219,7 +219,7 @@ Partial Public Class frmOverheadOptions
         cOHD.Fonts("Copyright") = ctlFontCopyright.FontInfo
         cOHD.Fonts("Bible") = ctlFontBible.FontInfo
         cOHD.Fonts("Bible.Title") = ctlFontBibleTitle.FontInfo
-        cOHD.Fonts("Bible.Footer") = ctlFontBibleVersion.FontInfo
+        cOHD.Fonts("Bible.Version") = ctlFontBibleVersion.FontInfo
         cOHD.Fonts("CustomMessage") = ctlFontCustom.FontInfo
         cOHD.Fonts("CustomMessage.Title") = ctlFontCustomTitle.FontInfo
         cOHD.Fonts("CustomMessage.Subtitle") = ctlFontCustomSubtitle.FontInfo

@@ -393,7 +393,7 @@ Public Class frmReports
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         ' One clsSong instance is reused, and LoadRecord refills it for each row before saving.
         For I = 0 To grdResults.Rows.Count - 1
-            objSong.LoadRecord(CInt(grdResults.Rows(I).Cells("colID").Value.ToString))
+            objSong.LoadRecord(CInt(grdResults.Rows(I).Cells("col0").Value.ToString))
 
             ' The counters reset depend on the exact report display name. Under any other name
             ' nothing is reset, but every row is still saved.

@@ -387,7 +387,7 @@ Partial Class frmResourceSearch
         '
         'cboType
         '
-        Me.cboType.DataFieldName = "TypeName"
+        Me.cboType.DataFieldName = "TypeID"
         Me.cboType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboType.FormattingEnabled = True
         Me.cboType.Location = New System.Drawing.Point(82, 47)

@@ -149,9 +149,9 @@ Public Class frmResourceSearch
 			
 			If TypeOf ctlControl Is ctlComboPlus Then
 				' An index of -1 means no criterion. Otherwise the combo adds an "=" clause on its
-				' selected value rather than its shown text.
+				' selected item's value (the record ID) rather than its shown text.
 				If CType(ctlControl, ctlComboPlus).SelectedIndex <> -1 Then
-					mcResourceList.AddSearchClause(CType(ctlControl, ctlComboPlus).DataFieldName, "=", CType(ctlControl, ctlComboPlus).SelectedValue.ToString)
+					mcResourceList.AddSearchClause(CType(ctlControl, ctlComboPlus).DataFieldName, "=", CType(CType(ctlControl, ctlComboPlus).SelectedItem, clsListItem).Value)
 				End If
 			End If
 		Next ctlControl

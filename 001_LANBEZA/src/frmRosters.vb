@@ -890,9 +890,11 @@ Public Class frmRosters
             End Select
         End If
 
-        ' The import itself runs through the main form's import menu item. PerformClick runs its
+        ' The import itself runs through the main form's default import item ("Ctrl+I"). PerformClick runs its
         ' Click handler before returning, so the list reload below sees the imported rosters.
-        frmMDIMain.mnuFileImport.PerformClick()
+        For Each itm As ToolStripMenuItem In frmMDIMain.mnuFileImport.DropDownItems
+            If itm.ShortcutKeyDisplayString = "Ctrl+I" Then itm.PerformClick() : Exit For
+        Next
 
         LoadRosterList()
 

@@ -68,8 +68,8 @@ Partial Public Class frmSong
             ' This replaces the value set from CCLINumber above with the plain format, so a zero
             ' CCLI number shows as "0".
             txtCCLI.Text = mcls.CCLINumber.ToString
-            ' NumericUpDown.Value throws ArgumentOutOfRangeException if the stored count is
-            ' outside the control's Minimum..Maximum.
+            ' Value throws outside Minimum..Maximum; the designer's Maximum of 9999 is above any
+            ' count a song reaches between reports.
             udDigital.Value = CDec(mcls.CCLIDigital)
             udPrint.Value = CDec(mcls.CCLIPrint)
             udRecord.Value = CDec(mcls.CCLIRecord)

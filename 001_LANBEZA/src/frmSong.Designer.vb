@@ -418,6 +418,7 @@ Partial Class frmSong
         'udTranslation
         '
         Me.udTranslation.Location = New System.Drawing.Point(194, 62)
+        Me.udTranslation.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.udTranslation.Name = "udTranslation"
         Me.udTranslation.Size = New System.Drawing.Size(38, 21)
         Me.udTranslation.TabIndex = 21
@@ -426,6 +427,7 @@ Partial Class frmSong
         'udMusic
         '
         Me.udMusic.Location = New System.Drawing.Point(238, 62)
+        Me.udMusic.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.udMusic.Name = "udMusic"
         Me.udMusic.Size = New System.Drawing.Size(38, 21)
         Me.udMusic.TabIndex = 22
@@ -434,6 +436,7 @@ Partial Class frmSong
         'udPrint
         '
         Me.udPrint.Location = New System.Drawing.Point(106, 62)
+        Me.udPrint.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.udPrint.Name = "udPrint"
         Me.udPrint.Size = New System.Drawing.Size(38, 21)
         Me.udPrint.TabIndex = 19
@@ -442,6 +445,7 @@ Partial Class frmSong
         'udRecord
         '
         Me.udRecord.Location = New System.Drawing.Point(150, 62)
+        Me.udRecord.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.udRecord.Name = "udRecord"
         Me.udRecord.Size = New System.Drawing.Size(38, 21)
         Me.udRecord.TabIndex = 20
@@ -450,6 +454,7 @@ Partial Class frmSong
         'udDigital
         '
         Me.udDigital.Location = New System.Drawing.Point(62, 62)
+        Me.udDigital.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.udDigital.Name = "udDigital"
         Me.udDigital.Size = New System.Drawing.Size(38, 21)
         Me.udDigital.TabIndex = 18

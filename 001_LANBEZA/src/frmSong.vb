@@ -16,7 +16,7 @@ Partial Public Class frmSong
     ''' field. Assigning a new collection detaches the handlers from the old one, and assigning
     ''' Nothing stops them.
     ''' </summary>
-    Private WithEvents SongControls As ControlsCollection
+    Friend WithEvents SongControls As ControlsCollection
     ''' <summary>
     ''' This starts as Nothing and is public, so any caller may replace or clear it. Readers must
     ''' test for Nothing before use.

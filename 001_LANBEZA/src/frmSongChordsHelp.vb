@@ -58,7 +58,7 @@ Public Class frmSongChordsHelp
                             "{Am}" & Environment.NewLine & _
                             "{Am7}" & Environment.NewLine & _
                             "{Asus4}" & Environment.NewLine & _
-                            "{Asus2}" & Environment.NewLine & _
+                            "{Aadd2}" & Environment.NewLine & _
                             "{Aadd5}" & Environment.NewLine & _
                             "{Bbm7add2}" & Environment.NewLine
         ' Keys pressed after the chord name add the bass note after the slash. Keep row order in

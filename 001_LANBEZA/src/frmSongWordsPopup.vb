@@ -95,7 +95,7 @@ Public Class frmSongWordsPopup
 				If iPos <> -1 Then
 					' OLE colours are BGR, so this is blue.
 					rtfLyrics.SelectionColor = ColorTranslator.FromOle(&HFF0000)
-					Me.rtfLyrics.SelectionFont = New Font(Me.rtfLyrics.Font.FontFamily, Me.rtfLyrics.Font.Size, FontStyle.Bold)
+					Me.rtfLyrics.SelectionFont = New System.Drawing.Font(Me.rtfLyrics.Font.FontFamily, Me.rtfLyrics.Font.Size, FontStyle.Bold)
 				End If
 			Loop While iPos <> -1
 		Next iLoop

@@ -150,7 +150,7 @@ Public Class frmSyncConflict
 
                 Select Case ResolutionInfo.Table
                     Case "ItemTypes"
-                        txtDeleteExisting.Text = ReturnKeyValue("select 'Item type: ' || [Description] from ItemTypes where ID = " & ResolutionInfo.RecordID) & Environment.NewLine & ReturnKeyValue("select 'Timing: ' + Timing from ItemTypes where ID = " & ResolutionInfo.RecordID)
+                        txtDeleteExisting.Text = ReturnKeyValue("select 'Item type: ' || [Description] from ItemTypes where ID = " & ResolutionInfo.RecordID) & Environment.NewLine & ReturnKeyValue("select 'Timing: ' || Timing from ItemTypes where ID = " & ResolutionInfo.RecordID)
                         lblDeleteQuestion.Text = "An item type has been deleted which you have changed."
                     Case "MeetingTypes"
                         txtDeleteExisting.Text = ReturnKeyValue("select 'Meeting type: ' || [Description] from MeetingTypes where ID = " & ResolutionInfo.RecordID)
@@ -489,7 +489,7 @@ Public Class frmSyncConflict
                             ' The same rule applies to team members: contacts are matched by
                             ' SyncID and roles by Description.
                             grdData.Rows(grdData.Rows.Count - 1).Tag = "delete from MeetingTeam where MeetingID = " & ResolutionInfo.RecordID.ToString & " and Sequence = " & (intCount + 1).ToString & ";" & Environment.NewLine _
-                                                                        & "insert into MeetingTeam (MeetingID, ContactID, RoleID, Sequence) select " & ResolutionInfo.RecordID.ToString & ", (select ID from Contacts where SyncID = (select SyncID from _sync_Contacts where ID = _sync_MeetingTeam.ContactID)), (select ID from RoleTypes where Description = (select Description from _sync_RoleTypes where ID = _sync_MeetingTeam.RoleTypeID)), Sequence from _sync_MeetingTeam where MeetingID = (select ID from _sync_" & ResolutionInfo.Table & " where SyncID = '" & EscapedSyncID() & "') and Sequence = " & (intCount + 1).ToString & ";"
+                                                                        & "insert into MeetingTeam (MeetingID, ContactID, RoleID, Sequence) select " & ResolutionInfo.RecordID.ToString & ", (select ID from Contacts where SyncID = (select SyncID from _sync_Contacts where ID = _sync_MeetingTeam.ContactID)), (select ID from RoleTypes where Description = (select Description from _sync_RoleTypes where ID = _sync_MeetingTeam.RoleID)), Sequence from _sync_MeetingTeam where MeetingID = (select ID from _sync_" & ResolutionInfo.Table & " where SyncID = '" & EscapedSyncID() & "') and Sequence = " & (intCount + 1).ToString & ";"
                         Next
 
                         acLocFiles = cMeeting.Files
@@ -513,7 +513,7 @@ Public Class frmSyncConflict
                         grdData.Rows.Add("Content", cCustomMsg.Content, cCustomMsgSync.Content)
                         grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("Content")
                         grdData.Rows.Add("Background Images", cCustomMsg.BackgroundImages, cCustomMsgSync.BackgroundImages)
-                        grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("Suburb")
+                        grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("BackgroundImages")
                         grdData.Rows.Add("Include", IIf(cCustomMsg.Include, "True", "False").ToString, IIf(cCustomMsgSync.Include, "True", "False").ToString)
                         grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("Include")
                         grdData.Rows.Add("Include Rule", cCustomMsg.IncludeRule, cCustomMsgSync.IncludeRule)
@@ -543,7 +543,7 @@ Public Class frmSyncConflict
                         grdData.Rows.Add("Subtitle Font AllDefaults", IIf(cCustomMsg.FontSubtitle.AllDefaults, "True", "False").ToString, IIf(cCustomMsgSync.FontSubtitle.AllDefaults, "True", "False").ToString)
                         grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("FontSubtitleDefault")
                         grdData.Rows.Add("Subtitle Font Settings", cCustomMsg.FontSubtitle.SaveData, cCustomMsgSync.FontSubtitle.SaveData)
-                        grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("FontContent")
+                        grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("FontSubtitle")
                         grdData.Rows.Add("Default Background", IIf(cCustomMsg.Background.UseDefault, "True", "False").ToString, IIf(cCustomMsgSync.Background.UseDefault, "True", "False").ToString)
                         grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("BackgroundDefault")
                         grdData.Rows.Add("Background Colour", cCustomMsg.Background.BackColor.ToString, cCustomMsgSync.Background.BackColor.ToString)
@@ -808,8 +808,8 @@ Public Class frmSyncConflict
                     Case "Themes"
                         modDB.DBExecute("update Themes set SyncID = '" & GenerateID(IDTypes.Theme, 0) & "', ChangeDate = datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "'), SyncDate = datetime('1900-01-01') where ID = " & ResolutionInfo.RecordID.ToString)
                         ' Songs are matched by substring on the theme text in Field1, so a theme
-                        ' "Hope" also touches songs whose Theme holds "Hopeful".
-                        modDB.DBExecute("update Songs set ChangeDate = datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "') where Theme like '%" & Replace(ResolutionInfo.Field1, "'", "''") & "%'")
+                        ' "Hope" also touches songs whose Themes holds "Hopeful".
+                        modDB.DBExecute("update Songs set ChangeDate = datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "') where Themes like '%" & Replace(ResolutionInfo.Field1, "'", "''") & "%'")
                     Case "GroupTitles"
                         modDB.DBExecute("update GroupTitles set SyncID = '" & GenerateID(IDTypes.GroupTitle, 0) & "', ChangeDate = datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "'), SyncDate = datetime('1900-01-01') where ID = " & ResolutionInfo.RecordID.ToString)
                         ' Field2 holds the group type. Contact groups are also named by roster

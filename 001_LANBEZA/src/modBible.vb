@@ -72,7 +72,7 @@ Module modBible
             BiblesPresent = mblnBiblesPresent
         End Get
         Set(value As Boolean)
-            mblnBiblesPresent = True
+            mblnBiblesPresent = value
         End Set
     End Property
 
@@ -819,7 +819,7 @@ Module modBible
                     ' number must therefore always convert without error.
                     strResult = strResult _
                 & IIf(pblnIncludeRef = False, IIf(INIFile.OHD.DisplayBibleVerseNumbers = True, IIf(pblnNoRTF = False, "{\super " & scRead("Verse").ToString() & " }", SuperscriptVerseNumbers(scRead("Verse").ToString())), ""), "").ToString() _
-                & scRead("VerseText").ToString() & IIf(pblnNoRTF = False, "\par ", Environment.NewLine).ToString()
+                & IIf(pblnNoRTF = False, scRead("VerseText").ToString(), StripRTF(scRead("VerseText").ToString())).ToString() & IIf(pblnNoRTF = False, "\par ", Environment.NewLine).ToString()
                 Loop
             End If
             scRead.Close()

@@ -108,6 +108,10 @@ Module modDB
 
     End Sub
 
+    Public Function InTransaction() As Boolean
+        Return mblnTran
+    End Function
+
     Public Sub EndTransaction()
 
         If mblnTran = True Then
@@ -299,7 +303,7 @@ Module modDB
                 sdcCmd = New SQLiteCommand(pstrSQL, mconDB)
             End If
             If mconDB.State <> ConnectionState.Open Then mconDB.Open()
-            DBExecute = sdcCmd.ExecuteNonQuery
+            iResult = sdcCmd.ExecuteNonQuery
             If iResult = 0 Then
                 iResult = -1
             End If
