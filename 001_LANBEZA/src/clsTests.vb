@@ -227,8 +227,12 @@ Public Class clsTests
     If intFailCount <> 0 Then
       ' Opens the results with the default handler for .txt files, and opens the temp folder,
       ' where the kept test files are, in Explorer.
-      Process.Start(strErrorPath)
-      Process.Start("Explorer.exe", mstrTempPath)
+      Try
+        Process.Start(strErrorPath)
+        Process.Start("Explorer.exe", mstrTempPath)
+      Catch ex As Exception
+        MessageBox.Show("The test results are in " & strErrorPath & ".", "Test Results", MessageBoxButtons.OK, MessageBoxIcon.Information)
+      End Try
     End If
 
   End Sub

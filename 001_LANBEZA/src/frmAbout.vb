@@ -10,10 +10,10 @@ Public Class frmAbout
         Dim sbDetails As New System.Text.StringBuilder
 
         With My.Application.Info
-            Me.Text = "About " & .Title
-            If .ProductName <> "" Then lblProduct.Text = .ProductName
+            Me.Text = "About " & lblProduct.Text
             lblVersion.Text = "Version " & .Version.ToString
             lblCopyright.Text = .Copyright
+            lblCopyright.Visible = (.Copyright <> "")
             If .Description <> "" Then lblDescription.Text = .Description
         End With
 

@@ -459,6 +459,16 @@ Public Class frmListMaintenance
                 End If
                 ExecuteSQL("update GroupTitles set GroupTitle = @Description" & strSync & " where GroupTitle = @Original and [Type] = @Type", "@Description", pstrDescription, "@Original", pstrKey, "@Type", GroupType())
         End Select
+
+        ' Change and sync dates are kept to the second, and a sync sends only rows changed after
+        ' their sync date: a rename made in the same second as the last sync must still be newer.
+        If INIFile.SyncDBSettings.SyncDB And Not INIFile.SyncDBSettings.SyncInProgress Then
+            If GroupType() <> "" Then
+                ExecuteSQL("update GroupTitles set ChangeDate = datetime(SyncDate, '+1 second') where GroupTitle = @Description and [Type] = @Type and ChangeDate <= SyncDate", "@Description", pstrDescription, "@Type", GroupType())
+            Else
+                ExecuteSQL("update " & TableName() & " set ChangeDate = datetime(SyncDate, '+1 second') where ID = @ID and ChangeDate <= SyncDate", "@ID", ValInt(pstrKey))
+            End If
+        End If
     End Sub
 
     ''' <summary>

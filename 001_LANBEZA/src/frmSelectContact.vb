@@ -39,7 +39,7 @@ Public Class frmSelectContact
             If ValInt(strID) <> 0 Then strIDs &= "," & ValInt(strID).ToString
         Next
         PopulateList("select " & INIFile.ContactListNameDisplay & " as ContactName, ID from Contacts where Active = -1" & _
-                     IIf(strIDs <> "", " or ID in (" & strIDs.Substring(1) & ")", "").ToString & _
+                     If(strIDs <> "", " or ID in (" & strIDs.TrimStart(","c) & ")", "") & _
                      " order by lower(Surname), lower(FirstName)", lstContacts, "ID")
         mblnLoaded = True
         TickSelectedContacts()
