@@ -18,3 +18,32 @@ Friend Module TestHelpers
         Return pobjTarget.GetType().GetField(pstrField, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(pobjTarget)
     End Function
 End Module
+
+''' <summary>
+''' Starts LANBEZA in the test process the way its application framework does: the Startup
+''' event sets up the settings, the database and the globals, then the main window's default
+''' instance is shown. Each start gets its own user data folder unless one is given.
+''' </summary>
+Friend Module ProgramStart
+
+    Friend Function StartProgram(Optional ByVal pstrConfigFolder As String = "", Optional ByVal pblnShowMain As Boolean = True) As String
+        If pstrConfigFolder = "" Then pstrConfigFolder = IO.Path.Combine(IO.Path.GetTempPath(), "lanbeza-" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", pstrConfigFolder)
+        Global.LANBEZA.modDB.DBConnect(False)
+        Dim objApp As New Global.LANBEZA.My.MyApplication()
+        CallPrivate(objApp, "MyApplication_Startup", objApp, New ApplicationServices.StartupEventArgs(New ObjectModel.ReadOnlyCollection(Of String)(New List(Of String))))
+        If pblnShowMain Then
+            Global.LANBEZA.My.MyProject.Forms.frmMDIMain.Show()
+            Application.DoEvents()
+        End If
+        Return pstrConfigFolder
+    End Function
+
+    ''' <summary>Closes the main window as the user does, so that it saves its settings.</summary>
+    Friend Sub CloseProgram()
+        Global.LANBEZA.My.MyProject.Forms.frmMDIMain.Close()
+        Application.DoEvents()
+        Global.LANBEZA.My.MyProject.Forms.frmMDIMain = Nothing
+        Global.LANBEZA.modDB.DBConnect(False)
+    End Sub
+End Module
