@@ -27,4 +27,37 @@ Public Class StartTests
         Assert.Equal("St Test's", INIFile.ChurchName)
         CloseProgram()
     End Sub
+
+    <Fact>
+    Public Sub SectionSwitcherShowsEachSectionsList()
+        StartProgram()
+        Try
+            Dim frmMain = Global.LANBEZA.My.MyProject.Forms.frmMDIMain
+            Dim astrPanels() As String = {"pnlSongList", "pnlMeetingList", "pnlContactList", "pnlResourceList"}
+            For intSection As Integer = 3 To 0 Step -1
+                frmMain.StackView1.SelectItem(intSection)
+                Application.DoEvents()
+                For intPanel As Integer = 0 To 3
+                    Assert.Equal(intPanel = intSection, CType(GetPrivate(frmMain, "_" & astrPanels(intPanel)), Control).Visible)
+                Next
+            Next
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HelpMenuStartsViewerAndClosingTheProgramClosesIt()
+        StartProgram()
+        Dim frmMain = Global.LANBEZA.My.MyProject.Forms.frmMDIMain
+        frmMain.mnuHelpContents.PerformClick()
+        Dim prcViewer As Process = CType(GetPrivate(gcHelp, "mprcViewer"), Process)
+        Assert.NotNull(prcViewer)
+        Assert.Contains("open:contents", prcViewer.StartInfo.Arguments)
+        Threading.Thread.Sleep(3000)
+        Assert.False(prcViewer.HasExited)
+        Dim intViewerID As Integer = prcViewer.Id
+        CloseProgram()
+        Assert.Throws(Of ArgumentException)(Function() Process.GetProcessById(intViewerID))
+    End Sub
 End Class
