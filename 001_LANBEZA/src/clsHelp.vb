@@ -52,6 +52,16 @@ Public Class clsHelp
         Dim ctlCurrent As Control
         Dim strKeyword As String = ""
 
+        ' without a window manager (Xvfb) no form is reported active: take the open dialog, else
+        ' the most recently opened window
+        If frmActive Is Nothing Then
+            For intForm As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                If Application.OpenForms(intForm).Visible AndAlso Not Application.OpenForms(intForm).IsMdiChild Then
+                    If frmActive Is Nothing OrElse Application.OpenForms(intForm).Modal Then frmActive = Application.OpenForms(intForm)
+                    If frmActive.Modal Then Exit For
+                End If
+            Next
+        End If
         If frmActive IsNot Nothing AndAlso frmActive.IsMdiContainer AndAlso frmActive.ActiveMdiChild IsNot Nothing Then
             frmActive = frmActive.ActiveMdiChild
         End If

@@ -86,6 +86,8 @@ Public Class frmBackup
                     ' Add the settings
                     If tvwInclude.Nodes.Item("settings").Checked Then
                         AddMessage("Adding settings file...")
+                        ' The settings are saved first: the file is otherwise written only at close.
+                        modGeneral.INIFile.Save()
                         objZipFile.AddFile(Path.Combine(gstrUserDataPath, modGeneral.INIFile.INIFilename), "settings")
                     End If
 

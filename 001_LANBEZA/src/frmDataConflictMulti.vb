@@ -149,6 +149,8 @@ Public Class frmDataConflictMulti
  End Sub
 
  Private Sub grdData_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdData.SelectionChanged
+  ' Binding the grid can raise this before any row is current.
+  If grdData.CurrentRow Is Nothing Then Exit Sub
   ' CInt assumes the hidden first cell is a non-null number.
   miSelectedID = CInt(grdData.CurrentRow.Cells(0).Value)
 

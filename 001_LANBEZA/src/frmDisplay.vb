@@ -426,10 +426,22 @@ Public Class frmDisplay
     Private Sub frmDisplay_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         CtlDisplay1.Settings = INIFile
         CtlDisplay1.Presentation = True
-        ' Fills the monitor it was placed on.
-        If mintScreenIndex >= 0 And mintScreenIndex < Screen.AllScreens.Length And WindowState <> FormWindowState.Maximized Then
-            Bounds = Screen.AllScreens(mintScreenIndex).Bounds
-        End If
+        FillScreen()
+    End Sub
+
+    Private Sub frmDisplay_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        FillScreen()
+    End Sub
+
+    ''' <summary>
+    ''' Covers the whole of monitor ScreenIndex. A borderless window the size of the screen looks
+    ''' the same as a maximised one, and it lands on the right monitor even where maximising is
+    ''' left to a window manager that places it elsewhere (or to none at all).
+    ''' </summary>
+    Private Sub FillScreen()
+        If mintScreenIndex < 0 Or mintScreenIndex >= Screen.AllScreens.Length Then Exit Sub
+        If WindowState <> FormWindowState.Normal Then WindowState = FormWindowState.Normal
+        Bounds = Screen.AllScreens(mintScreenIndex).Bounds
     End Sub
 
     Private Sub frmDisplay_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize

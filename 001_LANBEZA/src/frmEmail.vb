@@ -1216,8 +1216,8 @@ Public Class frmEmail
 
         ' The collapsed height is the label height plus 3 (19 + 3 = 22). Expanded height reaches 5
         ' below txtEmail (65 + 21 + 5 = 91). The entry controls are disabled while collapsed, so
-        ' they cannot take focus.
-        If Me.pnlNewEmails.Height = Me.lblNewAddress.Height + 3 Then
+        ' they cannot take focus; that, not the scaled pixel height, tells which state it is in.
+        If Not Me.cmdAdd.Enabled Then
             'Panel is closed. Open Panel.
             Me.pnlNewEmails.Height = Me.txtEmail.Top + Me.txtEmail.Height + 5
             CType(sender, Label).Image = Me.imlGlyphs.Images(2)

@@ -519,9 +519,9 @@ Partial Public Class frmOverheadDisplay
                 ' The box is briefly made editable so the "[*mark*]" marker can be found, scrolled
                 ' into view and then deleted, leaving the current page in view.
                 rtfLyrics.ReadOnly = False
-                rtfLyrics.Find("[*mark*]")
+                If rtfLyrics.Find("[*mark*]") >= 0 Then rtfLyrics.Select(rtfLyrics.Find("[*mark*]"), "[*mark*]".Length)
                 rtfLyrics.ScrollToCaret()
-                rtfLyrics.SelectedRtf = ""
+                rtfLyrics.SelectedText = ""
                 rtfLyrics.ReadOnly = True
                 rtfLyrics.Show()
                 If DisplayOne.HasSequence Then

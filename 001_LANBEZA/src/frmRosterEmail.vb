@@ -289,7 +289,7 @@ Public Class frmRosterEmail
                     pmlMessage.From = New MailAddress(INIFile.SMTP.Email)
                     pmlMessage.To.Add(New MailAddress(objContact.Email, objContact.DisplayName))
                     pmlMessage.Subject = txtSubject.Text
-                    pmlMessage.BodyEncoding = System.Text.Encoding.UTF8
+                    pmlMessage.BodyEncoding = New System.Text.UTF8Encoding(False)
                     pmlMessage.IsBodyHtml = False
                     pmlMessage.Body = MessageText(objContact.ContactID)
                     If strAttachment <> "" Then pmlMessage.Attachments.Add(New Attachment(strAttachment))

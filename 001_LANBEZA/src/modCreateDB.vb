@@ -788,6 +788,8 @@ Module modCreateDB
         'Note we dont want to include the password fields in the INI file details
         Dim strINIContents As String
 
+        ' The settings are saved first, so the file exists (before the first close) and is current.
+        INIFile.Save()
         strINIContents = System.IO.File.ReadAllText(System.IO.Path.Combine(INIFile.INIFilePath, INIFile.INIFilename))
         ' This keeps the text up to and including 'SMTP Password=' (14 characters) and resumes two
         ' characters before 'SMTP Max Recipients', which drops the value and keeps the CRLF.

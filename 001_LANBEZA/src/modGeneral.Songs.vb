@@ -23,8 +23,8 @@ Partial Module modGeneral
 
     ''' <summary>
     ''' The first line of a song's lyrics, leaving out blank lines, the "." set separators and
-    ''' the lines that only name a lyric section ("Chorus", "Chorus:" ...). A song with no lyric
-    ''' line gives its title.
+    ''' the lines that only name a lyric section ("Chorus", "Chorus:", "Verse 1" ...). A song with
+    ''' no lyric line gives its title.
     ''' </summary>
     ''' <param name="pstrWords">The lyrics (Songs.Words), with any kind of line breaks.</param>
     ''' <param name="pstrTitle">The song's title.</param>
@@ -48,6 +48,10 @@ Partial Module modGeneral
                     For Each lcLyric In gcLyric.Sections
                         For Each strLyric In lcLyric.Markers
                             If String.Compare(strLyric.Trim, lstrMarker, True) = 0 Then lblnMarker = True
+                        Next
+                        ' The CCLI headings too, where "#" stands for a number ("Verse #" is "Verse 2").
+                        For Each strLyric In lcLyric.CCLIMarkers
+                            If System.Text.RegularExpressions.Regex.IsMatch(lstrMarker, "^" & System.Text.RegularExpressions.Regex.Escape(strLyric.Trim).Replace("\#", "[0-9]+").Replace("#", "[0-9]+") & "$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then lblnMarker = True
                         Next
                     Next
                 End If
