@@ -42,8 +42,36 @@ Public Class Popup
         End Property
     End Class
 
+    ''' <summary>
+    ''' Watches mouse clicks while the popup is open: a click on another form of the program closes
+    ''' it (where the window system doesn't take the focus from the popup on such a click). Clicks
+    ''' in the popup, or in windows of no form (a combo box's list), leave it open.
+    ''' </summary>
+    Private Class ClickFilter
+        Implements IMessageFilter
+
+        Private mcPopup As Popup
+
+        Public Sub New(ByVal pcPopup As Popup)
+            mcPopup = pcPopup
+        End Sub
+
+        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            Select Case m.Msg
+                Case &H201, &H204, &H207, &HA1, &HA4, &HA7  ' button down, in the client area or the frame
+                    Dim ctlTarget As Control = Control.FromChildHandle(m.HWnd)
+                    If ctlTarget IsNot Nothing Then
+                        Dim frmTarget As Form = ctlTarget.FindForm
+                        If frmTarget IsNot Nothing AndAlso frmTarget IsNot mcPopup.mfrmPopup Then mcPopup.CloseOnClickAway()
+                    End If
+            End Select
+            Return False
+        End Function
+    End Class
+
     Private mctlContent As Control
     Private mctlOwner As Control
+    Private mcClickFilter As ClickFilter
     Private WithEvents mfrmPopup As PopupForm
     Private WithEvents tmrAnimate As Timer
 
@@ -87,6 +115,7 @@ Public Class Popup
 
         tmrAnimate = New Timer
         tmrAnimate.Interval = ANIMATION_INTERVAL
+        mcClickFilter = New ClickFilter(Me)
     End Sub
 
 #Region "Properties"
@@ -185,6 +214,8 @@ Public Class Popup
         End If
         mfrmPopup.Activate()
         mctlContent.Focus()
+        Application.RemoveMessageFilter(mcClickFilter)
+        Application.AddMessageFilter(mcClickFilter)
     End Sub
 
     ''' <summary>
@@ -208,6 +239,7 @@ Public Class Popup
         tmrAnimate.Enabled = False
         mblnClosing = False
         mdteClosed = Date.Now
+        Application.RemoveMessageFilter(mcClickFilter)
         mfrmPopup.Hide()
         ' The owning form gets the focus back.
         If mfrmPopup.Owner IsNot Nothing AndAlso mfrmPopup.Owner.Visible Then mfrmPopup.Owner.Activate()
@@ -249,10 +281,19 @@ Public Class Popup
     ''' A click anywhere else takes the focus from the popup and closes it at once.
     ''' </summary>
     Private Sub mfrmPopup_Deactivate(ByVal sender As Object, ByVal e As EventArgs) Handles mfrmPopup.Deactivate
+        CloseOnClickAway()
+    End Sub
+
+    ''' <summary>
+    ''' Hides the popup at once, without animation and without taking the focus back to the owner
+    ''' (the click that closed it goes where the user clicked).
+    ''' </summary>
+    Private Sub CloseOnClickAway()
         If mfrmPopup.Visible Then
             tmrAnimate.Enabled = False
             mblnClosing = False
             mdteClosed = Date.Now
+            Application.RemoveMessageFilter(mcClickFilter)
             mfrmPopup.Hide()
         End If
     End Sub
@@ -276,6 +317,7 @@ Public Class Popup
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
+            Application.RemoveMessageFilter(mcClickFilter)
             tmrAnimate.Enabled = False
             tmrAnimate.Dispose()
             If Not mfrmPopup.IsDisposed Then mfrmPopup.Dispose()

@@ -56,6 +56,7 @@ Partial Class frmDisplay
         '
         'lblNextLine
         '
+        Me.lblNextLine.AutoEllipsis = True
         Me.lblNextLine.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lblNextLine.ForeColor = System.Drawing.Color.Yellow
         Me.lblNextLine.Location = New System.Drawing.Point(0, 0)
@@ -66,6 +67,7 @@ Partial Class frmDisplay
         '
         'lblNextItem
         '
+        Me.lblNextItem.AutoEllipsis = True
         Me.lblNextItem.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.lblNextItem.ForeColor = System.Drawing.Color.LightGreen
         Me.lblNextItem.Location = New System.Drawing.Point(0, 40)

@@ -220,6 +220,11 @@ Public Class frmDisplay
             CtlDisplay1.DrawSongLyrics()
             Exit Sub
         End If
+        ' A blank page shows the default background, not the image of the page before it.
+        If mintDestination < 0 Then
+            Dim strImage As String = GetImageName(BackgroundImageType.Song, "", "").Trim
+            INIFile.OHD.BGImage = IIf(strImage = "", "", IO.Path.Combine(INIFile.ImagePath, strImage)).ToString
+        End If
         Dim cSong As New clsSong
         cSong.SongID = mintDestination
         CtlDisplay1.SetSong(cSong)

@@ -211,7 +211,7 @@ Partial Public Class frmOverheadDisplay
 
         End If
     End Sub
-    Private Sub frmOverheadDisplay_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    Private Sub frmOverheadDisplay_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         If mblnNoReactivate Then Exit Sub
         AdjustLyricDisplay()
         If (mlngSongID <> 0 Or mlngMeetingID <> 0) And Not mblnDisplaying Then

@@ -48,6 +48,6 @@ Partial Public Class frmOverheadOptions
     ''' </summary>
     Private mblnSampleBible As Boolean
     Private mtINI As clsSettings
-    Private mblnLoading As Boolean
+    Private mblnLoading As Boolean = True
 
 End Class
