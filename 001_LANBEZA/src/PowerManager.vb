@@ -20,6 +20,7 @@ Public Class PowerManager
     End Function
 
     Private Shared WithEvents mtmrReset As Timer
+    Private Shared mblnNoResetTool As Boolean
 
     ''' <summary>
     ''' Stops the screen saver and sleep until PowerSaveOn.
@@ -63,6 +64,7 @@ Public Class PowerManager
     End Sub
 
     Private Shared Sub ResetScreenSaver()
+        If mblnNoResetTool Then Exit Sub
         Try
             Dim psiReset As New ProcessStartInfo("xdg-screensaver", "reset")
             psiReset.UseShellExecute = False
@@ -70,7 +72,8 @@ Public Class PowerManager
             Using prcReset As Process = Process.Start(psiReset)
             End Using
         Catch ex As Exception
-            ' No xdg-screensaver on this machine: nothing to keep awake.
+            ' No xdg-screensaver on this machine: nothing to keep awake, so it is not tried again.
+            mblnNoResetTool = True
         End Try
     End Sub
 

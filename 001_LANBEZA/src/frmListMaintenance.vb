@@ -206,6 +206,17 @@ Public Class frmListMaintenance
                     e.Cancel = True
             End Select
         End If
+
+        ' Mono has already shown the new tab when it raises Selecting, so a cancelled change
+        ' goes back to the tab of the list still being edited.
+        If e.Cancel Then Me.BeginInvoke(New MethodInvoker(AddressOf ReturnToCurrentTab))
+    End Sub
+
+    Private Sub ReturnToCurrentTab()
+        If mtabCurrent Is Nothing Or tabLists.SelectedTab Is mtabCurrent Then Exit Sub
+        mblnLoading = True
+        tabLists.SelectedTab = mtabCurrent
+        mblnLoading = False
     End Sub
 
     Private Sub tabLists_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabLists.SelectedIndexChanged

@@ -255,6 +255,8 @@ Partial Public Class frmOverheadDisplay
                         frmMedia = New frmDisplayMediaWMP
                     Case "VLC"
                         frmMedia = New frmDisplayMediaVLC
+                    Case Else
+                        frmMedia = New frmDisplayMediaWMP
                 End Select
             End If
 

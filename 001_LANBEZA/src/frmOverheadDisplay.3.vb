@@ -572,7 +572,7 @@ Partial Public Class frmOverheadDisplay
             End If
         End If
     End Sub
-    Private Sub scrMonitors_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs)
+    Private Sub scrMonitors_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs) Handles scrMonitors.Scroll
         Select Case eventArgs.Type
             Case ScrollEventType.EndScroll
                 ' The monitor list moves only when the scroll ends, not while the thumb is being

@@ -736,8 +736,8 @@ Partial Public Class frmOverheadDisplay
         For lngCounter = pnlPreview.Controls.Count - 1 To 0 Step -1
             If TypeOf pnlPreview.Controls(lngCounter) Is ctlDisplay Then
                 With CType(pnlPreview.Controls(lngCounter), ctlDisplay)
-                    RemoveHandler .MouseEnter, AddressOf PreviewItemMouseEnter
-                    RemoveHandler .MouseLeave, AddressOf PreviewItemMouseLeave
+                    RemoveHandler .DisplayMouseEnter, AddressOf PreviewItemMouseEnter
+                    RemoveHandler .DisplayMouseLeave, AddressOf PreviewItemMouseLeave
                     pnlPreview.Controls.RemoveAt(lngCounter)
                 End With
             End If

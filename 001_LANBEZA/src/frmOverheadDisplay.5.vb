@@ -389,7 +389,7 @@ Partial Public Class frmOverheadDisplay
 
         'Clear out the defaults
         For intLoop = 0 To lstOverheads.Items.Count - 1
-            DirectCast(lstOverheads.Items(intLoop), clsListItem).ExtraText = ""
+            If DirectCast(lstOverheads.Items(intLoop), clsListItem).IntegerValue > 0 Then DirectCast(lstOverheads.Items(intLoop), clsListItem).ExtraText = ""
         Next intLoop
 
         'Set the default background to "None"

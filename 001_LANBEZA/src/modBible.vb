@@ -819,7 +819,7 @@ Module modBible
                     ' number must therefore always convert without error.
                     strResult = strResult _
                 & IIf(pblnIncludeRef = False, IIf(INIFile.OHD.DisplayBibleVerseNumbers = True, IIf(pblnNoRTF = False, "{\super " & scRead("Verse").ToString() & " }", SuperscriptVerseNumbers(scRead("Verse").ToString())), ""), "").ToString() _
-                & IIf(pblnNoRTF = False, scRead("VerseText").ToString(), StripRTF(scRead("VerseText").ToString())).ToString() & IIf(pblnNoRTF = False, "\par ", Environment.NewLine).ToString()
+                & IIf(pblnNoRTF = False, scRead("VerseText").ToString(), StripRTF(scRead("VerseText").ToString().Replace("\par ", Environment.NewLine))).ToString() & IIf(pblnNoRTF = False, "\par ", Environment.NewLine).ToString()
                 Loop
             End If
             scRead.Close()
