@@ -95,6 +95,15 @@ Namespace My
             DBConnect(False)
         End Sub
 
+        ''' <summary>
+        ''' An exception that nothing else catches is reported by UnhandledExceptionManager (log and
+        ''' screen picture for Help > Send Exception Report), and the program goes on.
+        ''' </summary>
+        Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As UnhandledExceptionEventArgs) Handles Me.UnhandledException
+            UnhandledExceptionManager.HandleException(e.Exception)
+            e.ExitApplication = False
+        End Sub
+
         Private Sub ShowCreateStatus(ByVal pstrMessage As String)
             Dim frmStart As frmSplash = TryCast(Me.SplashScreen, frmSplash)
             If frmStart IsNot Nothing Then frmStart.ShowStatus(pstrMessage)

@@ -1,20 +1,17 @@
 Imports System.IO
 Imports System.Text
-Imports System.Threading
 
 ''' <summary>
 ''' Catches exceptions that nothing else handles. Each one is written to UnhandledExceptionLog.txt,
 ''' and a picture of the screen at that moment to UnhandledException.png, both in the folder given
 ''' by GetApplicationPath; Help > Send Exception Report attaches the two files to an e-mail.
-''' Register hooks the handlers once at start-up; the application's UnhandledException event can
-''' pass its exception to HandleException instead.
+''' The application's UnhandledException event passes its exception to HandleException.
 ''' </summary>
 Public Class UnhandledExceptionManager
 
     Private Const LOG_FILE As String = "UnhandledExceptionLog.txt"
     Private Const SCREENSHOT_FILE As String = "UnhandledException.png"
 
-    Private Shared mblnRegistered As Boolean = False
     Private Shared mblnHandling As Boolean = False
 
     ''' <summary>
@@ -46,31 +43,6 @@ Public Class UnhandledExceptionManager
             Return False
         End Try
     End Function
-
-    ''' <summary>
-    ''' Hooks the handlers for exceptions of the UI thread and of any other thread. Call it once
-    ''' at start-up, before the first form is created.
-    ''' </summary>
-    Public Shared Sub Register()
-        If mblnRegistered Then Exit Sub
-        mblnRegistered = True
-
-        Try
-            Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
-        Catch
-            ' Already set once a window exists: the thread handler below still applies.
-        End Try
-        AddHandler Application.ThreadException, AddressOf ThreadExceptionHandler
-        AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf UnhandledExceptionHandler
-    End Sub
-
-    Private Shared Sub ThreadExceptionHandler(ByVal sender As Object, ByVal e As ThreadExceptionEventArgs)
-        HandleException(e.Exception)
-    End Sub
-
-    Private Shared Sub UnhandledExceptionHandler(ByVal sender As Object, ByVal e As UnhandledExceptionEventArgs)
-        HandleException(TryCast(e.ExceptionObject, Exception))
-    End Sub
 
     ''' <summary>
     ''' Saves the report and the screen picture, then tells the user where they are and how to send

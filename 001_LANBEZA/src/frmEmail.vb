@@ -613,9 +613,8 @@ Public Class frmEmail
                         Dim XMLfile As New StreamWriter(pstrFullFile)
 
                         XMLfile.WriteLine("<?xml version=""1.0""?>")
-                        XMLfile.WriteLine("<songs>")
-                        XMLfile.WriteLine("<dbVersion>" & GetDBVersion().ToString & "</dbVersion>")
                         XMLfile.WriteLine("<" & pstrType & "s>")
+                        XMLfile.WriteLine("<dbVersion>" & GetDBVersion().ToString & "</dbVersion>")
 
                         Select Case pstrType
 
@@ -645,7 +644,6 @@ Public Class frmEmail
 
                         If pblnXMLData = True Then
                             XMLfile.WriteLine("</" & pstrType & "s>")
-                            XMLfile.WriteLine("</songs>")
                             XMLfile.Close()
                             XMLfile.Dispose()
                             If chkZIP.Checked = True Then

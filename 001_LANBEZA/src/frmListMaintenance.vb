@@ -129,8 +129,9 @@ Public Class frmListMaintenance
     End Sub
 
     ''' <summary>
-    ''' Fills the grid with the current list, sorted by description. Item type 1 (Song) is fixed
-    ''' (its ID is used throughout the program), so it is not offered for editing.
+    ''' Fills the grid with the current list, sorted by description. The item types the program
+    ''' finds by ID (1, Song) or by name (Reading, PowerPoint, Media, Custom Message, (Unspecified))
+    ''' are fixed, so they are not offered for editing.
     ''' </summary>
     Private Sub LoadList()
         Dim rsData As SQLiteDataReader
@@ -153,7 +154,7 @@ Public Class frmListMaintenance
         If GroupType() <> "" Then
             strSQL = "select GroupTitle as Key, GroupTitle as Description, '' as Timing from GroupTitles where [Type] = '" & GroupType() & "' order by lower(GroupTitle)"
         ElseIf mintListType = ListTypes.ItemTypes Then
-            strSQL = "select ID as Key, Description, Timing from ItemTypes where ID <> 1 order by lower(Description)"
+            strSQL = "select ID as Key, Description, Timing from ItemTypes where ID <> 1 and Description not in ('Reading', 'PowerPoint', 'Media', 'Custom Message', '(Unspecified)') order by lower(Description)"
         Else
             strSQL = "select ID as Key, Description, '' as Timing from " & TableName() & " order by lower(Description)"
         End If
@@ -334,7 +335,10 @@ Public Class frmListMaintenance
             End If
             If mintListType = ListTypes.ItemTypes Then
                 strTiming = CellText(objRow, colTiming.Index)
-                If strTiming <> "" AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strTiming, "^\d{1,2}:\d{2}(:\d{2})?$") Then
+                strOldTiming = ""
+                If objRow.Tag IsNot Nothing Then strOldTiming = objRow.Tag.ToString.Split(CChar(vbTab))(1)
+                ' Only a timing typed in here is checked; stored ones are kept as they are.
+                If strTiming <> "" AndAlso strTiming <> strOldTiming AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strTiming, "^\d{1,2}:\d{2}(:\d{2})?$") Then
                     MessageBox.Show("The timing of """ & strDescription & """ must be given as hh:mm:ss.", "List Maintenance", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     grdData.CurrentCell = objRow.Cells(colTiming.Index)
                     Return False
