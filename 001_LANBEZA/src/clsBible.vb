@@ -33,8 +33,8 @@ Public Class clsBible
         "Ruth|Ruth|OT|Rth,Ru|22,23,18,22", _
         "1 Samuel|1 Sam|OT|Sa,Sm,Sam|28,36,21,22,12,21,17,22,27,27,15,25,23,52,35,23,58,30,24,42,15,23,29,22,44,25,12,25,11,31,13", _
         "2 Samuel|2 Sam|OT|Sa,Sm,Sam|27,32,39,12,25,23,29,18,13,19,27,31,39,33,37,23,29,33,43,26,22,51,39,25", _
-        "1 Kings|1 Kgs|OT|Ki,Kgs,Kin|53,46,28,34,18,38,51,66,28,29,43,33,34,31,34,34,24,46,21,43,29,53", _
-        "2 Kings|2 Kgs|OT|Ki,Kgs,Kin|18,25,27,44,27,33,20,29,37,36,21,21,25,29,38,20,41,37,37,21,26,20,37,20,30", _
+        "1 Kings|1 Kgs|OT|Ki,Kgs,Kin,King|53,46,28,34,18,38,51,66,28,29,43,33,34,31,34,34,24,46,21,43,29,53", _
+        "2 Kings|2 Kgs|OT|Ki,Kgs,Kin,King|18,25,27,44,27,33,20,29,37,36,21,21,25,29,38,20,41,37,37,21,26,20,37,20,30", _
         "1 Chronicles|1 Chr|OT|Ch,Chr,Chron|54,55,24,43,26,81,40,40,44,14,47,40,14,17,29,43,27,17,19,8,30,19,32,31,31,32,34,21,30", _
         "2 Chronicles|2 Chr|OT|Ch,Chr,Chron|17,18,17,22,14,42,22,18,31,19,23,16,22,15,19,14,19,34,11,37,20,12,21,27,28,23,9,27,36,27,21,33,25,33,27,23", _
         "Ezra|Ezra|OT|Ezr|11,70,13,24,17,22,28,36,15,44", _
@@ -51,8 +51,8 @@ Public Class clsBible
         "Ezekiel|Ezek|OT|Eze,Ezk|28,10,27,17,17,14,27,18,11,22,25,28,23,23,8,63,24,32,14,49,32,31,49,27,17,21,36,26,21,26,18,32,33,31,15,38,28,23,29,49,26,20,27,31,25,24,23,35", _
         "Daniel|Dan|OT|Da,Dn|21,49,30,37,31,28,28,27,27,21,45,13", _
         "Hosea|Hos|OT|Ho|11,23,5,19,15,11,16,14,17,15,12,14,16,9", _
-        "Joel|Joel|OT|Jl|20,32,21", _
-        "Amos|Amos|OT|Am|15,16,15,13,27,14,17,14,15", _
+        "Joel|Joel|OT|Jl,Joe|20,32,21", _
+        "Amos|Amos|OT|Am,Amo|15,16,15,13,27,14,17,14,15", _
         "Obadiah|Obad|OT|Ob,Oba|21", _
         "Jonah|Jonah|OT|Jnh,Jon|17,10,10,11", _
         "Micah|Mic|OT|Mc|16,13,12,13,15,16,20", _
@@ -72,10 +72,10 @@ Public Class clsBible
         "2 Corinthians|2 Cor|NT|Cor|24,17,18,18,21,18,16,24,15,18,33,21,14", _
         "Galatians|Gal|NT|Ga|24,21,29,31,26,18", _
         "Ephesians|Eph|NT|Ephes|23,22,21,32,33,24", _
-        "Philippians|Phil|NT|Php,Pp|30,30,21,23", _
+        "Philippians|Phil|NT|Php,Pp,Phi|30,30,21,23", _
         "Colossians|Col|NT|Col|29,23,25,18", _
-        "1 Thessalonians|1 Thess|NT|Th,Thes,Thess|10,20,13,18,28", _
-        "2 Thessalonians|2 Thess|NT|Th,Thes,Thess|12,17,18", _
+        "1 Thessalonians|1 Thess|NT|Th,The,Thes,Thess|10,20,13,18,28", _
+        "2 Thessalonians|2 Thess|NT|Th,The,Thes,Thess|12,17,18", _
         "1 Timothy|1 Tim|NT|Ti,Tim|20,15,16,16,25,21", _
         "2 Timothy|2 Tim|NT|Ti,Tim|18,26,17,22", _
         "Titus|Titus|NT|Tit|16,15,15", _
@@ -87,7 +87,7 @@ Public Class clsBible
         "1 John|1 John|NT|Jn,Jhn,Joh|10,29,24,21,21", _
         "2 John|2 John|NT|Jn,Jhn,Joh|13", _
         "3 John|3 John|NT|Jn,Jhn,Joh|14", _
-        "Jude|Jude|NT|Jde|25", _
+        "Jude|Jude|NT|Jde,Jud|25", _
         "Revelation|Rev|NT|Re,Rv,Revelations,Apocalypse|20,29,22,11,14,17,17,13,21,11,19,17,18,20,8,21,18,24,21,15,27,21" _
     }
 
