@@ -26,6 +26,10 @@ Public Class clsSaveCheck
             Dim strName As String = ""
             Dim objTag As Object = Nothing
 
+            ' The combo box inside a ToolStripComboBox and the text box inside a NumericUpDown are
+            ' watched through their owner.
+            If TypeOf objControl Is Control AndAlso (TypeOf CType(objControl, Control).Parent Is ToolStrip OrElse TypeOf CType(objControl, Control).Parent Is UpDownBase) Then Continue For
+
             If TypeOf objControl Is Control Then
                 strName = CType(objControl, Control).Name
                 objTag = CType(objControl, Control).Tag
