@@ -416,7 +416,7 @@ Partial Class frmCCLIReferences
         '
         'frmCCLIReferences
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(15.0!, 33.0!)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1088, 530)
         Me.Controls.Add(Me.WebBrowser1)

@@ -393,6 +393,8 @@ Public Class frmReports
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         ' One clsSong instance is reused, and LoadRecord refills it for each row before saving.
         For I = 0 To grdResults.Rows.Count - 1
+            ' Alphabetic heading rows have no song ID.
+            If grdResults.Rows(I).Cells("col0").Value.ToString = "" Then Continue For
             objSong.LoadRecord(CInt(grdResults.Rows(I).Cells("col0").Value.ToString))
 
             ' The counters reset depend on the exact report display name. Under any other name

@@ -47,6 +47,7 @@ Public Class ctlCustomPanel
 
     Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
         If Me.ClientRectangle.Width <= 0 OrElse Me.ClientRectangle.Height <= 0 Then Exit Sub
+        MyBase.OnPaintBackground(e)
         Using objBrush As New LinearGradientBrush(Me.ClientRectangle, Me.BackColor, mclrBackColor2, mintGradientMode)
             e.Graphics.FillRectangle(objBrush, Me.ClientRectangle)
         End Using
