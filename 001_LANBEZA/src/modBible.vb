@@ -112,6 +112,7 @@ Module modBible
             marBibles.Clear()
         End If
 
+        mblnBiblesPresent = False
         ' force garbage collection to clean up objects on Linux bug
         System.GC.Collect()
 

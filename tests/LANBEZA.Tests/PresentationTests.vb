@@ -1,0 +1,344 @@
+Imports System.Drawing
+Imports System.IO
+Imports LANBEZA
+
+''' <summary>
+''' Issue 7: the overhead display on the second screen, media and PowerPoint entries, the export
+''' to .pptx, Bibles and the display options. Run.sh's Xvfb has two screens: screen 0 is the
+''' control window, screen 1 the front of house.
+''' </summary>
+<Collection("LANBEZA")>
+Public Class PresentationTests
+
+    Private Shared ReadOnly NL As String = Environment.NewLine
+
+    Private Shared Sub Wait(ByVal pintMilliseconds As Integer, Optional ByVal pfncUntil As Func(Of Boolean) = Nothing)
+        Dim dteEnd As Date = Date.Now.AddMilliseconds(pintMilliseconds)
+        Do While Date.Now < dteEnd AndAlso Not (pfncUntil IsNot Nothing AndAlso pfncUntil())
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>Saves a song the way the song form does; pages are separated by blank lines.</summary>
+    Private Shared Function AddSong(ByVal pstrTitle As String, ByVal pstrWords As String, Optional ByVal pstrBackgrounds As String = "") As Integer
+        Dim objSong As New clsSong
+        objSong.Title = pstrTitle
+        objSong.Words = pstrWords
+        objSong.BackgroundImages = pstrBackgrounds
+        Assert.True(objSong.SaveRecord())
+        Return objSong.SongID
+    End Function
+
+    ''' <summary>
+    ''' Opens the operator window from the main menu, makes screen 0 the control window and
+    ''' screen 1 the front of house, and adds the songs as the user does (select, then Add).
+    ''' </summary>
+    Private Shared Function OpenOperator(ParamArray paintSongs() As Integer) As frmOverheadDisplay
+        Global.LANBEZA.My.MyProject.Forms.frmMDIMain.mnuOverheadsDisplay.PerformClick()
+        Dim frmOHD As frmOverheadDisplay = Global.LANBEZA.My.MyProject.Forms.frmMDIMain.OverheadDisplayForm
+        Application.DoEvents()
+        Assert.Equal(2, Screen.AllScreens.Length)
+        CType(CallPrivate(frmOHD, "GetMonitorCombo", 0), ComboBox).SelectedIndex = 2
+        CType(CallPrivate(frmOHD, "GetMonitorCombo", 1), ComboBox).SelectedIndex = 0
+        frmOHD.chkBlack.Checked = False
+        For Each intSong As Integer In paintSongs
+            frmOHD.ctlList.List.SelectedItem = frmOHD.ctlList.List.Items.Cast(Of clsListItem)().First(Function(i) i.IntegerValue = intSong)
+            CallPrivate(frmOHD, "cmdAddItem_Click", Nothing, Nothing)
+        Next
+        ' the display starts from the selected entry
+        If paintSongs.Length > 0 Then frmOHD.lstOverheads.SelectedIndex = 0
+        Return frmOHD
+    End Function
+
+    Private Shared Sub AddFileEntry(ByVal pfrmOHD As frmOverheadDisplay, ByVal pstrFile As String)
+        pfrmOHD.txtMediaFile.Text = pstrFile
+        CallPrivate(pfrmOHD, "cmdAddMediaFile_Click", Nothing, Nothing)
+    End Sub
+
+    Private Shared Function Display(ByVal pfrmOHD As frmOverheadDisplay) As frmDisplay
+        Return CType(GetPrivate(pfrmOHD, "maDisplay"), List(Of frmDisplay)).Single()
+    End Function
+
+    Private Shared Function CentreColour(ByVal pfrmDisplay As frmDisplay) As Integer
+        Dim bmpBack As Bitmap = CType(pfrmDisplay.CtlDisplay1.BackgroundImage, Bitmap)
+        Return bmpBack.GetPixel(bmpBack.Width \ 2, bmpBack.Height \ 2).ToArgb()
+    End Function
+
+    ''' <summary>A silent mono 8 kHz WAVE file of the given length.</summary>
+    Private Shared Function MakeWav(ByVal pintSeconds As Integer) As String
+        Dim strFile As String = Path.Combine(gstrUserDataPath, "clip.wav")
+        Using bwWav As New BinaryWriter(File.Create(strFile))
+            bwWav.Write("RIFF".ToCharArray) : bwWav.Write(36 + 8000 * pintSeconds) : bwWav.Write("WAVEfmt ".ToCharArray) : bwWav.Write(16)
+            bwWav.Write(CShort(1)) : bwWav.Write(CShort(1)) : bwWav.Write(8000) : bwWav.Write(8000) : bwWav.Write(CShort(1)) : bwWav.Write(CShort(8))
+            bwWav.Write("data".ToCharArray) : bwWav.Write(8000 * pintSeconds) : bwWav.Write(New Byte(8000 * pintSeconds - 1) {})
+        End Using
+        Return strFile
+    End Function
+
+    ''' <summary>
+    ''' While the program waits in its modal dialogs, answers them: message boxes with the given
+    ''' button, the save dialog with pstrSaveAs, and other modal forms through pfncOther.
+    ''' </summary>
+    Private NotInheritable Class DialogAnswerer
+        Implements IDisposable
+        Private WithEvents mtmrCheck As New Timer With {.Interval = 200}
+        Private ReadOnly mstrButton, mstrSaveAs As String
+        Private ReadOnly mactOther As Action(Of Form)
+        Public ReadOnly Titles As New List(Of String)
+
+        Public Sub New(ByVal pstrButton As String, Optional ByVal pstrSaveAs As String = "", Optional ByVal pactOther As Action(Of Form) = Nothing)
+            mstrButton = pstrButton : mstrSaveAs = pstrSaveAs : mactOther = pactOther
+            mtmrCheck.Start()
+        End Sub
+
+        Private Shared Function Button(ByVal pfrmDialog As Form, ByVal pstrText As String) As Button
+            Return pfrmDialog.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = pstrText)
+        End Function
+
+        Private Sub mtmrCheck_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmrCheck.Tick
+            For Each frmDialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                If frmDialog.GetType.Name = "MessageBoxForm" Then
+                    Titles.Add(frmDialog.Text)
+                    If Button(frmDialog, mstrButton) IsNot Nothing Then Button(frmDialog, mstrButton).PerformClick() Else Button(frmDialog, "OK").PerformClick()
+                ElseIf frmDialog.GetType.Name = "DialogForm" AndAlso Button(frmDialog, "Save") IsNot Nothing Then
+                    frmDialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = mstrSaveAs
+                    Button(frmDialog, "Save").PerformClick()
+                ElseIf TypeOf frmDialog Is frmUpdateCCLI Then
+                    CType(frmDialog, frmUpdateCCLI).cmdOK.PerformClick()
+                ElseIf mactOther IsNot Nothing Then
+                    Try
+                        mactOther(frmDialog)
+                    Catch ex As Exception
+                        ' a dialog that fails must not leave the test waiting in it
+                        Titles.Add(ex.Message)
+                        frmDialog.Close()
+                    End Try
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            mtmrCheck.Dispose()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub SongsArePagedOnTheSecondScreenIntoTheNextSongAndStopClosesTheDisplay()
+        StartProgram()
+        Try
+            Dim intSong1 As Integer = AddSong("Song One", "Page one" & NL & NL & "Page two")
+            Dim intSong2 As Integer = AddSong("Song Two", "Other song")
+            Dim frmOHD As frmOverheadDisplay = OpenOperator(intSong1, intSong2)
+            frmOHD.cmdDisplay.PerformClick()
+            Wait(500)
+            Dim frmShow As frmDisplay = Display(frmOHD)
+            Assert.Equal(1, frmShow.ScreenIndex)
+            Assert.Equal(intSong1, frmShow.Destination)
+            frmOHD.cmdNextPage.PerformClick()
+            Assert.Equal(New Object() {intSong1, 1}, New Object() {frmShow.Destination, frmShow.CtlDisplay1.Page})
+            frmOHD.cmdNextPage.PerformClick()
+            Assert.Equal(New Object() {intSong2, 0}, New Object() {frmShow.Destination, frmShow.CtlDisplay1.Page})
+            frmOHD.cmdStop.PerformClick()
+            Assert.True(frmShow.IsDisposed)
+            Assert.Empty(CType(GetPrivate(frmOHD, "maDisplay"), List(Of frmDisplay)))
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EachPageShowsTheBackgroundStoredForIt()
+        StartProgram()
+        Try
+            For Each objColour In {Color.FromArgb(0, 128, 0), Color.FromArgb(200, 0, 0)}
+                Using bmpImage As New Bitmap(64, 48)
+                    Using g As Graphics = Graphics.FromImage(bmpImage)
+                        g.Clear(objColour)
+                    End Using
+                    bmpImage.Save(Path.Combine(INIFile.ImagePath, objColour.R & ".png"), Imaging.ImageFormat.Png)
+                End Using
+            Next
+            ' "0" is the song's default image, "2" the image of its second page
+            Dim intSong As Integer = AddSong("Song One", "Page one" & NL & NL & "Page two" & NL & NL & "Page three", "0~0.png|2~200.png")
+            Dim frmOHD As frmOverheadDisplay = OpenOperator(intSong)
+            frmOHD.cmdDisplay.PerformClick()
+            Dim frmShow As frmDisplay = Display(frmOHD)
+            Assert.Equal(Color.FromArgb(0, 128, 0).ToArgb, CentreColour(frmShow))
+            frmOHD.cmdNextPage.PerformClick()
+            Assert.Equal(Color.FromArgb(200, 0, 0).ToArgb, CentreColour(frmShow))
+            frmOHD.cmdNextPage.PerformClick()
+            Assert.Equal(Color.FromArgb(0, 128, 0).ToArgb, CentreColour(frmShow))
+            frmOHD.cmdStop.PerformClick()
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("WMP", "frmDisplayMediaWMP")>
+    <InlineData("VLC", "frmDisplayMediaVLC")>
+    Public Sub MediaEntryPlaysAndItsEndShowsTheNextItem(ByVal pstrPlayer As String, ByVal pstrForm As String)
+        StartProgram()
+        Try
+            INIFile.MediaPlayback = pstrPlayer
+            Dim intSong As Integer = AddSong("After Clip", "After the clip")
+            Dim frmOHD As frmOverheadDisplay = OpenOperator()
+            AddFileEntry(frmOHD, MakeWav(1))
+            frmOHD.ctlList.List.SelectedItem = frmOHD.ctlList.List.Items.Cast(Of clsListItem)().First(Function(i) i.IntegerValue = intSong)
+            CallPrivate(frmOHD, "cmdAddItem_Click", Nothing, Nothing)
+            frmOHD.lstOverheads.SelectedIndex = 0
+            frmOHD.cmdDisplay.PerformClick()
+            Dim frmShow As frmDisplay = Display(frmOHD)
+            Dim frmPlayer As frmMedia = CType(GetPrivate(frmOHD, "_frmMedia"), frmMedia)
+            Assert.Equal(pstrForm, frmPlayer.GetType.Name)
+            Assert.True(frmPlayer.Visible)
+            Assert.Equal(-5, frmShow.Destination)
+            Wait(600)
+            Assert.Equal(-5, frmShow.Destination)
+            Wait(4000, Function() frmShow.Destination = intSong)
+            Assert.Equal(intSong, frmShow.Destination)
+            Assert.False(frmPlayer.Visible)
+            frmOHD.cmdStop.PerformClick()
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PowerPointEntryRunsItsSlideShowAndTheNextPageFollowsItsEnd()
+        StartProgram()
+        Try
+            Dim strShow As String = Path.Combine(gstrUserDataPath, "notices.pptx")
+            File.WriteAllBytes(strShow, New Byte() {})
+            Dim intSong As Integer = AddSong("After Show", "After the show")
+            Dim frmOHD As frmOverheadDisplay = OpenOperator()
+            AddFileEntry(frmOHD, strShow)
+            frmOHD.ctlList.List.SelectedItem = frmOHD.ctlList.List.Items.Cast(Of clsListItem)().First(Function(i) i.IntegerValue = intSong)
+            CallPrivate(frmOHD, "cmdAddItem_Click", Nothing, Nothing)
+            frmOHD.lstOverheads.SelectedIndex = 0
+            ' the presenter ends the show after a second
+            Dim blnShown As Boolean = False
+            Dim tmrEnd As New Timer With {.Interval = 1000}
+            AddHandler tmrEnd.Tick, Sub()
+                                        Dim frmShowWindow As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Text = "PowerPoint Slide Show")
+                                        If frmShowWindow Is Nothing Then Exit Sub
+                                        tmrEnd.Stop()
+                                        blnShown = True
+                                        frmShowWindow.Close()
+                                    End Sub
+            tmrEnd.Start()
+            Using New DialogAnswerer("OK")
+                frmOHD.cmdDisplay.PerformClick()
+            End Using
+            tmrEnd.Dispose()
+            Assert.True(blnShown)
+            Assert.Equal(-4, Display(frmOHD).Destination)
+            Assert.Null(GetPrivate(frmOHD, "_cPP"))
+            frmOHD.cmdNextPage.PerformClick()
+            Assert.Equal(intSong, Display(frmOHD).Destination)
+            frmOHD.cmdStop.PerformClick()
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesOneSlidePerPageOfTheSequence()
+        StartProgram()
+        Try
+            Dim strFile As String = Path.Combine(gstrUserDataPath, "overheads.pptx")
+            Dim intSong1 As Integer = AddSong("Song One", "Page one" & NL & NL & "Page two")
+            Dim intSong2 As Integer = AddSong("Song Two", "Other song")
+            Dim frmOHD As frmOverheadDisplay = OpenOperator(intSong1, intSong2)
+            Using objAnswers As New DialogAnswerer("No", strFile)
+                frmOHD.cmdPPExport.PerformClick()
+                Assert.Equal({"Powerpoint Layout"}, objAnswers.Titles)
+            End Using
+            Using zipFile As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(strFile)
+                Dim astrSlides() As String = zipFile.EntryFileNames.Where(Function(n) n Like "ppt/slides/slide*.xml").OrderBy(Function(n) n).ToArray()
+                Assert.Equal({"ppt/slides/slide1.xml", "ppt/slides/slide2.xml", "ppt/slides/slide3.xml"}, astrSlides)
+                Using srSlide As New StreamReader(zipFile("ppt/slides/slide3.xml").OpenReader())
+                    Assert.Contains("Other song", srSlide.ReadToEnd())
+                End Using
+            End Using
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImportedTextBibleGivesThePlainVerseForAReference()
+        StartProgram()
+        Try
+            Dim strText As String = Path.Combine(gstrUserDataPath, "web.txt")
+            File.WriteAllText(strText, "$$ John 3:15 that whoever believes in him should not perish." & NL &
+                "$$ John 3:16 For God so loved the world, that he gave his [one and only] Son," & NL &
+                "that whoever believes in him should not perish." & NL &
+                "$$ John 3:17 For God didn't send his Son into the world to judge the world." & NL)
+            Using frmCreate As New frmCreateBible, objAnswers As New DialogAnswerer("No")
+                frmCreate.Show()
+                frmCreate.txtTextFile.Text = strText
+                frmCreate.optNewBible.Checked = True
+                frmCreate.txtBibleDescription.Text = "World English Bible"
+                frmCreate.txtBibleAbbreviation.Text = "WEB"
+                frmCreate.txtVerseMarker.Text = "$$"
+                frmCreate.txtItalicMarker.Text = "[]"
+                frmCreate.cmdProcess.PerformClick()
+            End Using
+            Assert.True(BiblesPresent)
+            Assert.Equal("For God so loved the world, that he gave his one and only Son," & NL & "that whoever believes in him should not perish.",
+                         ProcessReference("John 3:16", True, False, "WEB", False, True).Trim())
+        Finally
+            ' modBible keeps its Bible list for the process; the next start has no Bibles
+            BiblesPresent = False
+            CurrentBible = ""
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OverheadOptionsShowTheSettingsAndOKSavesTheChanges()
+        StartProgram()
+        Try
+            INIFile.MediaPlayback = "VLC"
+            Dim intBefore As Integer = INIFile.OHD.MaxFontSize
+            Dim strShown As String = ""
+            Using New DialogAnswerer("OK", pactOther:=Sub(frmDialog)
+                                                          Dim frmOptions As frmOverheadOptions = CType(frmDialog, frmOverheadOptions)
+                                                          strShown = frmOptions.cboMaxFontSize.Text
+                                                          frmOptions.cboMaxFontSize.Text = "60"
+                                                          frmOptions.cboMediaPlayback.Text = "Windows Media Player"
+                                                          frmOptions.cmdOK.PerformClick()
+                                                      End Sub)
+                Global.LANBEZA.My.MyProject.Forms.frmMDIMain.mnuOverheadsOptions.PerformClick()
+            End Using
+            Assert.Equal(intBefore.ToString, strShown)
+            Assert.Equal(60, INIFile.OHD.MaxFontSize)
+            Assert.Equal("WMP", INIFile.MediaPlayback)
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SingleSongFromItsIDStartsByItselfAndCtrlXClosesTheOperatorWindow()
+        StartProgram()
+        Try
+            Dim intSong As Integer = AddSong("Only Song", "Page one" & NL & NL & "Page two")
+            Dim frmOHD As New frmOverheadDisplay
+            frmOHD.LoadSongID = intSong
+            frmOHD.Show()
+            Wait(2000, Function() CType(GetPrivate(frmOHD, "maDisplay"), List(Of frmDisplay)).Count > 0)
+            Dim frmShow As frmDisplay = CType(GetPrivate(frmOHD, "maDisplay"), List(Of frmDisplay)).First()
+            Assert.Equal(intSong, frmShow.Destination)
+            Assert.True(frmShow.SingleSong)
+            frmShow.PassKeyDown(Keys.X, False, True, False)
+            Wait(300)
+            Assert.True(frmOHD.IsDisposed)
+            Assert.True(frmShow.IsDisposed)
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+End Class
