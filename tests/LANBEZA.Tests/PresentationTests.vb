@@ -290,9 +290,6 @@ Public Class PresentationTests
             Assert.Equal("For God so loved the world, that he gave his one and only Son," & NL & "that whoever believes in him should not perish.",
                          ProcessReference("John 3:16", True, False, "WEB", False, True).Trim())
         Finally
-            ' modBible keeps its Bible list for the process; the next start has no Bibles
-            BiblesPresent = False
-            CurrentBible = ""
             CloseProgram()
         End Try
     End Sub
