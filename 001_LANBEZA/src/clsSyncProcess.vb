@@ -1533,7 +1533,7 @@ Public Class clsSyncProcess
                 objResource.ClearContacts()
                 rdr = DBDataReader("select ID from Contacts where SyncID in (" & _
                                    "select A.SyncID from _sync_Contacts as A where A.ID in (" & _
-                                   "select B.ID from _sync_ResourceUsers as B where B.ResourceID = " & objSyncResource.ResourceID.ToString & "))", True)
+                                   "select B.ContactID from _sync_ResourceUsers as B where B.ResourceID = " & objSyncResource.ResourceID.ToString & "))", True)
                 Do While rdr.Read
                     objResource.AddContact(CInt(rdr("ID")))
                 Loop
