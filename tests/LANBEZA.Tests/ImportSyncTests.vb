@@ -1,0 +1,339 @@
+Imports System.IO
+Imports LANBEZA
+
+''' <summary>
+''' Issue 8, import, export, sync, reports and documents: the song documents (PDF and RTF), each
+''' importer reading one small file through its own selector run, the LANBEZA export read back by
+''' the LANBEZA importers, a sync from one database to its copy, the sync file conversion, and
+''' the popularity and CCLI reports.
+''' </summary>
+<Collection("LANBEZA")>
+Public Class ImportSyncTests
+
+    ''' <summary>
+    ''' Answers the program's message boxes with the given button, and its duplicate questions with
+    ''' "keep existing", while a test waits in them.
+    ''' </summary>
+    Private NotInheritable Class MessageAnswerer
+        Implements IDisposable
+        Private WithEvents mtmrCheck As New Timer With {.Interval = 200}
+        Private ReadOnly mstrButton As String
+        Public ReadOnly Titles As New List(Of String)
+
+        Public Sub New(ByVal pstrButton As String)
+            mstrButton = pstrButton
+            mtmrCheck.Start()
+        End Sub
+
+        Private Sub mtmrCheck_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmrCheck.Tick
+            For Each frmConflict In Application.OpenForms.OfType(Of frmDataConflict)().ToList()
+                Titles.Add(frmConflict.lblMessage.Text)
+                frmConflict.cmdKeepExisting.PerformClick()
+            Next
+            For Each frmDialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList()
+                Titles.Add(frmDialog.Text)
+                Dim cmdButton = frmDialog.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = mstrButton)
+                If cmdButton Is Nothing Then cmdButton = frmDialog.Controls.OfType(Of Button)().First()
+                cmdButton.PerformClick()
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            mtmrCheck.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function NewFolder(ByVal pstrName As String) As String
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "lanbeza-" & pstrName & "-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strFolder)
+        Return strFolder
+    End Function
+
+    Private Shared Function AddSong(ByVal pstrTitle As String) As Integer
+        Dim objSong As New clsSong With {.Title = pstrTitle, .AuthorWords = "Writer", .Words = "Verse of " & pstrTitle & vbCrLf & "line two", .Chords = "{G}Verse of {D}" & pstrTitle}
+        Assert.True(objSong.SaveRecord())
+        Return objSong.SongID
+    End Function
+
+    Private Shared Function SongTitles() As String
+        Return ReturnKeyValue("select group_concat(Title, '|') from (select Title from Songs order by Title)")
+    End Function
+
+    <Fact>
+    Public Sub SongDocumentsInEveryStyleHoldTheSongsAndBreakPagesBetweenThem()
+        StartProgram()
+        Dim strFolder As String = NewFolder("docs")
+        Try
+            Dim aintSongs As Integer() = {AddSong("Doc Song One"), AddSong("Doc Song Two")}
+            For Each intStyle As DocumentStyles In {DocumentStyles.Overhead, DocumentStyles.SongBook, DocumentStyles.ChordSheet}
+                Dim objDoc = CreateSongDocument(aintSongs, intStyle, True, INIFile.DocumentSettings, False)
+                Dim strPDF As String = Path.Combine(strFolder, intStyle.ToString & ".pdf")
+                CreatePDFDocument(strPDF, objDoc)
+                CreateRTFDocument(Path.Combine(strFolder, intStyle.ToString & ".rtf"), objDoc)
+                Dim strRTF As String = File.ReadAllText(Path.Combine(strFolder, intStyle.ToString & ".rtf"))
+                Assert.All({"Doc Song One", "Doc Song Two"}, Sub(t) Assert.Contains(t, strRTF))
+                ' a page break puts each short song on its own page
+                Assert.Equal(2, PdfSharp.Pdf.IO.PdfReader.Open(strPDF, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount)
+            Next
+            ' without it they share one
+            CreatePDFDocument(Path.Combine(strFolder, "together.pdf"), CreateSongDocument(aintSongs, DocumentStyles.SongBook, False, INIFile.DocumentSettings, False))
+            Assert.Equal(1, PdfSharp.Pdf.IO.PdfReader.Open(Path.Combine(strFolder, "together.pdf"), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount)
+        Finally
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EachSongImporterReadsOneMadeFile()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("import")
+        Try
+            For Each strSub In {"ol", "os", "cp", "pr"}
+                Directory.CreateDirectory(Path.Combine(strFolder, strSub))
+            Next
+            File.WriteAllText(Path.Combine(strFolder, "ol", "grace.xml"), "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf &
+                "<song xmlns=""http://openlyrics.info/namespace/2009/song"" version=""0.8"">" & vbLf & "<properties>" & vbLf & "<titles>" & vbLf &
+                "<title>OL Song</title>" & vbLf & "</titles>" & vbLf & "<authors>" & vbLf & "<author type=""words"">John Newton</author>" & vbLf & "</authors>" & vbLf &
+                "</properties>" & vbLf & "<lyrics>" & vbLf & "<verse name=""v1"">" & vbLf & "<lines><chord name=""G""/>OL line one<br/>OL line two</lines>" & vbLf &
+                "</verse>" & vbLf & "</lyrics>" & vbLf & "</song>" & vbLf)
+            File.WriteAllText(Path.Combine(strFolder, "os", "OpenSong Test"), "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf & "<song>" & vbLf &
+                "  <title>OS Song</title>" & vbLf & "  <author>Jane Writer</author>" & vbLf & "  <lyrics>[V1]" & vbLf & ".D          G" & vbLf &
+                " OS verse line one" & vbLf & "[C]" & vbLf & " OS chorus line</lyrics>" & vbLf & "</song>" & vbLf)
+            File.WriteAllText(Path.Combine(strFolder, "cp", "test.chopro"), "{title: CP Song}" & vbLf & "{copyright: 2010 CP Music}" & vbLf & vbLf &
+                "[G]CP verse [C]line one" & vbLf)
+            File.WriteAllText(Path.Combine(strFolder, "pr", "PresenterTest.txt"), "PR Song" & vbCrLf & ".i 1999 PR Music" & vbCrLf & ".k G" & vbCrLf & vbCrLf &
+                ".1" & vbCrLf & "PR verse line one" & vbCrLf & vbCrLf & ".0" & vbCrLf & "PR chorus line" & vbCrLf)
+            ' an OpenLP 2 database with one song, its author, topic and song book
+            Dim strOLP As String = Path.Combine(strFolder, "songs.sqlite")
+            Using cnOLP As New System.Data.SQLite.SQLiteConnection("Data Source=" & strOLP)
+                cnOLP.Open()
+                Using cmd As New System.Data.SQLite.SQLiteCommand(
+                    "create table song_books (id INTEGER PRIMARY KEY, name VARCHAR(128)); insert into song_books values (1, 'LP Book');" &
+                    "create table songs (id INTEGER PRIMARY KEY, song_book_id INTEGER, title VARCHAR(255), lyrics TEXT, verse_order VARCHAR(128), copyright VARCHAR(255), ccli_number VARCHAR(64), song_number VARCHAR(64));" &
+                    "create table authors (id INTEGER PRIMARY KEY, display_name VARCHAR(255)); insert into authors values (1, 'LP Author');" &
+                    "create table authors_songs (author_id INTEGER, song_id INTEGER); insert into authors_songs values (1, 1);" &
+                    "create table topics (id INTEGER PRIMARY KEY, name VARCHAR(128)); insert into topics values (1, 'Grace');" &
+                    "create table songs_topics (song_id INTEGER, topic_id INTEGER); insert into songs_topics values (1, 1);" &
+                    "insert into songs values (1, 1, 'LP Song', '<?xml version=''1.0'' encoding=''UTF-8''?>" &
+                    "<song version=""1.0""><lyrics><verse label=""1"" type=""v""><![CDATA[LP verse line]]></verse></lyrics></song>', 'V1', 'LP Copyright', '4755', '12');", cnOLP)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+
+            With New clsImportOpenLyrics : .AutoRun = True : .PassControl(Path.Combine(strFolder, "ol")) : End With
+            With New clsImportOpenSong : .AutoRun = True : .PassControl(Path.Combine(strFolder, "os")) : End With
+            With New clsImportChordPro : .AutoRun = True : .PassControl(Path.Combine(strFolder, "cp")) : End With
+            Dim objPresenter As New clsImportPresenter With {.AutoRun = True}
+            SetPrivate(objPresenter, "mstrPath", Path.Combine(strFolder, "pr"))
+            objPresenter.ImportControl()
+            Dim objOpenLP As New clsImportOpenLP With {.AutoRun = True}
+            SetPrivate(objOpenLP, "mstrFile", strOLP)
+            SetPrivate(objOpenLP, "mconOLPDB", New System.Data.SQLite.SQLiteConnection("Data Source=" & strOLP & ";FailIfMissing=True;"))
+            objOpenLP.ImportControl()
+            System.Data.SQLite.SQLiteConnection.ClearAllPools()
+
+            Assert.Equal("CP Song|LP Song|OL Song|OS Song|PR Song", SongTitles())
+            Assert.Contains("OL line one", ReturnKeyValue("select Words from Songs where Title = 'OL Song'"))
+            Assert.Contains("{G}", ReturnKeyValue("select Chords from Songs where Title = 'OL Song'"))
+            Assert.Equal("John Newton", ReturnKeyValue("select AuthorWords from Songs where Title = 'OL Song'"))
+            Assert.Contains("OS chorus line", ReturnKeyValue("select Words from Songs where Title = 'OS Song'"))
+            Assert.Contains("{D}", ReturnKeyValue("select Chords from Songs where Title = 'OS Song'"))
+            Assert.Equal("CP verse line one", ReturnKeyValue("select Words from Songs where Title = 'CP Song'").Trim)
+            Assert.Equal("2010 CP Music", ReturnKeyValue("select Copyright from Songs where Title = 'CP Song'"))
+            Assert.Equal("1999 PR Music", ReturnKeyValue("select Copyright from Songs where Title = 'PR Song'"))
+            Assert.Contains("PR chorus line", ReturnKeyValue("select Words from Songs where Title = 'PR Song'"))
+            Assert.Equal("LP Author|LP Copyright|4755|LP Book|LP verse line", ReturnKeyValue("select AuthorWords || '|' || Copyright || '|' || CCLI || '|' || Source || '|' || Words from Songs where Title = 'LP Song'"))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CsvContactsWithQuotesAndMultilineFieldsAreImported()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("csv")
+        Try
+            Dim strFile As String = Path.Combine(strFolder, "contacts.csv")
+            File.WriteAllText(strFile, "Surname,FirstName,Notes" & vbCrLf & "Csvperson,""Ann, Jr"",first~second" & vbCrLf & "Other,Bob," & vbCrLf)
+            Dim objDef As New clsCSVDef With {.ImportType = "Contacts", .Separator = ",", .MultilineSeparator = "~", .FirstLineColumns = True, .Filename = strFile}
+            For Each astrCol In {({"Surname", "Surname", "VARCHAR,150"}), ({"FirstName", "FirstName", "VARCHAR,150"}), ({"Notes", "Info", "TEXT"})}
+                objDef.Definitions.Add(New clsCSVDef.ColumnDef With {.SourceColumn = astrCol(0), .DestinationColumn = astrCol(1), .DestinationColumnLabel = astrCol(1), .DestinationColumnType = astrCol(2)})
+            Next
+            objDef.ImportData()
+            With New clsImportContactCSV : .AutoRun = True : .PassControl(objDef, strFile) : End With
+            Assert.Equal("2", ReturnKeyValue("select count(*) from Contacts where Surname in ('Csvperson', 'Other')"))
+            Assert.Equal("Ann, Jr", ReturnKeyValue("select FirstName from Contacts where Surname = 'Csvperson'"))
+            Assert.Equal("first" & vbCrLf & "second", ReturnKeyValue("select Info from Contacts where Surname = 'Csvperson'").Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExportedRecordsAreReadBackByTheLanbezaImportersIntoAnotherDatabase()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("export")
+        Try
+            Dim intSong As Integer = AddSong("Exported Song")
+            Dim objContact As New clsContact With {.Surname = "Holder", .FirstName = "Hana", .Active = True}
+            Assert.True(objContact.SaveRecord())
+            Dim objResource As New clsResource With {.Description = "Projector"}
+            objResource.AddContact(objContact.ContactID)
+            Assert.True(objResource.SaveRecord())
+            Dim objMeeting As New clsMeeting With {.MeetingDate = New Date(2026, 5, 3), .Description = "Exported meeting", .MeetingTypeID = CInt(ReturnKeyValue("select min(ID) from MeetingTypes"))}
+            objMeeting.AddItem("Video", 0, CInt(ReturnKeyValue("select ID from ItemTypes where Description = 'Media'")), "", "", "clip.mp4", 0, 0)
+            Assert.True(objMeeting.SaveRecord())
+            Dim objMessage As New clsCustomMessage With {.Name = "Welcome", .Title = "Welcome title", .SubTitle = "Welcome subtitle"}
+            Assert.True(objMessage.SaveRecord())
+            For Each intSection As ListTypes In {ListTypes.SongList, ListTypes.ContactList, ListTypes.MeetingList, ListTypes.ResourceList}
+                Using frmX As New frmExport With {.Section = intSection, .ExportFile = Path.Combine(strFolder, intSection.ToString & ".xml")}
+                    frmX.Show() : Application.DoEvents()
+                    frmX.AddAllItems(Nothing, Nothing)
+                    frmX.cmdExport.PerformClick() : Application.DoEvents()
+                End Using
+            Next
+            Using swOut As New StreamWriter(Path.Combine(strFolder, "messages.xml"))
+                swOut.WriteLine("<?xml version=""1.0""?>") : swOut.WriteLine("<customMessages>") : swOut.WriteLine("<dbVersion>" & GetDBVersion() & "</dbVersion>")
+                objMessage.CustomMessageXML(swOut)
+                swOut.WriteLine("</customMessages>")
+            End Using
+            CloseProgram()
+
+            StartProgram()
+            gblnSuppressMessages = True
+            Dim objAnswers As New MessageAnswerer("OK")
+            With New clsImportContactLANBEZA : .AutoRun = True : .PassControl(Path.Combine(strFolder, "ContactList.xml")) : End With
+            With New clsImportSongLANBEZA : .AutoRun = True : .PassControl(Path.Combine(strFolder, "SongList.xml")) : End With
+            With New clsImportResourceLANBEZA : .AutoRun = True : .PassControl(Path.Combine(strFolder, "ResourceList.xml")) : End With
+            With New clsImportMeetingLANBEZA : .AutoRun = True : .PassControl(Path.Combine(strFolder, "MeetingList.xml")) : End With
+            With New clsImportCustomMsgLANBEZA : .AutoRun = True : .PassControl(Path.Combine(strFolder, "messages.xml")) : End With
+            objAnswers.Dispose()
+            ' the resource brings its holder along; the one already imported is kept
+            Assert.Contains("same name as the contact", objAnswers.Titles.Single())
+            Assert.Contains("Verse of Exported Song", ReturnKeyValue("select Words from Songs where Title = 'Exported Song'"))
+            Assert.Equal("Hana", ReturnKeyValue("select group_concat(FirstName) from Contacts"))
+            Assert.Equal("Holder", ReturnKeyValue("select C.Surname from Resources R join ResourceUsers U on U.ResourceID = R.ID join Contacts C on C.ID = U.ContactID where R.Description = 'Projector'"))
+            ' the writers and readers spell these tags differently: mediaFilename/mediaFileName, subTitle/subtitle
+            Assert.Equal("clip.mp4", ReturnKeyValue("select I.FileName from MeetingItems I join Meetings M on M.ID = I.MeetingID where M.Description = 'Exported meeting'"))
+            Assert.Equal("Welcome subtitle", ReturnKeyValue("select SubTitle from CustomMessages where Name = 'Welcome'"))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    ''' <summary>Opens another database file as the program does after a sync setup.</summary>
+    Private Shared Sub UseDatabase(ByVal pstrFile As String)
+        DBConnect(False)
+        gstrDBPath = Path.GetDirectoryName(pstrFile)
+        gstrDBName = Path.GetFileName(pstrFile)
+        DBConnect(True)
+    End Sub
+
+    Private Shared Function Synchronise() As Boolean
+        Return New clsSyncProcess().DoProcess()
+    End Function
+
+    <Fact>
+    Public Sub EditOnOneSyncDatabaseReachesItsCopyAndTheSyncFileConverts()
+        StartProgram()
+        Dim strFolder As String = NewFolder("sync")
+        Dim strShared As String = Path.Combine(strFolder, "shared")
+        Directory.CreateDirectory(strShared)
+        Try
+            Dim intSong As Integer = AddSong("Sync Song")
+            Dim strA As String = Path.Combine(gstrDBPath, gstrDBName)
+            Assert.True(New modCreateDB.clsUpdateSyncDB().UpgradeDatabase(True, True, strShared, "baseline.db"))
+            UseDatabase(strA)
+            Assert.True(INIFile.SyncDBSettings.SyncDB)
+            Assert.Equal("0", ReturnKeyValue("select count(*) from Songs where ifnull(SyncID, '') = ''"))
+            Dim strB As String = Path.Combine(strFolder, "b.db")
+            File.Copy(Path.Combine(strShared, "baseline.db"), strB)
+            Threading.Thread.Sleep(1100)
+
+            Dim objSong As New clsSong
+            Assert.True(objSong.LoadRecord(intSong))
+            objSong.Title = "Sync Song (edited on A)"
+            Assert.True(objSong.SaveRecord())
+            Assert.True(New clsContact With {.Surname = "Other", .FirstName = "Olly"}.SaveRecord())
+            Dim objContact As New clsContact With {.Surname = "Keeper", .FirstName = "Kim"}
+            Assert.True(objContact.SaveRecord())
+            Dim objResource As New clsResource With {.Description = "Sync projector"}
+            objResource.AddContact(objContact.ContactID)
+            Assert.True(objResource.SaveRecord())
+            Assert.True(Synchronise())
+            Dim strSyncFile As String = Directory.GetFiles(strShared, "*.xml").Single()
+
+            modDB.OverrideSyncFolder = strShared
+            UseDatabase(strB)
+            Assert.Equal("Sync Song", SongTitles())
+            Assert.True(Synchronise())
+            Assert.Equal("Sync Song (edited on A)", SongTitles())
+            Assert.Equal("Keeper", ReturnKeyValue("select C.Surname from Resources R join ResourceUsers U on U.ResourceID = R.ID join Contacts C on C.ID = U.ContactID where R.Description = 'Sync projector'"))
+
+            ' Admin > Convert Sync file: the songs of the sync file become an export file the importer lists
+            Dim strCopy As String = Path.Combine(strFolder, "sync.xml")
+            File.Copy(strSyncFile, strCopy)
+            Using New MessageAnswerer("OK")
+                ConvertSyncFileIntoExportFiles(strCopy)
+            End Using
+            Dim objImport As New clsImportSongLANBEZA
+            SetPrivate(objImport, "mstrFile", Path.Combine(strFolder, "sync_songs.xml"))
+            Dim lstItems As New CheckedListBox
+            objImport.ListEntries(lstItems)
+            Assert.Equal({"Sync Song (edited on A)"}, lstItems.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
+        Finally
+            modDB.OverrideSyncFolder = ""
+            CloseProgram()
+            System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PopularityReportCountsMeetingUseAndCcliResetZeroesTheCounters()
+        StartProgram()
+        Try
+            Dim intUsed As Integer = AddSong("Used Song")
+            AddSong("Unused Song")
+            Dim objMeeting As New clsMeeting With {.MeetingDate = New Date(2026, 3, 1), .Description = "Service", .MeetingTypeID = CInt(ReturnKeyValue("select min(ID) from MeetingTypes"))}
+            objMeeting.AddItem("", intUsed, 1, "", "", "", 0, 0)
+            Assert.True(objMeeting.SaveRecord())
+            Dim objSong As New clsSong
+            objSong.LoadRecord(intUsed)
+            objSong.CCLINumber = 1234 : objSong.CCLIPrint = 3 : objSong.CCLIDigital = 1
+            Assert.True(objSong.SaveRecord())
+
+            Using frmR As New frmReports
+                frmR.Show() : Application.DoEvents()
+                For Each strReport In {"General song popularity listing", "CCLI Annual Report"}
+                    frmR.cboReportSelect.SelectedIndex = frmR.cboReportSelect.FindStringExact(strReport)
+                    Application.DoEvents()
+                    Dim lstRows = frmR.grdResults.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells("col0").Value.ToString <> "").ToList
+                    If strReport.StartsWith("General") Then
+                        Assert.Equal(2, lstRows.Count)
+                        Assert.Equal(intUsed.ToString, lstRows(0).Cells("col0").Value.ToString)
+                        Assert.Equal("1", lstRows(0).Cells(lstRows(0).Cells.Count - 1).Value.ToString)
+                    Else
+                        Assert.Equal(intUsed.ToString, lstRows.Single().Cells("col0").Value.ToString)
+                    End If
+                Next
+                Using New MessageAnswerer("Yes")
+                    frmR.cmdReset.PerformClick()
+                End Using
+            End Using
+            Assert.Equal("0|0|-1", ReturnKeyValue("select CCLIPrint || '|' || CCLIDigital || '|' || CCLIReported from Songs where ID = " & intUsed))
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,299 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports LANBEZA
+
+''' <summary>
+''' Issue 6: meetings, contacts, resources, rosters, custom messages and e-mail. Records are made
+''' through the program's own classes in the database StartProgram creates; e-mail goes to a local
+''' aiosmtpd server that each e-mail test starts itself.
+''' </summary>
+<Collection("LANBEZA")>
+Public Class MeetingsTests
+    Implements IDisposable
+
+    Private ReadOnly mqueMailOutput As New Collections.Concurrent.ConcurrentQueue(Of String)
+    Private mprcSmtp As Process
+
+    Public Sub New()
+        StartProgram()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ' a failed test may leave a pane with unsaved changes, whose question would block the close
+        For Each objControls In {MainForm.MeetingForm.MeetingControls, MainForm.ContactForm.ContactControls, MainForm.ResourceForm.ResourceControls} : objControls.SaveRequired = False : Next
+        If mprcSmtp IsNot Nothing AndAlso Not mprcSmtp.HasExited Then mprcSmtp.Kill()
+        CloseProgram()
+    End Sub
+
+    Private Shared ReadOnly Property MainForm As frmMDIMain
+        Get
+            Return Global.LANBEZA.My.MyProject.Forms.frmMDIMain
+        End Get
+    End Property
+
+    Private Shared Function AddContact(ByVal pstrFirst As String, ByVal pstrSurname As String, ByVal pstrEmail As String) As Integer
+        Dim objContact As New clsContact With {.FirstName = pstrFirst, .Surname = pstrSurname, .Email = pstrEmail, .Active = True}
+        Assert.True(objContact.SaveRecord())
+        Return objContact.ContactID
+    End Function
+
+    Private Shared Function FirstID(ByVal pstrTable As String) As Integer
+        Return CInt(ReturnKeyValue("select min(ID) from " & pstrTable))
+    End Function
+
+    ''' <summary>Runs pobjOpen, which shows a T modally, and pobjAction on that T once it is shown.</summary>
+    Private Shared Sub WithDialog(Of T As Form)(ByVal pobjOpen As Action, ByVal pobjAction As Action(Of T))
+        Dim excAction As Exception = Nothing
+        Using tmrWait As New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler tmrWait.Tick, Sub()
+                                         Dim frmFound As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                         If frmFound Is Nothing Then Exit Sub
+                                         tmrWait.Stop()
+                                         Try
+                                             pobjAction(frmFound)
+                                         Catch ex As Exception
+                                             excAction = ex
+                                         End Try
+                                         If frmFound.DialogResult = DialogResult.None Then frmFound.DialogResult = DialogResult.Cancel
+                                     End Sub
+            tmrWait.Start()
+            pobjOpen()
+        End Using
+        If excAction IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, excAction)
+    End Sub
+
+    ''' <summary>Starts aiosmtpd on a free local port and points the program's SMTP settings at it.</summary>
+    Private Sub StartSmtpServer()
+        Dim lsnFree As New TcpListener(IPAddress.Loopback, 0)
+        lsnFree.Start()
+        Dim intPort As Integer = CType(lsnFree.LocalEndpoint, IPEndPoint).Port
+        lsnFree.Stop()
+        Dim strPython As String = If(File.Exists("/usr/bin/python3"), "/usr/bin/python3", "python3")
+        mprcSmtp = New Process With {.StartInfo = New ProcessStartInfo(strPython, "-u -m aiosmtpd -n -c aiosmtpd.handlers.Debugging -l 127.0.0.1:" & intPort) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}}
+        AddHandler mprcSmtp.OutputDataReceived, Sub(s, e) mqueMailOutput.Enqueue(e.Data)
+        mprcSmtp.Start()
+        mprcSmtp.BeginOutputReadLine()
+        mprcSmtp.BeginErrorReadLine()
+        For intTry As Integer = 1 To 100
+            Try
+                Using tcpProbe As New TcpClient("127.0.0.1", intPort)
+                End Using
+                Exit For
+            Catch ex As SocketException
+                Threading.Thread.Sleep(200)
+            End Try
+        Next
+        With INIFile.SMTP
+            .Server = "127.0.0.1" : .Port = intPort : .Email = "office@church.example"
+            .Password = "" : .UseSSL = False : .MaxRecipients = 0
+        End With
+    End Sub
+
+    ''' <summary>Waits (pumping messages) until the server has printed pintCount messages; returns them.</summary>
+    Private Function ReceivedMessages(ByVal pintCount As Integer) As String()
+        Dim dteEnd As Date = Now.AddSeconds(60)
+        Dim astrMessages() As String
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(100)
+            astrMessages = String.Join(vbLf, mqueMailOutput).Split({"---------- MESSAGE FOLLOWS ----------"}, StringSplitOptions.None).Skip(1).ToArray
+        Loop Until (astrMessages.Length >= pintCount AndAlso astrMessages.Last.Contains("END MESSAGE")) OrElse Now > dteEnd
+        Return astrMessages
+    End Function
+
+    ''' <summary>The decoded content of the MIME part whose headers name pstrName (or hold it).</summary>
+    Private Shared Function MimePart(ByVal pstrMessage As String, ByVal pstrName As String) As String
+        Dim strText As String = pstrMessage.Replace(vbCr, "")
+        Dim intStart As Integer = strText.IndexOf(pstrName)
+        Dim intHeadStart As Integer = strText.LastIndexOf(vbLf & "--", intStart)
+        Dim intBody As Integer = strText.IndexOf(vbLf & vbLf, intStart) + 2
+        Dim strBody As String = strText.Substring(intBody, strText.IndexOf(vbLf & "--", intBody) - intBody)
+        If Not strText.Substring(intHeadStart, intBody - intHeadStart).ToLower.Contains("base64") Then Return strBody
+        Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(strBody.Replace(vbLf, "")))
+    End Function
+
+    <Fact>
+    Public Sub MeetingItemsAndTeamKeepTheirOrderThroughSaveAndLoad()
+        Dim intAnn As Integer = AddContact("Ann", "Smith", ""), intBob As Integer = AddContact("Bob", "Jones", "")
+        Dim objMeeting As New clsMeeting With {.Description = "Morning", .MeetingTypeID = FirstID("MeetingTypes"), .MeetingDate = Today.AddDays(7), .Theme = "Grace"}
+        objMeeting.AddItem("Welcome", 0, GetUnspecifiedItemTypeID(), "", "", "", 0, 0)
+        objMeeting.AddItem("Notices", 0, GetUnspecifiedItemTypeID(), "", "", "", 0, 0)
+        ' Bob before Ann: the reverse of their IDs, so only Sequence can give this order back
+        objMeeting.AddTeamMember("Jones, Bob", intBob, "Leader", LookForRoleType("Leader"))
+        objMeeting.AddTeamMember("Smith, Ann", intAnn, "Piano", LookForRoleType("Piano"))
+        Assert.True(objMeeting.SaveRecord())
+        Dim objLoaded As New clsMeeting
+        Assert.True(objLoaded.LoadRecord(objMeeting.MeetingID))
+        Assert.Equal({"Morning", "Grace"}, {objLoaded.Description, objLoaded.Theme})
+        Assert.Equal({"Welcome", "Notices"}, objLoaded.MeetingItems.Select(Function(i) i.Description))
+        Assert.Equal({intBob, intAnn}, objLoaded.MeetingTeam.Select(Function(m) m.ContactID))
+        Assert.Equal({1, 2}, objLoaded.MeetingTeam.Select(Function(m) m.Sequence))
+        Assert.Equal("Piano", objLoaded.MeetingTeam(1).Role)
+    End Sub
+
+    <Fact>
+    Public Sub RosterEmailSendsEachContactTheirOwnDatesWithThePdfRoster()
+        StartSmtpServer()
+        Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example"), intBob As Integer = AddContact("Bob", "Jones", "bob@church.example")
+        Dim dteAnn As Date = Today.AddDays(7), dteBob As Date = Today.AddDays(14)
+        Dim objRoster As New clsRoster With {.RosterName = "Music team"}
+        objRoster.AddItem(dteAnn, FirstID("MeetingTypes"), intAnn, LookForRoleType("Piano"))
+        objRoster.AddItem(dteBob, FirstID("MeetingTypes"), intBob, LookForRoleType("Leader"))
+        Assert.True(objRoster.SaveRecords())
+        Using frmSend As New frmRosterEmail With {.RosterID = objRoster.RosterID}
+            frmSend.Show()
+            frmSend.chkAttach.Checked = True
+            Application.DoEvents()
+            Assert.True(frmSend.lstContacts.CheckedItems.Count = 2, String.Join("|", frmSend.lstContacts.Items.Cast(Of Object)) & "|" & frmSend.dtpStartDate.Value & "|" & frmSend.dtpEndDate.Value)
+            Assert.Equal(2, frmSend.SendRosterEmails())
+            Assert.Equal("", frmSend.SendErrors)
+        End Using
+        Dim astrMessages() As String = ReceivedMessages(2)
+        Assert.True(astrMessages.Length = 2, String.Join(vbLf, mqueMailOutput))
+        For Each objCase In {New With {.Mail = "ann@church.example", .Mine = dteAnn, .Role = "Piano", .Other = "Leader"},
+                             New With {.Mail = "bob@church.example", .Mine = dteBob, .Role = "Leader", .Other = "Piano"}}
+            Dim strMessage As String = astrMessages.Single(Function(m) m.Contains("To: ") AndAlso m.Contains(objCase.Mail))
+            Dim strBody As String = MimePart(strMessage, "text/plain")
+            Assert.Contains(objCase.Mine.ToString(gsDateFormat) & " " & ReturnKeyValue("select Description from MeetingTypes where ID = " & FirstID("MeetingTypes")), strBody)
+            Assert.Contains(objCase.Role, strBody)
+            Assert.DoesNotContain(objCase.Other, strBody)
+            Assert.StartsWith("%PDF", MimePart(strMessage, "Music team.pdf"))
+        Next
+        Assert.Equal("2", ReturnKeyValue("select count(*) from Emails where Status = 'Sent'"))
+    End Sub
+
+    <Fact>
+    Public Sub ResourceHolderChosenInSelectContactIsSavedAndFoundByTypeAndContactSearch()
+        Dim intAnn As Integer = AddContact("Ann", "Smith", ""), intBob As Integer = AddContact("Bob", "Jones", "")
+        Dim intType As Integer = FirstID("ResourceTypes")
+        Dim objOther As New clsResource With {.Description = "Hymn books", .ResourceTypeID = intType, .Purchased = Today, .LastMaintenance = gdteNull, .NextMaintenance = gdteNull}
+        objOther.AddContact(intAnn)
+        Assert.True(objOther.SaveRecord())
+        Dim objResource As New clsResource With {.Description = "Projector", .ResourceTypeID = intType, .Purchased = Today, .LastMaintenance = gdteNull, .NextMaintenance = gdteNull}
+        objResource.AddContact(intAnn)
+        Assert.True(objResource.SaveRecord())
+        ' held by: Ann -> Bob through frmSelectContact, then saved from the resource pane
+        MainForm.StackView1.SelectItem(3)
+        MainForm.ctlResourceControl.List.RefreshList(objResource.ResourceID.ToString, False)
+        Dim astrTicked() As String = Nothing
+        WithDialog(Of frmSelectContact)(Sub() CallPrivate(MainForm.ResourceForm, "lnkEditHeldBy_LinkClicked", Nothing, Nothing),
+                                        Sub(f)
+                                           astrTicked = f.SelectedContacts.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
+                                           For intItem As Integer = 0 To f.lstContacts.Items.Count - 1
+                                               f.lstContacts.SetItemChecked(intItem, CType(f.lstContacts.Items(intItem), clsListItem).IntegerValue = intBob)
+                                           Next
+                                           f.cmdOK.PerformClick()
+                                       End Sub)
+        Assert.Equal({intAnn.ToString}, astrTicked)
+        CallPrivate(MainForm.ResourceForm, "cmdResourceSave_Click", Nothing, EventArgs.Empty)
+        Dim objLoaded As New clsResource
+        Assert.True(objLoaded.LoadRecord(objResource.ResourceID))
+        Assert.Equal({intBob}, objLoaded.Contacts.Select(Function(c) c.ContactID))
+        ' advanced search with a type and a contact chosen
+        WithDialog(Of frmResourceSearch)(Sub() CallPrivate(MainForm.ctlResourceControl, "cmdSearchAdv_Click", Nothing, EventArgs.Empty),
+                                         Sub(f)
+                                            f.cboType.SelectedIndex = f.cboType.Items.Cast(Of clsListItem).ToList.FindIndex(Function(i) i.IntegerValue = intType)
+                                            f.cboContacts.SelectedIndex = f.cboContacts.Items.Cast(Of clsListItem).ToList.FindIndex(Function(i) i.IntegerValue = intBob)
+                                            f.cmdOK_Click(Nothing, EventArgs.Empty)
+                                        End Sub)
+        Assert.Equal({objResource.ResourceID}, MainForm.ctlResourceControl.List.Items.Cast(Of clsListItem).Select(Function(i) i.IntegerValue))
+    End Sub
+
+    <Fact>
+    Public Sub MeetingEmailAddsTypedRecipientWithEnterAndItsXmlExportImportsBack()
+        StartSmtpServer()
+        Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example")
+        Dim objMeeting As New clsMeeting With {.Description = "Evening", .MeetingTypeID = FirstID("MeetingTypes"), .MeetingDate = Today.AddDays(3)}
+        objMeeting.AddItem("Opening prayer", 0, GetUnspecifiedItemTypeID(), "", "", "", 0, 0)
+        objMeeting.AddTeamMember("Smith, Ann", intAnn, "Piano", LookForRoleType("Piano"))
+        Assert.True(objMeeting.SaveRecord())
+        Dim strXml As String
+        Using frmMail As New frmEmail With {.MeetingID = objMeeting.MeetingID}
+            frmMail.Show()
+            Application.DoEvents()
+            CallPrivate(frmMail, "lblNewAddress_Click", frmMail.lblNewAddress, EventArgs.Empty)
+            frmMail.optCc.Checked = True
+            frmMail.cboName.Text = "Treasurer"
+            frmMail.txtEmail.Text = "treasurer@church.example"
+            CallPrivate(frmMail, "txtEmail_KeyDown", frmMail.txtEmail, New KeyEventArgs(Keys.Enter))
+            Assert.Equal({"To:" & vbTab & "Smith, Ann" & vbTab & "ann@church.example", "Cc:" & vbTab & "Treasurer" & vbTab & "treasurer@church.example"},
+                         frmMail.lstRecipients.Items.Cast(Of Object).Select(Function(i) i.ToString))
+            frmMail.cboAddAttachments.SelectedIndex = 4
+            CallPrivate(frmMail, "cmdAddAttachment_Click", Nothing, EventArgs.Empty)
+            Assert.Equal("xml:meeting:" & objMeeting.MeetingID, CType(frmMail.lstAttachments.Items(0), clsListItem).Value)
+            frmMail.chkZIP.Checked = False
+            ' Send as the user does: Yes to every question, OK to the "sent" box of the send thread
+            Using tmrAnswer As New Windows.Forms.Timer With {.Interval = 200}
+                AddHandler tmrAnswer.Tick, Sub()
+                                               For Each frmBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.FullName.Contains("MessageBox")).ToList
+                                                   frmBox.DialogResult = DialogResult.Yes
+                                               Next
+                                           End Sub
+                tmrAnswer.Start()
+                frmMail.cmdOK.PerformClick()
+                Dim astrMessages() As String = ReceivedMessages(1)
+                Assert.Single(astrMessages)
+                Assert.Contains("treasurer@church.example", astrMessages(0))
+                strXml = MimePart(astrMessages(0), "meeting_export_" & objMeeting.MeetingID & ".xml")
+                Dim dteEnd As Date = Now.AddSeconds(20)
+                Do Until frmMail.DialogResult = DialogResult.OK OrElse Now > dteEnd
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(100)
+                Loop
+                Assert.Equal(DialogResult.OK, frmMail.DialogResult)
+            End Using
+        End Using
+        ' well-formed, rooted in <meetings>, and read back by the meeting importer
+        Dim xmlDoc As New Xml.XmlDocument
+        xmlDoc.LoadXml(strXml)
+        Assert.Equal("meetings", xmlDoc.DocumentElement.Name)
+        Assert.True(objMeeting.DeleteRecord(objMeeting.MeetingID, True))
+        Dim strFile As String = Path.Combine(Path.GetTempPath, "lanbeza-meeting-" & Guid.NewGuid.ToString("N") & ".xml")
+        File.WriteAllText(strFile, strXml)
+        gblnSuppressMessages = True
+        Try
+            Dim objImport As New clsImportMeetingLANBEZA
+            SetPrivate(objImport, "mstrFile", strFile)
+            Using lstEntries As New CheckedListBox
+                objImport.ListEntries(lstEntries)
+                Assert.Equal(1, lstEntries.CheckedItems.Count)
+                objImport.ImportData(lstEntries)
+            End Using
+            Assert.False(objImport.Abort)
+        Finally
+            gblnSuppressMessages = False
+            File.Delete(strFile)
+        End Try
+        Dim objImported As New clsMeeting
+        Assert.True(objImported.LoadRecord(CInt(ReturnKeyValue("select ID from Meetings where Description = 'Evening'"))))
+        Assert.Equal({"Opening prayer"}, objImported.MeetingItems.Select(Function(i) i.Description))
+        Assert.Equal({intAnn}, objImported.MeetingTeam.Select(Function(m) m.ContactID))
+    End Sub
+
+    <Fact>
+    Public Sub ClearAllFormDataDropsTheMainWindowsMeetingCopy()
+        Dim frmMeetingPane As frmMeeting = MainForm.MeetingForm
+        SetPrivate(frmMeetingPane, "mcMeetingCopy", New clsMeeting)
+        CallPrivate(MainForm, "ClearAllFormData")
+        Assert.Null(GetPrivate(frmMeetingPane, "mcMeetingCopy"))
+    End Sub
+
+    <Fact>
+    Public Sub CustomMessageSavedFromItsWindowLoadsBack()
+        Using frmMessages As New frmCustomMessages
+            frmMessages.Show()
+            CallPrivate(frmMessages, "cmdNew_Click", Nothing, EventArgs.Empty)
+            frmMessages.txtName.Text = "Welcome"
+            frmMessages.txtTitle.Text = "Welcome to church"
+            frmMessages.txtSubTitle.Text = "Glad you are here"
+            frmMessages.txtMessage.Text = "Please turn off your phones."
+            CallPrivate(frmMessages, "cmdSave_Click", Nothing, EventArgs.Empty)
+            Dim objMessage As New clsCustomMessage
+            Assert.True(objMessage.LoadRecord(CInt(GetPrivate(frmMessages, "mintMsgID"))))
+            Assert.Equal({"Welcome", "Welcome to church", "Glad you are here", "Please turn off your phones."},
+                         {objMessage.Name, objMessage.Title, objMessage.SubTitle, objMessage.Content})
+        End Using
+    End Sub
+End Class
