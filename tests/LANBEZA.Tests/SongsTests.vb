@@ -295,4 +295,28 @@ Public Class SongsTests
             CloseProgram()
         End Try
     End Sub
+    ''' <summary>
+    ''' The CCLI download window reads SongSelect's results page with GetHTMLElement and
+    ''' GetHTMLHRef (it needs a browser engine to get there): each result piece in turn, and the
+    ''' song link in it, whatever the case of the markup.
+    ''' </summary>
+    <Fact>
+    Public Sub SearchResultsPageGivesEachSongsPieceAndLink()
+        Dim strPage As String = "<html><SECTION class=""page-section results""><div class=""song-result""><A class=""x"" href=""#top"">top</A>" &
+            "<a href=""/Songs/1234567/amazing-grace?x=1&amp;y=2"">Amazing Grace</a></div>" &
+            "<div class=""song-result""><a href=""/Songs/7654321/be-thou"">Be Thou</a></div></section></html>"
+        Dim intPos As Integer = 0
+        Dim strResults As String = GetHTMLElement(strPage, "<section class=""page-section", "</section>", intPos)
+        Assert.Equal(6, intPos)
+        Dim astrLinks As New List(Of String)
+        Dim intResult As Integer = 0
+        Do
+            Dim strResult As String = GetHTMLElement(strResults, "<div class=""song-result""", "</div>", intResult)
+            If strResult = "" Then Exit Do
+            intResult += 1
+            astrLinks.Add(GetHTMLHRef(GetHTMLElement(strResult, "<a ", "href=""/Songs/", "</a>", 0)))
+        Loop
+        Assert.Equal({"/Songs/1234567/amazing-grace?x=1&y=2", "/Songs/7654321/be-thou"}, astrLinks)
+        Assert.Equal(-1, intResult)
+    End Sub
 End Class
