@@ -1628,6 +1628,12 @@ Public Class clsTests
       DBConnect(False)
       DBConnect(True)
       frmMDIMain.InitialiseDatabaseConnection()
+      ' Sync dates have 1-second resolution: wait so the changes in t_51 to t_54 are dated after
+      ' the upgrade's SyncDate, or they are not sent (ChangeDate > SyncDate fails).
+      dtmImportMsg = DateTime.Now
+      Do While DateTime.Now <= dtmImportMsg.AddSeconds(2)
+        Application.DoEvents()
+      Loop
 
       'add pointer for deletion later
       mstrFiles.Add(Path.Combine(mstrTempPath, "test.db.bak"))

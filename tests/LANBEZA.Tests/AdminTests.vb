@@ -238,7 +238,7 @@ Public Class AdminTests
         End Try
     End Sub
 
-    <Fact(Skip:="Passes (49 of 51; t_42, t_57 known), but after t_57 a disposed frmSyncProcess raises a late error that blocks the next test")>
+    <Fact>
     Public Sub FunctionalSelfTestPassesOnAScratchDatabase()
         StartProgram()
         Try
@@ -248,13 +248,14 @@ Public Class AdminTests
             Dim objTests As New clsTests
             AddHandler objTests.Complete, Sub(s, f) intPassed = s
             Answering(Sub() objTests.DoTests())
+            ' t_42 reads verses from an installed Bible, which a scratch machine has none of
             Dim astrFailed() As String = If(File.Exists(strResults), File.ReadAllLines(strResults), {}) _
                 .Where(Function(l) l.StartsWith("t_") And Not l.EndsWith(" passed")).Select(Function(l) l.Split(" "c)(0)) _
-                .Except({"t_42_Bible_References", "t_57_Sync_SyncDestination"}).ToArray()
+                .Except({"t_42_Bible_References"}).ToArray()
             Assert.Empty(astrFailed)
-            Assert.True(intPassed >= 49, intPassed.ToString & " passed")
+            Assert.True(intPassed >= 50, intPassed.ToString & " passed")
         Finally
-            ' a step that throws inside a sync (t_57 now) leaves modDB's transaction open, and its
+            ' a step that throws inside a sync leaves modDB's transaction open, and its
             ' forms' late errors show message boxes: both are answered before the program closes
             Answering(Sub()
                           If TransactionActive Then TerminateTransaction()
