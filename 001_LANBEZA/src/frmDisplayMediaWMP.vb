@@ -38,15 +38,6 @@ Public Class frmDisplayMediaWMP
         If IsHandleCreated AndAlso Visible Then BeginInvoke(New MethodInvoker(AddressOf ReportAbort))
     End Sub
 
-    Private Sub ReportAbort()
-        If IsDisposed OrElse Not Visible OrElse SkipEvents Then Exit Sub
-        If EndType = 1 Then
-            Fire_PreviousPage()
-        Else
-            Fire_MediaEnded()
-        End If
-    End Sub
-
     Public Overrides Sub Pause()
         wmpPlayer.Ctlcontrols.pause()
     End Sub

@@ -173,6 +173,19 @@ Public Class frmMedia
 
     End Sub
 
+    ''' <summary>
+    ''' After a player's AbortPlayback: reports MediaEnded or PreviousPage (by EndType) only when
+    ''' the window is still showing once the caller has finished (a key press).
+    ''' </summary>
+    Protected Sub ReportAbort()
+        If IsDisposed OrElse Not Visible OrElse SkipEvents Then Exit Sub
+        If EndType = 1 Then
+            Fire_PreviousPage()
+        Else
+            Fire_MediaEnded()
+        End If
+    End Sub
+
 #End Region
 
 #Region "Window to accept keys for stopping or going back"
