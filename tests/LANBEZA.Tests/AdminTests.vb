@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports LANBEZA
 
 ''' <summary>
@@ -12,46 +11,9 @@ Public Class AdminTests
 
     Private ReadOnly mlstMessages As New List(Of String)
 
-    Private Shared Function AllControls(ByVal pctlParent As Control) As IEnumerable(Of Control)
-        Return pctlParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
-    ''' <summary>
-    ''' Runs a job while a timer answers what it opens: a message box (text kept in mlstMessages)
-    ''' with Yes or OK, a file dialog with pstrFile, any other dialog through pfnForm (True once
-    ''' handled). After 60 seconds every dialog is cancelled, so that a test never hangs.
-    ''' </summary>
+    ''' <summary>Runs a job while its dialogs are answered (Dialogs.Answering), keeping the message texts.</summary>
     Private Sub Answering(ByVal pAction As Action, Optional ByVal pstrFile As String = "", Optional ByVal pfnForm As Func(Of Form, Boolean) = Nothing)
-        Dim lstDone As New List(Of Form)
-        Dim datGiveUp As Date = Now.AddSeconds(60)
-        Dim tmrAnswer As New Timer With {.Interval = 150}
-        AddHandler tmrAnswer.Tick,
-            Sub()
-                For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If Not frm.Visible OrElse lstDone.Contains(frm) OrElse TypeOf frm Is frmMDIMain Then Continue For
-                    Dim frmDialog As Form = frm
-                    Dim lstButtons = AllControls(frm).OfType(Of Button).ToList()
-                    If Now > datGiveUp Then
-                        lstDone.Add(frm) : frm.BeginInvoke(Sub() frmDialog.DialogResult = DialogResult.Cancel)
-                    ElseIf frm.GetType.Name = "MessageBoxForm" Then
-                        mlstMessages.Add(CStr(frm.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)))
-                        Dim btnAnswer As Button = lstButtons.OrderBy(Function(b) If(b.Text.Replace("&", "") = "Yes", 0, If(b.Text = "OK", 1, 2))).First()
-                        lstDone.Add(frm) : frm.BeginInvoke(Sub() btnAnswer.PerformClick())
-                    ElseIf AllControls(frm).Any(Function(c) c.GetType.Name.Contains("FileView")) Then
-                        AllControls(frm).OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = pstrFile
-                        Dim btnOpen As Button = lstButtons.First(Function(b) {"open", "save"}.Contains(b.Text.Replace("&", "").ToLower))
-                        lstDone.Add(frm) : frm.BeginInvoke(Sub() btnOpen.PerformClick())
-                    ElseIf pfnForm IsNot Nothing AndAlso pfnForm(frm) Then
-                        lstDone.Add(frm)
-                    End If
-                Next
-            End Sub
-        tmrAnswer.Start()
-        Try
-            pAction()
-        Finally
-            tmrAnswer.Dispose()
-        End Try
+        Dialogs.Answering(pAction, pstrFile, pfnForm, mlstMessages)
     End Sub
 
     Private Shared Sub AddSongs(ByVal pintCount As Integer, Optional ByVal pstrThemes As String = "")
@@ -219,11 +181,12 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub UnhandledExceptionIsLoggedWithAScreenshot()
+    Public Sub ExceptionIsLoggedWithAScreenshotAndFeedbackAndTheReportReachSupportByEmail()
         StartProgram()
         Dim strFolder As String = UnhandledExceptionManager.GetApplicationPath()
         Dim strLog As String = Path.Combine(strFolder, "UnhandledExceptionLog.txt")
         Dim strPicture As String = Path.Combine(strFolder, "UnhandledException.png")
+        Dim objMail As New MailCatcher
         Try
             File.Delete(strLog) : File.Delete(strPicture)
             Answering(Sub() UnhandledExceptionManager.HandleException(New InvalidOperationException("Scratch failure from AdminTests")))
@@ -232,9 +195,41 @@ Public Class AdminTests
             Using bmpScreen As New Drawing.Bitmap(strPicture)
                 Assert.True(bmpScreen.Width > 0)
             End Using
+
+            For Each mnuSend As ToolStripMenuItem In {MainForm.mnuHelpSendFeedBack, MainForm.mnuHelpSendException}
+                Answering(Sub() mnuSend.PerformClick(), "", AddressOf Dialogs.SendEmail)
+            Next
+            Dim astrMessages() As String = objMail.ReceivedMessages(2)
+            Assert.Equal(2, astrMessages.Length)
+            Assert.All(astrMessages, Sub(m) Assert.Contains("support@songplanner.example", m))
+            Assert.Contains("The song list is very helpful.", astrMessages(0))
+            ' the report's two files travel zipped, and a zip keeps its entry names as they are
+            Dim strZip As String = MailCatcher.MimePart(astrMessages(1), "name=files_1.zip")
+            Assert.Contains("UnhandledExceptionLog.txt", strZip)
+            Assert.Contains("UnhandledException.png", strZip)
         Finally
+            objMail.Dispose()
             CloseProgram()
             File.Delete(strLog) : File.Delete(strPicture)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCheckAndUpdateWindowReportThatTheSiteCannotBeReached()
+        StartProgram()
+        Try
+            Dim datLast As Date = INIFile.LastCheckDate
+            Answering(Sub() MainForm.mnuHelpUpdates.PerformClick())
+            Assert.Contains("look for updates", mlstMessages.Single())
+            Assert.Equal(datLast, INIFile.LastCheckDate)
+            Dim dlgResult As DialogResult
+            Using frmUpdate As New frmLANBEZAUpdate
+                Answering(Sub() dlgResult = frmUpdate.ShowDialog())
+            End Using
+            Assert.Equal(DialogResult.Cancel, dlgResult)
+            Assert.Contains("download the new version", mlstMessages.Last())
+        Finally
+            CloseProgram()
         End Try
     End Sub
 
@@ -244,16 +239,29 @@ Public Class AdminTests
         Try
             Dim strResults As String = Path.Combine(Path.GetTempPath(), "test results.txt")
             File.Delete(strResults)
+            ' t_42 reads the last verse of every book, so a Bible with every verse is made first
+            CheckForBibleClass()
+            Dim strText As String = Path.Combine(gstrUserDataPath, "every-verse.txt")
+            Using swText As New StreamWriter(strText)
+                For intBook As Integer = 1 To BibleStructure.TotalBooks
+                    For intChapter As Integer = 1 To BibleStructure.GetBookChapters(intBook)
+                        For intVerse As Integer = 1 To BibleStructure.GetBookChapterVerses(intBook, intChapter)
+                            swText.WriteLine(BibleStructure.BookName(intBook, False) & " " & intChapter & ":" & intVerse & " Verse text")
+                        Next
+                    Next
+                Next
+            End Using
+            Answering(Sub() ProcessBibleTextFile(Nothing, strText, "Every Verse", "EVV", "", ""))
+            GetBibleList()
+            CurrentBible = "EVV"
             Dim intPassed As Integer
             Dim objTests As New clsTests
             AddHandler objTests.Complete, Sub(s, f) intPassed = s
             Answering(Sub() objTests.DoTests())
-            ' t_42 reads verses from an installed Bible, which a scratch machine has none of
             Dim astrFailed() As String = If(File.Exists(strResults), File.ReadAllLines(strResults), {}) _
-                .Where(Function(l) l.StartsWith("t_") And Not l.EndsWith(" passed")).Select(Function(l) l.Split(" "c)(0)) _
-                .Except({"t_42_Bible_References"}).ToArray()
+                .Where(Function(l) l.StartsWith("t_") And Not l.EndsWith(" passed")).Select(Function(l) l.Split(" "c)(0)).ToArray()
             Assert.Empty(astrFailed)
-            Assert.True(intPassed >= 50, intPassed.ToString & " passed")
+            Assert.True(intPassed >= 51, intPassed.ToString & " passed")
         Finally
             ' a step that throws inside a sync leaves modDB's transaction open, and its
             ' forms' late errors show message boxes: both are answered before the program closes

@@ -85,6 +85,38 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub PrintingAChordSheetCountsACcliMusicCopyButAMeetingDocumentCountsNone()
+        StartProgram()
+        Try
+            Dim intSong As Integer = AddSong("Printed Song")
+            Dim objMeeting As New clsMeeting With {.Description = "Printed Meeting", .MeetingTypeID = CInt(ReturnKeyValue("select min(ID) from MeetingTypes")), .MeetingDate = Today}
+            Assert.True(objMeeting.SaveRecord())
+            Using objAnswers As New MessageAnswerer("OK")
+                gcUpdateCCLI.Reset()
+                Using frmCreate As New frmCreateDocument
+                    frmCreate.LoadSong(intSong, "ChordSheet")
+                    frmCreate.Show()
+                    frmCreate.cmdPrint.PerformClick()
+                End Using
+                Assert.True(gcUpdateCCLI.UpdateList.Single().Music)
+                Assert.Equal(intSong, gcUpdateCCLI.UpdateList.Single().SongID)
+
+                gcUpdateCCLI.Reset()
+                Using frmCreate As New frmCreateDocument
+                    frmCreate.LoadMeeting(objMeeting.MeetingID)
+                    frmCreate.Show()
+                    frmCreate.cmdPrint.PerformClick()
+                    Assert.True(frmCreate.Done)
+                End Using
+                Assert.False(gcUpdateCCLI.PendingUpdates)
+                Assert.Empty(objAnswers.Titles)
+            End Using
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EachSongImporterReadsOneMadeFile()
         StartProgram()
         gblnSuppressMessages = True
@@ -147,6 +179,33 @@ Public Class ImportSyncTests
             Assert.Equal("LP Author|LP Copyright|4755|LP Book|LP verse line", ReturnKeyValue("select AuthorWords || '|' || Copyright || '|' || CCLI || '|' || Source || '|' || Words from Songs where Title = 'LP Song'"))
         Finally
             gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FailedImportRollsBackAndSendsTheFileToSupport()
+        StartProgram()
+        Dim strFolder As String = NewFolder("broken")
+        Dim objMail As New MailCatcher
+        Try
+            ' the list finds a title in any case, the import only in the rule's: b.chopro's song has no
+            ' title there, which stops the whole batch, and the song before it is rolled back
+            File.WriteAllText(Path.Combine(strFolder, "a.chopro"), "{title: Whole Song}" & vbLf & "[G]Whole [C]line" & vbLf)
+            File.WriteAllText(Path.Combine(strFolder, "b.chopro"), "{Title: Capital Song}" & vbLf & "[G]Capital [C]line" & vbLf)
+            Dim lstMessages As New List(Of String)
+            Dialogs.Answering(Sub()
+                                  With New clsImportChordPro : .AutoRun = True : .PassControl(strFolder) : End With
+                              End Sub, "", AddressOf Dialogs.SendEmail, lstMessages)
+            Assert.Contains("No records have been imported", lstMessages.First())
+            Assert.Equal(0, CInt(ReturnKeyValue("select count(*) from Songs")))
+            Dim strMessage As String = objMail.ReceivedMessages(1).Single()
+            Assert.Contains("support@software-help.example", strMessage)
+            Assert.Contains("Error Importing from ChordPro", strMessage)
+            Assert.Contains("b.chopro", MailCatcher.MimePart(strMessage, "name=files_1.zip"))
+        Finally
+            objMail.Dispose()
             CloseProgram()
             Directory.Delete(strFolder, True)
         End Try

@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
 Imports LANBEZA
 
 ''' <summary>
@@ -12,8 +10,7 @@ Imports LANBEZA
 Public Class MeetingsTests
     Implements IDisposable
 
-    Private ReadOnly mqueMailOutput As New Collections.Concurrent.ConcurrentQueue(Of String)
-    Private mprcSmtp As Process
+    Private mobjMail As MailCatcher
 
     Public Sub New()
         StartProgram()
@@ -22,7 +19,7 @@ Public Class MeetingsTests
     Public Sub Dispose() Implements IDisposable.Dispose
         ' a failed test may leave a pane with unsaved changes, whose question would block the close
         For Each objControls In {MainForm.MeetingForm.MeetingControls, MainForm.ContactForm.ContactControls, MainForm.ResourceForm.ResourceControls} : objControls.SaveRequired = False : Next
-        If mprcSmtp IsNot Nothing AndAlso Not mprcSmtp.HasExited Then mprcSmtp.Kill()
+        If mobjMail IsNot Nothing Then mobjMail.Dispose()
         CloseProgram()
     End Sub
 
@@ -63,57 +60,6 @@ Public Class MeetingsTests
         If excAction IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, excAction)
     End Sub
 
-    ''' <summary>Starts aiosmtpd on a free local port and points the program's SMTP settings at it.</summary>
-    Private Sub StartSmtpServer()
-        Dim lsnFree As New TcpListener(IPAddress.Loopback, 0)
-        lsnFree.Start()
-        Dim intPort As Integer = CType(lsnFree.LocalEndpoint, IPEndPoint).Port
-        lsnFree.Stop()
-        Dim strPython As String = If(File.Exists("/usr/bin/python3"), "/usr/bin/python3", "python3")
-        mprcSmtp = New Process With {.StartInfo = New ProcessStartInfo(strPython, "-u -m aiosmtpd -n -c aiosmtpd.handlers.Debugging -l 127.0.0.1:" & intPort) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}}
-        AddHandler mprcSmtp.OutputDataReceived, Sub(s, e) mqueMailOutput.Enqueue(e.Data)
-        mprcSmtp.Start()
-        mprcSmtp.BeginOutputReadLine()
-        mprcSmtp.BeginErrorReadLine()
-        For intTry As Integer = 1 To 100
-            Try
-                Using tcpProbe As New TcpClient("127.0.0.1", intPort)
-                End Using
-                Exit For
-            Catch ex As SocketException
-                Threading.Thread.Sleep(200)
-            End Try
-        Next
-        With INIFile.SMTP
-            .Server = "127.0.0.1" : .Port = intPort : .Email = "office@church.example"
-            .Password = "" : .UseSSL = False : .MaxRecipients = 0
-        End With
-    End Sub
-
-    ''' <summary>Waits (pumping messages) until the server has printed pintCount messages; returns them.</summary>
-    Private Function ReceivedMessages(ByVal pintCount As Integer) As String()
-        Dim dteEnd As Date = Now.AddSeconds(60)
-        Dim astrMessages() As String
-        Do
-            Application.DoEvents()
-            Threading.Thread.Sleep(100)
-            astrMessages = String.Join(vbLf, mqueMailOutput).Split({"---------- MESSAGE FOLLOWS ----------"}, StringSplitOptions.None).Skip(1).ToArray
-        Loop Until (astrMessages.Length >= pintCount AndAlso astrMessages.Last.Contains("END MESSAGE")) OrElse Now > dteEnd
-        Return astrMessages
-    End Function
-
-    ''' <summary>The decoded content of the MIME part whose headers name pstrName (or hold it).</summary>
-    Private Shared Function MimePart(ByVal pstrMessage As String, ByVal pstrName As String) As String
-        Dim strText As String = pstrMessage.Replace(vbCr, "")
-        Dim intStart As Integer = strText.IndexOf(pstrName)
-        Dim intHeadStart As Integer = strText.LastIndexOf(vbLf & "--", intStart)
-        Dim intBody As Integer = strText.IndexOf(vbLf & vbLf, intStart) + 2
-        Dim strBody As String = strText.Substring(intBody, strText.IndexOf(vbLf & "--", intBody) - intBody)
-        If Not strText.Substring(intHeadStart, intBody - intHeadStart).ToLower.Contains("base64") Then Return strBody
-        Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(strBody.Replace(vbLf, "")))
-    End Function
-
     <Fact>
     Public Sub MeetingItemsAndTeamKeepTheirOrderThroughSaveAndLoad()
         Dim intAnn As Integer = AddContact("Ann", "Smith", ""), intBob As Integer = AddContact("Bob", "Jones", "")
@@ -135,7 +81,7 @@ Public Class MeetingsTests
 
     <Fact>
     Public Sub RosterEmailSendsEachContactTheirOwnDatesWithThePdfRoster()
-        StartSmtpServer()
+        mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example"), intBob As Integer = AddContact("Bob", "Jones", "bob@church.example")
         Dim dteAnn As Date = Today.AddDays(7), dteBob As Date = Today.AddDays(14)
         Dim objRoster As New clsRoster With {.RosterName = "Music team"}
@@ -150,16 +96,16 @@ Public Class MeetingsTests
             Assert.Equal(2, frmSend.SendRosterEmails())
             Assert.Equal("", frmSend.SendErrors)
         End Using
-        Dim astrMessages() As String = ReceivedMessages(2)
-        Assert.True(astrMessages.Length = 2, String.Join(vbLf, mqueMailOutput))
+        Dim astrMessages() As String = mobjMail.ReceivedMessages(2)
+        Assert.True(astrMessages.Length = 2, String.Join(vbLf, mobjMail.Output))
         For Each objCase In {New With {.Mail = "ann@church.example", .Mine = dteAnn, .Role = "Piano", .Other = "Leader"},
                              New With {.Mail = "bob@church.example", .Mine = dteBob, .Role = "Leader", .Other = "Piano"}}
             Dim strMessage As String = astrMessages.Single(Function(m) m.Contains("To: ") AndAlso m.Contains(objCase.Mail))
-            Dim strBody As String = MimePart(strMessage, "text/plain")
+            Dim strBody As String = MailCatcher.MimePart(strMessage, "text/plain")
             Assert.Contains(objCase.Mine.ToString(gsDateFormat) & " " & ReturnKeyValue("select Description from MeetingTypes where ID = " & FirstID("MeetingTypes")), strBody)
             Assert.Contains(objCase.Role, strBody)
             Assert.DoesNotContain(objCase.Other, strBody)
-            Assert.StartsWith("%PDF", MimePart(strMessage, "Music team.pdf"))
+            Assert.StartsWith("%PDF", MailCatcher.MimePart(strMessage, "Music team.pdf"))
         Next
         Assert.Equal("2", ReturnKeyValue("select count(*) from Emails where Status = 'Sent'"))
     End Sub
@@ -203,7 +149,7 @@ Public Class MeetingsTests
 
     <Fact>
     Public Sub MeetingEmailAddsTypedRecipientWithEnterAndItsXmlExportImportsBack()
-        StartSmtpServer()
+        mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example")
         Dim objMeeting As New clsMeeting With {.Description = "Evening", .MeetingTypeID = FirstID("MeetingTypes"), .MeetingDate = Today.AddDays(3)}
         objMeeting.AddItem("Opening prayer", 0, GetUnspecifiedItemTypeID(), "", "", "", 0, 0)
@@ -233,10 +179,10 @@ Public Class MeetingsTests
                                            End Sub
                 tmrAnswer.Start()
                 frmMail.cmdOK.PerformClick()
-                Dim astrMessages() As String = ReceivedMessages(1)
+                Dim astrMessages() As String = mobjMail.ReceivedMessages(1)
                 Assert.Single(astrMessages)
                 Assert.Contains("treasurer@church.example", astrMessages(0))
-                strXml = MimePart(astrMessages(0), "meeting_export_" & objMeeting.MeetingID & ".xml")
+                strXml = MailCatcher.MimePart(astrMessages(0), "meeting_export_" & objMeeting.MeetingID & ".xml")
                 Dim dteEnd As Date = Now.AddSeconds(20)
                 Do Until frmMail.DialogResult = DialogResult.OK OrElse Now > dteEnd
                     Application.DoEvents()

@@ -295,6 +295,38 @@ Public Class PresentationTests
     End Sub
 
     <Fact>
+    Public Sub ImagePickerShowsTheImageFolderAndADoubleClickChoosesTheImage()
+        StartProgram()
+        Try
+            For Each strName As String In {"amber.png", "blue.png"}
+                Using bmpImage As New Bitmap(40, 30), grfFill As Graphics = Graphics.FromImage(bmpImage)
+                    grfFill.Clear(If(strName = "blue.png", Color.Blue, Color.Orange))
+                    bmpImage.Save(Path.Combine(INIFile.ImagePath, strName), Imaging.ImageFormat.Png)
+                End Using
+            Next
+            Dim astrShown() As String = {}
+            Dim actPick As Action(Of Form) = Sub(frmDialog)
+                                                 Dim lstTiles = CType(frmDialog, frmThumbnailViewer).ThumbnailView1.Controls.OfType(Of ImageControl)().ToList()
+                                                 If lstTiles.Count = 0 Then Exit Sub
+                                                 astrShown = lstTiles.Select(Function(t) Path.GetFileName(t.FileName)).ToArray()
+                                                 ' a double click starts with a click, which selects the tile
+                                                 Dim ctlBlue As ImageControl = lstTiles.First(Function(t) t.FileName.EndsWith("blue.png"))
+                                                 CallPrivate(ctlBlue, "_pictureBox_Click", Nothing, EventArgs.Empty)
+                                                 CallPrivate(ctlBlue, "_pictureBox_DoubleClick", Nothing, EventArgs.Empty)
+                                             End Sub
+            Using ctlImage As New ctlBackground, objAnswers As New DialogAnswerer("OK", pactOther:=actPick)
+                CallPrivate(ctlImage, "mnuImageSelect_Click", Nothing, EventArgs.Empty)
+                Assert.Equal("blue.png", ctlImage.ImageFile)
+                Dim bmpPreview As Bitmap = CType(ctlImage.pbImage.BackgroundImage, Bitmap)
+                Assert.Equal(Color.Blue.ToArgb, bmpPreview.GetPixel(bmpPreview.Width \ 2, bmpPreview.Height \ 2).ToArgb)
+            End Using
+            Assert.Contains("amber.png", astrShown)
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OverheadOptionsShowTheSettingsAndOKSavesTheChanges()
         StartProgram()
         Try
