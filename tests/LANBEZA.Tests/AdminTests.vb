@@ -215,7 +215,7 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub UpdateCheckAndUpdateWindowReportThatTheSiteCannotBeReached()
+    Public Sub UpdateCheckUpdateWindowAndSampleSongsReportThatTheSiteCannotBeReached()
         StartProgram()
         Try
             Dim datLast As Date = INIFile.LastCheckDate
@@ -228,6 +228,10 @@ Public Class AdminTests
             End Using
             Assert.Equal(DialogResult.Cancel, dlgResult)
             Assert.Contains("download the new version", mlstMessages.Last())
+
+            Answering(Sub() MainForm.mnuHelpInstallSampleSongs.PerformClick())
+            Assert.Contains("download the sample songs", mlstMessages.Last())
+            Assert.Equal(0, Count("select count(*) from Songs"))
         Finally
             CloseProgram()
         End Try
