@@ -212,7 +212,7 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
-    Public Sub ReportsGridPrintsOverSeveralPagesAndEachPassStartsAgain()
+    Public Sub ReportsGridPrintsOverSeveralPagesEachPassStartsAgainAndThePreviewSetsTheTextSize()
         StartProgram(pblnShowMain:=False)
         Try
             Using frmRep As New frmReports
@@ -233,6 +233,22 @@ Public Class ControlsTests
                 Assert.True(aintPages(0) > 1, aintPages(0) & " pages")
                 Assert.True(aintPages(0) < 20, aintPages(0) & " pages")
                 Assert.Equal(aintPages(0), aintPages(1))
+
+                ' the largest text size chosen in the print preview window reaches the next pass
+                Dim lstMessages As New List(Of String)
+                Dialogs.Answering(Sub() CallPrivate(frmRep, "PrintReport", "Test report"), "",
+                                  Function(f)
+                                      If Not TypeOf f Is EnhancedPrintPreviewDialog Then Return False
+                                      Dim cboSize = CType(CType(f.Controls("tsOptions"), ToolStrip).Items("cboFontSize"), ToolStripComboBox)
+                                      cboSize.SelectedIndex = cboSize.Items.Count - 1
+                                      f.BeginInvoke(Sub() f.Close())
+                                      Return True
+                                  End Function, lstMessages)
+                Dim ppcLarge As New Printing.PreviewPrintController
+                prnDoc.PrintController = ppcLarge
+                prnDoc.Print()
+                Assert.True(ppcLarge.GetPreviewPageInfo().Length > aintPages(0), ppcLarge.GetPreviewPageInfo().Length & " pages")
+                Assert.Empty(lstMessages)
             End Using
         Finally
             CloseProgram()
