@@ -189,6 +189,53 @@ Public Class frmEmail
 
     End Sub
 
+    ''' <summary>
+    ''' Asks for the SMTP settings when no server is set. False when there is still none, so
+    ''' nothing can be sent. Also used by frmRosterEmail.
+    ''' </summary>
+    Friend Shared Function SMTPSettingsReady() As Boolean
+        If INIFile.SMTP.Server = "" Then
+            MessageBox.Show("Your SMTP settings have not been set. Click OK to view these settings and make changes.", _
+                            "SMTP settings", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Exclamation)
+            Using pfrmSMTP As New frmSMTPSettings
+                pfrmSMTP.ShowDialog()
+            End Using
+            If INIFile.SMTP.Server = "" Then
+                MessageBox.Show("No SMTP settings are available. Mail cannot be sent at this time.", "No SMTP settings", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return False
+            End If
+        End If
+        ' A port of 0 is stored back into the settings as 25.
+        If INIFile.SMTP.Port = 0 Then INIFile.SMTP.Port = 25
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' A client for the server of the SMTP settings. Also used by frmRosterEmail.
+    ''' </summary>
+    Friend Shared Function NewSMTPClient() As SmtpClient
+        Dim pclsSMTP As New SmtpClient(INIFile.SMTP.Server)
+
+        pclsSMTP.Port = INIFile.SMTP.Port
+        ' EmailTimeout is held in minutes, so a setting of 2 gives 120000 ms.
+        pclsSMTP.Timeout = INIFile.EmailTimeout * 60000
+
+        ' Credentials are set only when a password is stored. Otherwise the client is left
+        ' with its default credential settings.
+        If INIFile.SMTP.Password <> "" Then
+            pclsSMTP.UseDefaultCredentials = False
+            pclsSMTP.Credentials = New Net.NetworkCredential(INIFile.SMTP.Email, Decrypt(INIFile.SMTP.Password))
+        End If
+        If INIFile.SMTP.UseSSL = True Then
+            pclsSMTP.EnableSsl = True
+        Else
+            pclsSMTP.EnableSsl = False
+        End If
+        Return pclsSMTP
+    End Function
+
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 
         Dim pblnErrors As Boolean
@@ -228,21 +275,7 @@ Public Class frmEmail
 
         If pblnErrors = True Then Exit Sub
 
-        If INIFile.SMTP.Server = "" Then
-            MessageBox.Show("Your SMTP settings have not been set. Click OK to view these settings and make changes.", _
-                            "SMTP settings", _
-                            MessageBoxButtons.OK, _
-                            MessageBoxIcon.Exclamation)
-            Using pfrmSMTP As New frmSMTPSettings
-                pfrmSMTP.ShowDialog()
-            End Using
-            If INIFile.SMTP.Server = "" Then
-                MessageBox.Show("No SMTP settings are available. Mail cannot be sent at this time.", "No SMTP settings", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            End If
-        End If
-        ' A port of 0 is stored back into the settings as 25.
-        If INIFile.SMTP.Port = 0 Then INIFile.SMTP.Port = 25
+        If Not SMTPSettingsReady() Then Exit Sub
 
         If MessageBox.Show("Do you want to send this email now?", _
                             "Send Email", _
@@ -849,23 +882,7 @@ Public Class frmEmail
                     If pstrSendList(pintLoop2).StartsWith("Bcc:") Then pmlMessage.Bcc.Add(pstrSendList(pintLoop2).Split(CType(":", Char))(1))
                 Next
 
-                Dim pclsSMTP As New SmtpClient(INIFile.SMTP.Server)
-
-                pclsSMTP.Port = INIFile.SMTP.Port
-                ' EmailTimeout is held in minutes, so a setting of 2 gives 120000 ms.
-                pclsSMTP.Timeout = INIFile.EmailTimeout * 60000
-
-                ' Credentials are set only when a password is stored. Otherwise the client is left
-                ' with its default credential settings.
-                If INIFile.SMTP.Password <> "" Then
-                    pclsSMTP.UseDefaultCredentials = False
-                    pclsSMTP.Credentials = New Net.NetworkCredential(INIFile.SMTP.Email, Decrypt(INIFile.SMTP.Password))
-                End If
-                If INIFile.SMTP.UseSSL = True Then
-                    pclsSMTP.EnableSsl = True
-                Else
-                    pclsSMTP.EnableSsl = False
-                End If
+                Dim pclsSMTP As SmtpClient = NewSMTPClient()
                 pclsSMTP.Send(pmlMessage)
                 pclsSMTP = Nothing
                 plngTotalSent += INIFile.SMTP.MaxRecipients + 1

@@ -222,17 +222,7 @@ Public Class frmRosterEmail
             Exit Sub
         End If
 
-        If INIFile.SMTP.Server = "" Then
-            MessageBox.Show("Your SMTP settings have not been set. Click OK to view these settings and make changes.", _
-                            "SMTP settings", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Using pfrmSMTP As New frmSMTPSettings
-                pfrmSMTP.ShowDialog()
-            End Using
-            If INIFile.SMTP.Server = "" Then
-                MessageBox.Show("No SMTP settings are available. Mail cannot be sent at this time.", "No SMTP settings", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            End If
-        End If
+        If Not frmEmail.SMTPSettingsReady() Then Exit Sub
 
         If MessageBox.Show("Do you want to send the roster to " & lstContacts.CheckedItems.Count.ToString & " contact(s) now?", _
                            "Send Email", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
@@ -261,7 +251,6 @@ Public Class frmRosterEmail
         Dim strFolder As String = Path.Combine(Path.GetTempPath, "LANBEZA", "Email")
 
         mstrErrors = ""
-        If INIFile.SMTP.Port = 0 Then INIFile.SMTP.Port = 25
 
         Cursor.Current = Cursors.WaitCursor
         cmdSend.Enabled = False
@@ -294,14 +283,7 @@ Public Class frmRosterEmail
                     pmlMessage.Body = MessageText(objContact.ContactID)
                     If strAttachment <> "" Then pmlMessage.Attachments.Add(New Attachment(strAttachment))
 
-                    Dim pclsSMTP As New SmtpClient(INIFile.SMTP.Server)
-                    pclsSMTP.Port = INIFile.SMTP.Port
-                    pclsSMTP.Timeout = INIFile.EmailTimeout * 60000
-                    If INIFile.SMTP.Password <> "" Then
-                        pclsSMTP.UseDefaultCredentials = False
-                        pclsSMTP.Credentials = New Net.NetworkCredential(INIFile.SMTP.Email, Decrypt(INIFile.SMTP.Password))
-                    End If
-                    pclsSMTP.EnableSsl = INIFile.SMTP.UseSSL
+                    Dim pclsSMTP As SmtpClient = frmEmail.NewSMTPClient()
                     pclsSMTP.Send(pmlMessage)
                     pclsSMTP = Nothing
 
