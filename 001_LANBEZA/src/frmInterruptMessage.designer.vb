@@ -36,6 +36,7 @@ Partial Class frmInterruptMessage
         Me.ClientSize = New System.Drawing.Size(531, 213)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "frmInterruptMessage"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.TopMost = True
         Me.ResumeLayout(False)
 

@@ -148,6 +148,26 @@ Public Class PresentationTests
     End Sub
 
     <Fact>
+    Public Sub InterruptBannerSpansTheBottomEdgeOfTheDisplayScreen()
+        StartProgram()
+        Try
+            Dim frmOHD As frmOverheadDisplay = OpenOperator()
+            frmOHD.cmdInterrupt.PerformClick()
+            Dim frmAsk As frmOverheadInterrupt = Global.LANBEZA.My.MyProject.Forms.frmOverheadInterrupt
+            frmAsk.txtMessage.Text = "Your car lights are on"
+            frmAsk.cboPosition.Text = "Bottom"
+            frmAsk.cmdOK.PerformClick()
+            Wait(300)
+            Dim frmBanner As frmInterruptMessage = CType(GetPrivate(frmOHD, "maInterrupt"), List(Of frmInterruptMessage)).Single()
+            Dim rctScreen As Rectangle = Screen.AllScreens(1).Bounds
+            Assert.Equal(New Rectangle(rctScreen.X, rctScreen.Bottom - frmBanner.Height, rctScreen.Width, frmBanner.Height), frmBanner.Bounds)
+            frmAsk.cmdStop.PerformClick()
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EachPageShowsTheBackgroundStoredForIt()
         StartProgram()
         Try
