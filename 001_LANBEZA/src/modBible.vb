@@ -1527,6 +1527,7 @@ Module modBible
         Dim scRead As StreamReader = New StreamReader(pstrFile)
         scTr = scConn.BeginTransaction()
         iBook = 0
+        iVerse = 0
         Do While scRead.EndOfStream = False
             strLine = scRead.ReadLine().Trim()
 
@@ -1609,7 +1610,7 @@ Module modBible
 
         If blnCheckMissingVerses = True Then
             Dim scRead2 As SQLiteDataReader
-            scComm = New SQLiteCommand("select * from Bible where VerseText='' order by Book, Chapter, Verse", scConn)
+            scComm = New SQLiteCommand("select * from Bible where VerseText='' or VerseText is null order by Book, Chapter, Verse", scConn)
             scRead2 = scComm.ExecuteReader()
             Do While scRead2.Read()
                 strMissingVerses &= IIf(strMissingVerses = "", "", Environment.NewLine).ToString() & mcBible.BookName(CInt(scRead2("Book")), True) & " " & scRead2("Chapter").ToString() & ":" & scRead2("Verse").ToString() & " verse text is missing."
@@ -1633,7 +1634,9 @@ Module modBible
         End If
 
         If strMissingVerses <> "" Then
-            MessageBox.Show("The process to create a Bible file was successful, although some verses did not have text." & Environment.NewLine & strMissingVerses, "Completed with missing verses", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ' As in the text import, the full list goes to the clipboard and is shown only when it is short.
+            Clipboard.SetText(strMissingVerses)
+            MessageBox.Show("The process to create a Bible file was successful, although some verses did not have text." & Environment.NewLine & IIf(strMissingVerses.Length > 300, "", strMissingVerses & Environment.NewLine).ToString & "Errors have been copied to the clipboard.", "Completed with missing verses", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             MessageBox.Show("The process to create a Bible file was successful.", "Completed", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If

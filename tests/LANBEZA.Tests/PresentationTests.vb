@@ -315,6 +315,34 @@ Public Class PresentationTests
     End Sub
 
     <Fact>
+    Public Sub ImportedXmlBibleHoldsItsVersesAndReportsTheMissingOnes()
+        StartProgram()
+        Try
+            Dim strXml As String = Path.Combine(gstrUserDataPath, "web.xml")
+            File.WriteAllText(strXml, "<?xml version=""1.0"" encoding=""UTF-8""?>" & NL & "<bible>" & NL & "<b n=""Genesis"">" & NL & "<c n=""1"">" & NL &
+                "<v n=""1"">In the beginning God created the heavens and the earth.</v>" & NL & "<v n=""2"">The earth was formless and empty.</v>" & NL &
+                "</c>" & NL & "</b>" & NL & "<b n=""John"">" & NL & "<c n=""3"">" & NL & "<v n=""16"">For God so loved the world.</v>" & NL &
+                "<v n=""17"">For God didn't send his Son into the world to judge the world.</v>" & NL & "</c>" & NL & "</b>" & NL & "</bible>" & NL)
+            Dim lstMessages As New List(Of String)
+            Using frmImport As New frmImportBible With {.BibleFile = strXml}
+                frmImport.Show()
+                frmImport.txtBibleDescription.Text = "World English Bible"
+                frmImport.txtBibleAbbreviation.Text = "WEB"
+                Dialogs.Answering(Sub() frmImport.cmdProcess.PerformClick(), "", Nothing, lstMessages)
+            End Using
+            Using cnBible As New System.Data.SQLite.SQLiteConnection("Data Source=" & Path.Combine(gstrUserDataPath, "WEB.db")),
+                  cmdRead As New System.Data.SQLite.SQLiteCommand("select group_concat(Book || ' ' || Chapter || ':' || Verse, '|') from (select * from Bible where VerseText is not null order by Book, Chapter, Verse)", cnBible)
+                cnBible.Open()
+                Assert.Equal("1 1:1|1 1:2|43 3:16|43 3:17", cmdRead.ExecuteScalar())
+            End Using
+            Assert.Contains("copied to the clipboard", lstMessages.Single())
+            Assert.Contains("Genesis 1:3 verse text is missing.", Clipboard.GetText())
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ImagePickerShowsTheImageFolderAndADoubleClickChoosesTheImage()
         StartProgram()
         Try
