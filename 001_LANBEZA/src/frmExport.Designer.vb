@@ -26,7 +26,7 @@ Partial Class frmExport
 		Me.mnuOutputFormatPresenter = New System.Windows.Forms.ToolStripMenuItem()
 		Me.mnuOutputFormatOpenLyrics = New System.Windows.Forms.ToolStripMenuItem()
 		Me.mnuOutputFormatLANBEZA = New System.Windows.Forms.ToolStripMenuItem()
-		Me.cmdOutputFormat = New System.Windows.Forms.ToolStripSplitButton()
+		Me.cmdOutputFormat = New System.Windows.Forms.ToolStripDropDownButton()
 		Me.cmdExport = New System.Windows.Forms.ToolStripButton()
 		Me.cmdIncludeAttachments = New System.Windows.Forms.ToolStripButton()
 		Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
@@ -357,7 +357,7 @@ Partial Class frmExport
     Friend WithEvents mnuOutputFormatPresenter As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuOutputFormatOpenLyrics As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuOutputFormatLANBEZA As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cmdOutputFormat As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents cmdOutputFormat As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents cmdExport As System.Windows.Forms.ToolStripButton
     Friend WithEvents cmdIncludeAttachments As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator

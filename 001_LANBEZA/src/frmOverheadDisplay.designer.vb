@@ -1015,7 +1015,6 @@ Partial Class frmOverheadDisplay
         '
         'cmdPPExport
         '
-        Me.cmdPPExport.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
         Me.cmdPPExport.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.cmdPPExport.Image = CType(resources.GetObject("cmdPPExport.Image"), System.Drawing.Image)
         Me.cmdPPExport.ImageTransparentColor = System.Drawing.Color.Magenta

@@ -290,6 +290,26 @@ Public Class ImportSyncTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SongExportFormatIsChosenFromTheDropDownOfTheExportWindow()
+        StartProgram()
+        Try
+            Using frmX As New frmExport With {.Section = ListTypes.SongList}
+                frmX.Show() : Application.DoEvents()
+                ' the mouse goes to the tool strip, which hands the press to the item under it
+                Dim mea As New MouseEventArgs(MouseButtons.Left, 1, frmX.cmdOutputFormat.Bounds.Right - 4, frmX.cmdOutputFormat.Bounds.Top + 8, 0)
+                CallPrivate(frmX.tbrSelected, "OnMouseMove", mea)
+                CallPrivate(frmX.tbrSelected, "OnMouseDown", mea)
+                Assert.True(frmX.cmdOutputFormat.DropDown.Visible)
+                frmX.mnuOutputFormatOpenLyrics.PerformClick()
+                ' attachments go only into the program's own format
+                Assert.False(frmX.cmdIncludeAttachments.Enabled)
+            End Using
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
     ''' <summary>Opens another database file as the program does after a sync setup.</summary>
     Private Shared Sub UseDatabase(ByVal pstrFile As String)
         DBConnect(False)

@@ -271,6 +271,8 @@ Public Class PresentationTests
             Dim intSong1 As Integer = AddSong("Song One", "Page one" & NL & NL & "Page two")
             Dim intSong2 As Integer = AddSong("Song Two", "Other song")
             Dim frmOHD As frmOverheadDisplay = OpenOperator(intSong1, intSong2)
+            ' the button is the one that a click on its place reaches
+            Assert.Same(frmOHD.cmdPPExport, frmOHD.tbrSelected.GetItemAt(frmOHD.cmdPPExport.Bounds.X + 4, frmOHD.cmdPPExport.Bounds.Y + 4))
             Using objAnswers As New DialogAnswerer("No", strFile)
                 frmOHD.cmdPPExport.PerformClick()
                 Assert.Equal({"Powerpoint Layout"}, objAnswers.Titles)
