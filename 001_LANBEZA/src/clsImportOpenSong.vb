@@ -246,6 +246,8 @@ Public Class clsImportOpenSong
                             ' three digits. This makes the text sort below order them numerically,
                             ' for example "AV@@002@@014@@...".
                             aryWords.Add(strSection & "@@" & ValInt(strOrder).ToString("000") & "@@" & intVerseLine.ToString("000") & "@@" & strCleanedLine)
+                            ' A lyric line with no chords above it is kept in Chords as it is.
+                            If strChordLine.Trim = "" Then strChordLine = strCleanedLine
                             If strChordLine.Trim <> "" Then
                                 aryChords.Add(strSection & "@@" & ValInt(strOrder).ToString("000") & "@@" & intVerseLine.ToString("000") & "@@" & strChordLine)
                             End If
@@ -315,6 +317,8 @@ Public Class clsImportOpenSong
                         strPreviousVerseOrder = strWords(1)
                     Next
                     cSong.Chords = cSong.Chords.Replace("|", Environment.NewLine)
+                    ' A song without a single chord keeps Chords empty.
+                    If Not cSong.Chords.Contains("{") Then cSong.Chords = ""
 
                     If AddToGroup <> "" Then
                         cSong.Grouping.AddGroup(AddToGroup)

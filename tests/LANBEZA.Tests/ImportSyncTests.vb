@@ -171,7 +171,7 @@ Public Class ImportSyncTests
             Assert.Contains("{G}", ReturnKeyValue("select Chords from Songs where Title = 'OL Song'"))
             Assert.Equal("John Newton", ReturnKeyValue("select AuthorWords from Songs where Title = 'OL Song'"))
             Assert.Contains("OS chorus line", ReturnKeyValue("select Words from Songs where Title = 'OS Song'"))
-            Assert.Contains("{D}", ReturnKeyValue("select Chords from Songs where Title = 'OS Song'"))
+            Assert.Equal(String.Join(Environment.NewLine, {"[V1]{D}OS verse li{G}ne one", "", "[C]OS chorus line", ""}), ReturnKeyValue("select Chords from Songs where Title = 'OS Song'"))
             Assert.Equal("CP verse line one", ReturnKeyValue("select Words from Songs where Title = 'CP Song'").Trim)
             Assert.Equal("2010 CP Music", ReturnKeyValue("select Copyright from Songs where Title = 'CP Song'"))
             Assert.Equal("1999 PR Music", ReturnKeyValue("select Copyright from Songs where Title = 'PR Song'"))
