@@ -421,7 +421,6 @@ Partial Public Class frmOverheadDisplay
             RemoveHandler frmOverheadInterrupt.StopInterruptMessage, AddressOf StopInterruptMessage
             frmOverheadInterrupt.Close()
             frmOverheadInterrupt = Nothing
-            frmOverheadInterrupt.Dispose()
         End If
         INIFile.MediaExpanded = CBool(lblMedia.Tag)
         INIFile.BibleRefExpanded = CBool(lblBibleReference.Tag)
