@@ -63,6 +63,10 @@ Public Class frmQuery
     Private Sub frmQuery_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         If mblnChanged Then
+            Select Case MessageBox.Show("Do you want to save the changes made to the SQL?", "Save changes", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                Case DialogResult.Yes : e.Cancel = Not SaveSQLFile()
+                Case DialogResult.Cancel : e.Cancel = True
+            End Select
         End If
 
     End Sub
@@ -1023,6 +1027,37 @@ Public Class frmQuery
         ProcessStart()
 
     End Sub
+
+    Private Sub cmdOpenFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOpenFile.Click
+
+        Dim dlgOpen As New OpenFileDialog With {.Filter = "SQL files (*.sql)|*.sql|All files (*.*)|*.*"}
+        If dlgOpen.ShowDialog() = DialogResult.OK Then
+            Me.txtSQL.Text = File.ReadAllText(dlgOpen.FileName)
+            mblnChanged = False
+        End If
+
+    End Sub
+
+    Private Sub cmdSaveFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSaveFile.Click
+
+        SaveSQLFile()
+
+    End Sub
+
+    ''' <summary>
+    ''' Writes the SQL text to a file chosen in dlgSave. Returns False when the dialog is cancelled.
+    ''' </summary>
+    Private Function SaveSQLFile() As Boolean
+
+        dlgSave.DefaultExt = ".sql"
+        dlgSave.Filter = "SQL files (*.sql)|*.sql|All files (*.*)|*.*"
+        dlgSave.Title = "Save SQL"
+        If dlgSave.ShowDialog() <> DialogResult.OK Then Return False
+        File.WriteAllText(dlgSave.FileName, Me.txtSQL.Text)
+        mblnChanged = False
+        Return True
+
+    End Function
 
     Private Sub cmdViewGrid_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdViewGrid.Click
 

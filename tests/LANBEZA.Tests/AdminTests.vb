@@ -145,6 +145,36 @@ Public Class AdminTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SqlConsoleAsksToSaveOnCloseAndRunsTheStatementsOpenedFromTheFile()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "lanbeza-query-" & Guid.NewGuid.ToString("N") & ".sql")
+        StartProgram(pblnShowMain:=False)
+        Try
+            AddSongs(2)
+            Answering(Sub()
+                          Dim frmSQL As New frmQuery
+                          frmSQL.Show()
+                          frmSQL.txtSQL.Text = "update Songs set CCLIPrint = 7;" & Environment.NewLine & "update Songs set CCLIRecord = 8;"
+                          frmSQL.Close()
+                      End Sub, strFile)
+            Assert.Contains("save the changes", mlstMessages.Last())
+            Answering(Sub()
+                          Using frmSQL As New frmQuery
+                              frmSQL.Show()
+                              frmSQL.cmdOpenFile.PerformClick()
+                              frmSQL.cmdProcess.PerformClick()
+                              Do Until frmSQL.cmdProcess.Enabled
+                                  Application.DoEvents()
+                              Loop
+                          End Using
+                      End Sub, strFile)
+            Assert.Equal(2, Count("select count(*) from Songs where CCLIPrint = 7 and CCLIRecord = 8"))
+        Finally
+            CloseProgram()
+            File.Delete(strFile)
+        End Try
+    End Sub
+
     Private Shared ReadOnly Property MainForm As frmMDIMain
         Get
             Return Global.LANBEZA.My.MyProject.Forms.frmMDIMain
