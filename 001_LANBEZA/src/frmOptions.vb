@@ -45,7 +45,7 @@ Partial Public Class frmOptions
 	''' The music default only applies under a photocopy licence, so it is shown only when that box
 	''' is ticked.
 	''' </summary>
-	Private Sub chkPhotocopy_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkPhotocopy.CheckStateChanged
+	Private Sub chkPhotocopy_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkPhotocopy.CheckedChanged
 		If chkPhotocopy.Checked Then
 			lblInfoMusic.Visible = True
 			txtMusic.Visible = True
@@ -117,7 +117,7 @@ Partial Public Class frmOptions
         If optFirstnameSurname.Checked Then INIFile.ContactListNameDisplay = "FirstName || ' ' || Surname"
 
         ' This runs before PhotocopyLicence is saved, so no licence is stored without a CCLI
-        ' number. Unticking here also fires CheckStateChanged, which hides the music field.
+        ' number. Unticking here also fires CheckedChanged, which hides the music field.
         If INIFile.CCLI.Number.Trim = "" Then
             chkPhotocopy.Checked = False
         End If

@@ -72,9 +72,13 @@ Public Class AdminTests
             Assert.Equal(0, DBExecute("update NoSuchTable set X = 1"))
             gblnSuppressMessages = False
 
+            INIFile.CCLI.Number = "12345" : INIFile.CCLI.PhotocopyLicence = True : INIFile.CCLI.MusicDefault = 4
             Using frmOpt As New frmOptions
                 frmOpt.Show()
+                frmOpt.tabOptions.SelectedTab = frmOpt.tabCCLI
                 Application.DoEvents()
+                ' the music default is shown when the saved licence is loaded
+                Assert.True(frmOpt.txtMusic.Visible)
                 frmOpt.txtDigital.Text = "2"
                 frmOpt.txtPrint.Text = "3"
                 Answering(Sub() CallPrivate(frmOpt, "cmdApply_Click", Nothing, EventArgs.Empty))
