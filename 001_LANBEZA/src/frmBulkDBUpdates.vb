@@ -519,6 +519,9 @@ Public Class frmBulkDBUpdates
                     Exit Sub
                 End If
 
+                ' Mono's up-down box does not take a number typed into it into Value, so the
+                ' amount is read from its text, kept within the box's range.
+                udValue.Value = Math.Max(udValue.Minimum, Math.Min(udValue.Maximum, CDec(ValDbl(udValue.Text))))
                 ' Increase and Decrease (indexes 0 and 1) need a nonzero amount. Set to value
                 ' (index 2) accepts zero, which resets the counters.
                 If udValue.Value = 0 And cboUpdateType.SelectedIndex < 2 Then

@@ -179,6 +179,31 @@ Public Class AdminTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BulkUpdateRaisesTheChosenCCLICountersOfTheSelectedSongsByATypedAmount()
+        StartProgram()
+        Try
+            AddSongs(2)
+            Using frmBulk As New frmBulkDBUpdates
+                frmBulk.Section = ListTypes.SongList
+                frmBulk.Show()
+                frmBulk.cmdAllItems.PerformClick()
+                CallPrivate(frmBulk, "AddAllItems", Nothing, EventArgs.Empty)
+                frmBulk.cboElement.SelectedItem = "CCLI values"
+                frmBulk.cboUpdateType.SelectedIndex = 0
+                frmBulk.chkFields.SelectedIndex = 1
+                frmBulk.chkFields.SetItemChecked(1, True)
+                ' typed into the box as a user does, not set as Value
+                frmBulk.udValue.Controls.OfType(Of TextBox).Single().Text = "3"
+                Answering(Sub() frmBulk.cmdProcess.PerformClick())
+            End Using
+            Assert.Equal("CCLI Update completed successfully", mlstMessages.Single())
+            Assert.Equal(2, Count("select count(*) from Songs where CCLIPrint = 3"))
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
     Private Shared ReadOnly Property MainForm As frmMDIMain
         Get
             Return Global.LANBEZA.My.MyProject.Forms.frmMDIMain
