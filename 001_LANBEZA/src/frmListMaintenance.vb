@@ -152,14 +152,14 @@ Public Class frmListMaintenance
         colDescription.HeaderText = IIf(GroupType() <> "", "Group Title", "Description").ToString
 
         If GroupType() <> "" Then
-            strSQL = "select GroupTitle as Key, GroupTitle as Description, '' as Timing from GroupTitles where [Type] = '" & GroupType() & "' order by lower(GroupTitle)"
+            strSQL = "select GroupTitle as Key, GroupTitle as Description, '' as Timing from GroupTitles where [Type] = @Type order by lower(GroupTitle)"
         ElseIf mintListType = ListTypes.ItemTypes Then
             strSQL = "select ID as Key, Description, Timing from ItemTypes where ID <> 1 and Description not in ('Reading', 'PowerPoint', 'Media', 'Custom Message', '(Unspecified)') order by lower(Description)"
         Else
             strSQL = "select ID as Key, Description, '' as Timing from " & TableName() & " order by lower(Description)"
         End If
 
-        rsData = DBDataReader(strSQL, False)
+        rsData = DBDataReader(strSQL, False, "@Type", GroupType())
         If rsData IsNot Nothing Then
             Do While rsData.Read
                 intRow = grdData.Rows.Add(rsData("Key").ToString, rsData("Description").ToString, rsData("Timing").ToString)
@@ -445,9 +445,9 @@ Public Class frmListMaintenance
 
         ' The row's own sync data is loaded first, so that an existing SyncID is kept.
         If GroupType() <> "" Then
-            rsData = DBDataReader("select * from GroupTitles where [Type] = '" & GroupType() & "' and GroupTitle = '" & pstrKey.Replace("'", "''") & "'", False)
+            rsData = DBDataReader("select * from GroupTitles where [Type] = @Type and GroupTitle = @Title", False, "@Type", GroupType(), "@Title", pstrKey)
         Else
-            rsData = DBDataReader("select * from " & TableName() & " where ID = " & ValInt(pstrKey).ToString, False)
+            rsData = DBDataReader("select * from " & TableName() & " where ID = @ID", False, "@ID", ValInt(pstrKey))
         End If
         If rsData IsNot Nothing Then
             If rsData.Read Then objSync.LoadSyncData(rsData)
@@ -496,7 +496,7 @@ Public Class frmListMaintenance
         Dim strDescription As String = ""
 
         If GroupType() = "" Then
-            strDescription = ReturnKeyValue("select Description from " & TableName() & " where ID = " & intID.ToString)
+            strDescription = ReturnKeyValue("select Description from " & TableName() & " where ID = @ID", "@ID", intID)
         End If
 
         Select Case mintListType

@@ -216,9 +216,10 @@ Module modDB
     ''' </summary>
     ''' <param name="pstrSQL">The SQL to be executed</param>
     ''' <param name="pblnSuppressErrors">If set to <c>true</c>, do not display messages.</param>
+    ''' <param name="pobjParameters">The values of the SQL's parameters, given as name/value pairs.</param>
     ''' <returns>SQLiteDataReader.</returns>
     ''' -------------------------------------------------------------------------------
-    Public Function DBDataReader(ByVal pstrSQL As String, ByVal pblnSuppressErrors As Boolean) As SQLiteDataReader
+    Public Function DBDataReader(ByVal pstrSQL As String, ByVal pblnSuppressErrors As Boolean, ByVal ParamArray pobjParameters() As Object) As SQLiteDataReader
         Dim rsData As SQLiteDataReader = Nothing
         Dim sdcCmd As SQLiteCommand = Nothing
 
@@ -229,6 +230,9 @@ Module modDB
         End If
 
         sdcCmd = New SQLiteCommand(pstrSQL, mconDB)
+        For intLoop As Integer = 0 To pobjParameters.Length - 2 Step 2
+            sdcCmd.Parameters.AddWithValue(pobjParameters(intLoop).ToString, pobjParameters(intLoop + 1))
+        Next
         If mconDB.State <> ConnectionState.Open Then
             Try
                 mconDB.Open()
@@ -911,14 +915,15 @@ Module modDB
     ''' Returns the key value of a single SQL result.
     ''' </summary>
     ''' <param name="pstrSQL">The SQLiteconstruct.</param>
+    ''' <param name="pobjParameters">The values of the SQL's parameters, given as name/value pairs.</param>
     ''' <returns>A string containing the answer.</returns>
     ''' <remarks>No real help for SQLite, but may be used with aggregate functions.
     ''' </remarks>
     ''' -------------------------------------------------------------------------------
-    Public Function ReturnKeyValue(ByVal pstrSQL As String) As String
+    Public Function ReturnKeyValue(ByVal pstrSQL As String, ByVal ParamArray pobjParameters() As Object) As String
         Dim rsData As SQLiteDataReader
 
-        rsData = DBDataReader(pstrSQL, False)
+        rsData = DBDataReader(pstrSQL, False, pobjParameters)
         ReturnKeyValue = ""
         While rsData.Read
             ReturnKeyValue = rsData(0).ToString

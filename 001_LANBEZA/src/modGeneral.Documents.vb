@@ -110,7 +110,7 @@ Partial Module modGeneral
         Dim lintIDs As New List(Of Integer)
 
         pstrResult = ""
-        rsSongs = DBDataReader("SELECT MeetingItems.SongID as ID FROM MeetingItems INNER JOIN Songs ON MeetingItems.SongID = Songs.ID WHERE MeetingItems.MeetingID=" & pintMeetingID.ToString & " and MeetingItems.ItemTypeID = 1 ORDER by MeetingItems.Sequence", False)
+        rsSongs = DBDataReader("SELECT MeetingItems.SongID as ID FROM MeetingItems INNER JOIN Songs ON MeetingItems.SongID = Songs.ID WHERE MeetingItems.MeetingID = @ID and MeetingItems.ItemTypeID = 1 ORDER by MeetingItems.Sequence", False, "@ID", pintMeetingID)
         While rsSongs.Read
             lintIDs.Add(CInt(rsSongs("ID")))
         End While

@@ -390,7 +390,7 @@ Public Class ImportSyncTests
                     frmR.cmdReset.PerformClick()
                 End Using
             End Using
-            Assert.Equal("0|0|-1", ReturnKeyValue("select CCLIPrint || '|' || CCLIDigital || '|' || CCLIReported from Songs where ID = " & intUsed))
+            Assert.Equal("0|0|-1", ReturnKeyValue("select CCLIPrint || '|' || CCLIDigital || '|' || CCLIReported from Songs where ID = @ID", "@ID", intUsed))
         Finally
             CloseProgram()
         End Try

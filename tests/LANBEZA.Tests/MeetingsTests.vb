@@ -102,7 +102,7 @@ Public Class MeetingsTests
                              New With {.Mail = "bob@church.example", .Mine = dteBob, .Role = "Leader", .Other = "Piano"}}
             Dim strMessage As String = astrMessages.Single(Function(m) m.Contains("To: ") AndAlso m.Contains(objCase.Mail))
             Dim strBody As String = MailCatcher.MimePart(strMessage, "text/plain")
-            Assert.Contains(objCase.Mine.ToString(gsDateFormat) & " " & ReturnKeyValue("select Description from MeetingTypes where ID = " & FirstID("MeetingTypes")), strBody)
+            Assert.Contains(objCase.Mine.ToString(gsDateFormat) & " " & ReturnKeyValue("select Description from MeetingTypes where ID = @ID", "@ID", FirstID("MeetingTypes")), strBody)
             Assert.Contains(objCase.Role, strBody)
             Assert.DoesNotContain(objCase.Other, strBody)
             Assert.StartsWith("%PDF", MailCatcher.MimePart(strMessage, "Music team.pdf"))

@@ -59,7 +59,7 @@ Public Class SongsTests
 
     Private Shared Function SongIDs(ByVal pstrTitle As String) As List(Of Integer)
         Dim colIDs As New List(Of Integer)
-        Dim rsData = DBDataReader("select ID from Songs where Title = '" & pstrTitle.Replace("'", "''") & "' order by ID", False)
+        Dim rsData = DBDataReader("select ID from Songs where Title = @Title order by ID", False, "@Title", pstrTitle)
         Do While rsData.Read
             colIDs.Add(CInt(rsData("ID")))
         Loop
