@@ -72,9 +72,13 @@ Public Class AdminTests
             Assert.Equal(0, DBExecute("update NoSuchTable set X = 1"))
             gblnSuppressMessages = False
 
+            INIFile.CCLI.Number = "12345" : INIFile.CCLI.PhotocopyLicence = True : INIFile.CCLI.MusicDefault = 4
             Using frmOpt As New frmOptions
                 frmOpt.Show()
+                frmOpt.tabOptions.SelectedTab = frmOpt.tabCCLI
                 Application.DoEvents()
+                ' the music default is shown when the saved licence is loaded
+                Assert.True(frmOpt.txtMusic.Visible)
                 frmOpt.txtDigital.Text = "2"
                 frmOpt.txtPrint.Text = "3"
                 Answering(Sub() CallPrivate(frmOpt, "cmdApply_Click", Nothing, EventArgs.Empty))
@@ -142,6 +146,61 @@ Public Class AdminTests
         Finally
             CloseProgram()
             File.Delete(strBackup)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SqlConsoleAsksToSaveOnCloseAndRunsTheStatementsOpenedFromTheFile()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "lanbeza-query-" & Guid.NewGuid.ToString("N") & ".sql")
+        StartProgram(pblnShowMain:=False)
+        Try
+            AddSongs(2)
+            Answering(Sub()
+                          Dim frmSQL As New frmQuery
+                          frmSQL.Show()
+                          frmSQL.txtSQL.Text = "update Songs set CCLIPrint = 7;" & Environment.NewLine & "update Songs set CCLIRecord = 8;"
+                          frmSQL.Close()
+                      End Sub, strFile)
+            Assert.Contains("save the changes", mlstMessages.Last())
+            Answering(Sub()
+                          Using frmSQL As New frmQuery
+                              frmSQL.Show()
+                              frmSQL.cmdOpenFile.PerformClick()
+                              frmSQL.cmdProcess.PerformClick()
+                              Do Until frmSQL.cmdProcess.Enabled
+                                  Application.DoEvents()
+                              Loop
+                          End Using
+                      End Sub, strFile)
+            Assert.Equal(2, Count("select count(*) from Songs where CCLIPrint = 7 and CCLIRecord = 8"))
+        Finally
+            CloseProgram()
+            File.Delete(strFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BulkUpdateRaisesTheChosenCCLICountersOfTheSelectedSongsByATypedAmount()
+        StartProgram()
+        Try
+            AddSongs(2)
+            Using frmBulk As New frmBulkDBUpdates
+                frmBulk.Section = ListTypes.SongList
+                frmBulk.Show()
+                frmBulk.cmdAllItems.PerformClick()
+                CallPrivate(frmBulk, "AddAllItems", Nothing, EventArgs.Empty)
+                frmBulk.cboElement.SelectedItem = "CCLI values"
+                frmBulk.cboUpdateType.SelectedIndex = 0
+                frmBulk.chkFields.SelectedIndex = 1
+                frmBulk.chkFields.SetItemChecked(1, True)
+                ' typed into the box as a user does, not set as Value
+                frmBulk.udValue.Controls.OfType(Of TextBox).Single().Text = "3"
+                Answering(Sub() frmBulk.cmdProcess.PerformClick())
+            End Using
+            Assert.Equal("CCLI Update completed successfully", mlstMessages.Single())
+            Assert.Equal(2, Count("select count(*) from Songs where CCLIPrint = 3"))
+        Finally
+            CloseProgram()
         End Try
     End Sub
 
