@@ -89,9 +89,14 @@ Public Class ValraVoTests
     <Fact>
     Public Sub SecondStartHandsTopicToRunningViewer()
         Dim strExe As String = GetType(frmHelp).Assembly.Location
-        Using objFirst As Process = Process.Start(New ProcessStartInfo("mono", """" & strExe & """") With {.UseShellExecute = False})
+        ' The first viewer on an X server of its own that ends, as others reset, when its last client leaves.
+        Dim objXvfb As Process = Process.Start(New ProcessStartInfo("Xvfb", "-displayfd 1 -terminate") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim objStart As New ProcessStartInfo("mono", """" & strExe & """") With {.UseShellExecute = False}
+        objStart.EnvironmentVariables("DISPLAY") = ":" & objXvfb.StandardOutput.ReadLine()
+        Using objFirst As Process = Process.Start(objStart)
             Try
                 Threading.Thread.Sleep(8000)
+                Assert.False(objFirst.HasExited)
                 Using objSecond As Process = Process.Start(New ProcessStartInfo("mono", """" & strExe & """ Song page") With {.UseShellExecute = False})
                     Assert.True(objSecond.WaitForExit(30000))
                     Assert.Equal(0, objSecond.ExitCode)
@@ -99,6 +104,7 @@ Public Class ValraVoTests
                 Assert.False(objFirst.HasExited)
             Finally
                 If Not objFirst.HasExited Then objFirst.Kill()
+                If Not objXvfb.HasExited Then objXvfb.Kill()
             End Try
         End Using
     End Sub

@@ -9,6 +9,9 @@ Namespace My
             Me.EnableVisualStyles = True
             Me.SaveMySettingsOnExit = False
             Me.ShutdownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+            ' Under Mono the forms open their display before the single-instance listener starts GDI+, which opens and
+            ' closes one of its own: an X server whose last client leaves resets and drops the display opened next.
+            Dim intMouseButtons As Integer = SystemInformation.MouseButtons
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>
