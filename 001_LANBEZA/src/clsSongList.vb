@@ -219,9 +219,9 @@ Public Class clsSongList
                                     ' Themes are held one per line. This matches a theme in the
                                     ' middle of the list; the later lines add the first-line,
                                     ' last-line and sole-theme cases.
-                                    lstrWhere &= "'%" & System.Environment.NewLine
+                                    lstrWhere &= "'%" & vbNewLine
                                     lstrWhere &= recCriteria.Value.ToString.Replace("'", "''")
-                                    lstrWhere &= System.Environment.NewLine & "%'"
+                                    lstrWhere &= vbNewLine & "%'"
                                 End If
                             Case "LastUsed"
                                 ' Keeps songs with no meeting between N months ago and today that
@@ -259,8 +259,8 @@ Public Class clsSongList
                         ' Closes the bracket opened for Themes, so the four theme alternatives act
                         ' as one term against [Operator].
                         If recCriteria.FieldName = "Themes" And SimpleSearch = False Then
-                            lstrWhere &= "or " & recCriteria.FieldName & " like '" & recCriteria.Value.ToString.Replace("'", "''") & System.Environment.NewLine & "%'"
-                            lstrWhere &= " or " & recCriteria.FieldName & " like '%" & System.Environment.NewLine & recCriteria.Value.ToString.Replace("'", "''") & "'"
+                            lstrWhere &= "or " & recCriteria.FieldName & " like '" & recCriteria.Value.ToString.Replace("'", "''") & vbNewLine & "%'"
+                            lstrWhere &= " or " & recCriteria.FieldName & " like '%" & vbNewLine & recCriteria.Value.ToString.Replace("'", "''") & "'"
                             lstrWhere &= " or " & recCriteria.FieldName & " = '" & recCriteria.Value.ToString.Replace("'", "''") & "')"
                         End If
                     Else

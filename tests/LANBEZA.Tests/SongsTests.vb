@@ -97,6 +97,34 @@ Public Class SongsTests
     End Sub
 
     <Fact>
+    Public Sub AdvancedSearchByThemeFindsItFirstMiddleLastOrAlone()
+        StartWithSongs()
+        Try
+            ' themes are stored one per line with vbNewLine, as the theme window joins them
+            Dim colIDs As New List(Of Integer)
+            For Each strThemes In {"Prayer" & vbNewLine & "Worship" & vbNewLine & "Praise", "Worship" & vbNewLine & "Prayer", "Prayer" & vbNewLine & "Worship", "Worship", "Prayer"}
+                MainForm.SongForm.cmdSongNew.PerformClick()
+                MainForm.SongForm.txtTitle.Text = "Song " & colIDs.Count
+                MainForm.SongForm.txtThemes.Text = strThemes
+                MainForm.SongForm.cmdSongSave.PerformClick()
+                colIDs.Add(MainForm.SongForm.SongID)
+            Next
+            Using Answering(Sub(frm)
+                                If TypeOf frm IsNot frmSongSearch Then Exit Sub
+                                Dim frmSearch As frmSongSearch = CType(frm, frmSongSearch)
+                                frmSearch.lstThemes.SetSelected(frmSearch.lstThemes.FindStringExact("Worship"), True)
+                                frmSearch.cmdOK.PerformClick()
+                            End Sub)
+                MainForm.ctlSongControl.cmdSearchAdv.PerformClick()
+            End Using
+            Application.DoEvents()
+            Assert.Equal(colIDs.Take(4).ToArray(), MainForm.ctlSongControl.List.Items.Cast(Of clsListItem)().Select(Function(i) i.IntegerValue).OrderBy(Function(i) i).ToArray())
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SecondSongWithSameTitleAsksCancelSavesNothingKeepBothSavesTwo()
         Dim frmSongForm As frmSong = StartWithSongs()
         Try
