@@ -75,6 +75,8 @@ Public Class ctlTextBoxPlus
         mnuEditSelectAll.ShortcutKeyDisplayString = "Ctrl+A"
         mnuEdit.Items.AddRange(New ToolStripItem() {mnuEditUndo, New ToolStripSeparator, mnuEditCut, mnuEditCopy, mnuEditPaste, mnuEditDelete, New ToolStripSeparator, mnuEditSelectAll})
         Me.ContextMenuStrip = mnuEdit
+        ' Mono's TextBox sets a menu of its own, which would be shown instead of the strip.
+        Me.ContextMenu = Nothing
     End Sub
 
 #Region "Properties"

@@ -213,6 +213,31 @@ Public Class SongsTests
     End Sub
 
     <Fact>
+    Public Sub RightClickOnChordSourceShowsItsMenuWhoseImportReadsAChordProFile()
+        StartWithSongs()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".pro")
+        File.WriteAllText(strFile, "{title: Amazing Grace}" & vbLf & "[G]Amazing [C]grace")
+        Try
+            Using frmChords As New frmSongChords
+                frmChords.Show()
+                Application.DoEvents()
+                ' the right button released over the box, as Mono's X11 driver hands it on; a click on the form ends
+                ' any other menu that holds the call
+                Dim blnReturned As Boolean = False
+                Task.Delay(2000).ContinueWith(Sub(t) If Not blnReturned Then frmChords.BeginInvoke(Sub() CallPrivate(frmChords, "WndProc", Message.Create(frmChords.Handle, &H201, IntPtr.Zero, IntPtr.Zero))))
+                CallPrivate(frmChords.txtSource, "WndProc", Message.Create(frmChords.txtSource.Handle, &H205, IntPtr.Zero, New IntPtr(10 << 16 Or 10)))
+                blnReturned = True
+                Assert.True(frmChords.txtSource.ContextMenuStrip.Visible)
+                Dim mnuImport = frmChords.txtSource.ContextMenuStrip.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith("Import from ChordPro"))
+                Dialogs.Answering(Sub() mnuImport.PerformClick(), strFile, Nothing, New List(Of String))
+                Assert.Contains("{G}Amazing {C}grace", frmChords.txtSource.Text)
+            End Using
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UseInAMeetingIsShownWithTheSongAndInPerformedBy()
         Dim frmSongForm As frmSong = StartWithSongs()
         Try
