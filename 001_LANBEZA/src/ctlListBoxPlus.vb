@@ -772,6 +772,10 @@ Partial Public Class ctlListBoxPlus
         ' for UBound, and the tab marker.
         mintItemHeight = New Integer() {0}
         Call ClearTabs()
+        ' Mono's ListBox sends none of the LB_ messages that WndProc raises ItemsChanged for; its item
+        ' collection tells of each add, insert, remove and clear through an internal event instead.
+        Dim objItemsEvent As Reflection.EventInfo = Items.GetType.GetEvent("UIACollectionChanged", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        If objItemsEvent IsNot Nothing Then objItemsEvent.GetAddMethod(True).Invoke(Items, New Object() {New System.ComponentModel.CollectionChangeEventHandler(Sub(sender, e) RaiseEvent ItemsChanged(Me, EventArgs.Empty))})
     End Sub
 
 

@@ -80,6 +80,23 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub MeetingPanelButtonsAreEnabledWhileItsListsHoldRows()
+        MainForm.StackView1.SelectItem(1)
+        Application.DoEvents()
+        For Each objPanel In {(MainForm.lstMeetingItems, {MainForm.cmdDeleteItem, MainForm.cmdClearItems, MainForm.cmdMoveItemUp, MainForm.cmdMoveItemDown}),
+                              (MainForm.lstMeetingTeam, {MainForm.cmdDeleteTeamMember, MainForm.cmdClearTeamList, MainForm.cmdMoveTeamMemberUp, MainForm.cmdMoveTeamMemberDown})}
+            objPanel.Item1.Items.Add(New clsListItemEnhanced With {.DisplayText = "Welcome", .Value = "0"})
+            Assert.True(objPanel.Item2.All(Function(b) b.Enabled))
+            objPanel.Item1.Items.RemoveAt(0)
+            Assert.False(objPanel.Item2.Any(Function(b) b.Enabled))
+            objPanel.Item1.Items.Insert(0, New clsListItemEnhanced With {.DisplayText = "Notices", .Value = "0"})
+            Assert.True(objPanel.Item2.All(Function(b) b.Enabled))
+            objPanel.Item1.Items.Clear()
+            Assert.False(objPanel.Item2.Any(Function(b) b.Enabled))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub RosterEmailSendsEachContactTheirOwnDatesWithThePdfRoster()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example"), intBob As Integer = AddContact("Bob", "Jones", "bob@church.example")
