@@ -530,7 +530,7 @@ Partial Public Class frmMDIMain
                 ' intCount starts at length - 1 and drops before the first measure, the first
                 ' candidate for a 20-character title is 18 characters plus the ellipsis. If
                 ' nothing fits down to zero characters, the label shows the ellipsis alone.
-                strNew = LeftStr(lblMeetingTitle1.Tag.ToString, intCount) & Chr(8230)
+                strNew = LeftStr(lblMeetingTitle1.Tag.ToString, intCount) & ChrW(8230)
                 If g.MeasureString(strNew, lblMeetingTitle1.Font).Width <= (lblMeetingTitle1.Width - 16) Then
                     lblMeetingTitle1.Text = strNew
                     lblMeetingTitle2.Text = strNew

@@ -97,6 +97,25 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub MeetingWithALongTitleIsSaved()
+        MainForm.StackView1.SelectItem(1)
+        Application.DoEvents()
+        Dim frmPane As frmMeeting = MainForm.MeetingForm
+        gcMeetingList.ListDisplayExtra = "Description"
+        Dim strTitle As String = String.Join(" ", Enumerable.Repeat("Morning worship with the choirs", 5))
+        Dim objNew As Action = Sub()
+                                   frmPane.cmdMeetingNew.PerformClick()
+                                   frmPane.cboMeetingType.SelectedIndex = 0
+                                   frmPane.dtpMeetingDate.Value = New Date(2030, 1, 6)
+                                   frmPane.txtMeeting.Text = strTitle
+                               End Sub
+        objNew()
+        frmPane.cmdMeetingSave.PerformClick()
+        ' the title label shortens the title with an ellipsis
+        Assert.EndsWith(ChrW(8230), MainForm.lblMeetingTitle1.Text)
+    End Sub
+
+    <Fact>
     Public Sub RosterEmailSendsEachContactTheirOwnDatesWithThePdfRoster()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example"), intBob As Integer = AddContact("Bob", "Jones", "bob@church.example")
