@@ -327,7 +327,7 @@ Public Class frmMeeting
         Next
 
         ' Save details
-        objMeeting.SaveRecord()
+        If Not objMeeting.SaveRecord() Then Exit Sub
         ' After SaveRecord this holds the meeting's ID, whether it is new or not. RefreshList then
         ' selects that ID, and the title labels below read it back from SelectedItem.
         mintMeetingID = objMeeting.MeetingID

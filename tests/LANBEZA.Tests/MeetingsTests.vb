@@ -97,7 +97,7 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
-    Public Sub MeetingWithALongTitleIsSaved()
+    Public Sub MeetingWithALongTitleIsSavedAndCancelOnItsDuplicateLeavesTheCopyUnsaved()
         MainForm.StackView1.SelectItem(1)
         Application.DoEvents()
         Dim frmPane As frmMeeting = MainForm.MeetingForm
@@ -113,6 +113,11 @@ Public Class MeetingsTests
         frmPane.cmdMeetingSave.PerformClick()
         ' the title label shortens the title with an ellipsis
         Assert.EndsWith(ChrW(8230), MainForm.lblMeetingTitle1.Text)
+        objNew()
+        WithDialog(Of frmDataConflict)(Sub() frmPane.cmdMeetingSave.PerformClick(), Sub(f) f.cmdCancel.PerformClick())
+        Assert.Equal("1", ReturnKeyValue("select count(*) from Meetings"))
+        Assert.Equal(strTitle, frmPane.txtMeeting.Text)
+        Assert.True(frmPane.MeetingControls.SaveRequired)
     End Sub
 
     <Fact>
