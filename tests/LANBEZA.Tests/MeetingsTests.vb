@@ -80,6 +80,47 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub MeetingPanelButtonsAreEnabledWhileItsListsHoldRows()
+        MainForm.StackView1.SelectItem(1)
+        Application.DoEvents()
+        For Each objPanel In {(MainForm.lstMeetingItems, {MainForm.cmdDeleteItem, MainForm.cmdClearItems, MainForm.cmdMoveItemUp, MainForm.cmdMoveItemDown}),
+                              (MainForm.lstMeetingTeam, {MainForm.cmdDeleteTeamMember, MainForm.cmdClearTeamList, MainForm.cmdMoveTeamMemberUp, MainForm.cmdMoveTeamMemberDown})}
+            objPanel.Item1.Items.Add(New clsListItemEnhanced With {.DisplayText = "Welcome", .Value = "0"})
+            Assert.True(objPanel.Item2.All(Function(b) b.Enabled))
+            objPanel.Item1.Items.RemoveAt(0)
+            Assert.False(objPanel.Item2.Any(Function(b) b.Enabled))
+            objPanel.Item1.Items.Insert(0, New clsListItemEnhanced With {.DisplayText = "Notices", .Value = "0"})
+            Assert.True(objPanel.Item2.All(Function(b) b.Enabled))
+            objPanel.Item1.Items.Clear()
+            Assert.False(objPanel.Item2.Any(Function(b) b.Enabled))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub MeetingWithALongTitleIsSavedAndCancelOnItsDuplicateLeavesTheCopyUnsaved()
+        MainForm.StackView1.SelectItem(1)
+        Application.DoEvents()
+        Dim frmPane As frmMeeting = MainForm.MeetingForm
+        gcMeetingList.ListDisplayExtra = "Description"
+        Dim strTitle As String = String.Join(" ", Enumerable.Repeat("Morning worship with the choirs", 5))
+        Dim objNew As Action = Sub()
+                                   frmPane.cmdMeetingNew.PerformClick()
+                                   frmPane.cboMeetingType.SelectedIndex = 0
+                                   frmPane.dtpMeetingDate.Value = New Date(2030, 1, 6)
+                                   frmPane.txtMeeting.Text = strTitle
+                               End Sub
+        objNew()
+        frmPane.cmdMeetingSave.PerformClick()
+        ' the title label shortens the title with an ellipsis
+        Assert.EndsWith(ChrW(8230), MainForm.lblMeetingTitle1.Text)
+        objNew()
+        WithDialog(Of frmDataConflict)(Sub() frmPane.cmdMeetingSave.PerformClick(), Sub(f) f.cmdCancel.PerformClick())
+        Assert.Equal("1", ReturnKeyValue("select count(*) from Meetings"))
+        Assert.Equal(strTitle, frmPane.txtMeeting.Text)
+        Assert.True(frmPane.MeetingControls.SaveRequired)
+    End Sub
+
+    <Fact>
     Public Sub RosterEmailSendsEachContactTheirOwnDatesWithThePdfRoster()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example"), intBob As Integer = AddContact("Bob", "Jones", "bob@church.example")

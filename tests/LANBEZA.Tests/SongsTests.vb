@@ -97,6 +97,34 @@ Public Class SongsTests
     End Sub
 
     <Fact>
+    Public Sub AdvancedSearchByThemeFindsItFirstMiddleLastOrAlone()
+        StartWithSongs()
+        Try
+            ' themes are stored one per line with vbNewLine, as the theme window joins them
+            Dim colIDs As New List(Of Integer)
+            For Each strThemes In {"Prayer" & vbNewLine & "Worship" & vbNewLine & "Praise", "Worship" & vbNewLine & "Prayer", "Prayer" & vbNewLine & "Worship", "Worship", "Prayer"}
+                MainForm.SongForm.cmdSongNew.PerformClick()
+                MainForm.SongForm.txtTitle.Text = "Song " & colIDs.Count
+                MainForm.SongForm.txtThemes.Text = strThemes
+                MainForm.SongForm.cmdSongSave.PerformClick()
+                colIDs.Add(MainForm.SongForm.SongID)
+            Next
+            Using Answering(Sub(frm)
+                                If TypeOf frm IsNot frmSongSearch Then Exit Sub
+                                Dim frmSearch As frmSongSearch = CType(frm, frmSongSearch)
+                                frmSearch.lstThemes.SetSelected(frmSearch.lstThemes.FindStringExact("Worship"), True)
+                                frmSearch.cmdOK.PerformClick()
+                            End Sub)
+                MainForm.ctlSongControl.cmdSearchAdv.PerformClick()
+            End Using
+            Application.DoEvents()
+            Assert.Equal(colIDs.Take(4).ToArray(), MainForm.ctlSongControl.List.Items.Cast(Of clsListItem)().Select(Function(i) i.IntegerValue).OrderBy(Function(i) i).ToArray())
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SecondSongWithSameTitleAsksCancelSavesNothingKeepBothSavesTwo()
         Dim frmSongForm As frmSong = StartWithSongs()
         Try
@@ -179,6 +207,31 @@ Public Class SongsTests
             Assert.True(objSong.LoadRecord(intID))
             Assert.Equal("{G}Amazing {C}grace how {G}sweet the sound", objSong.Chords)
             Assert.Equal(2, objSong.Transpose)
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RightClickOnChordSourceShowsItsMenuWhoseImportReadsAChordProFile()
+        StartWithSongs()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".pro")
+        File.WriteAllText(strFile, "{title: Amazing Grace}" & vbLf & "[G]Amazing [C]grace")
+        Try
+            Using frmChords As New frmSongChords
+                frmChords.Show()
+                Application.DoEvents()
+                ' the right button released over the box, as Mono's X11 driver hands it on; a click on the form ends
+                ' any other menu that holds the call
+                Dim blnReturned As Boolean = False
+                Task.Delay(2000).ContinueWith(Sub(t) If Not blnReturned Then frmChords.BeginInvoke(Sub() CallPrivate(frmChords, "WndProc", Message.Create(frmChords.Handle, &H201, IntPtr.Zero, IntPtr.Zero))))
+                CallPrivate(frmChords.txtSource, "WndProc", Message.Create(frmChords.txtSource.Handle, &H205, IntPtr.Zero, New IntPtr(10 << 16 Or 10)))
+                blnReturned = True
+                Assert.True(frmChords.txtSource.ContextMenuStrip.Visible)
+                Dim mnuImport = frmChords.txtSource.ContextMenuStrip.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith("Import from ChordPro"))
+                Dialogs.Answering(Sub() mnuImport.PerformClick(), strFile, Nothing, New List(Of String))
+                Assert.Contains("{G}Amazing {C}grace", frmChords.txtSource.Text)
+            End Using
         Finally
             CloseProgram()
         End Try
