@@ -234,6 +234,7 @@ Public Class SongsTests
             End Using
         Finally
             CloseProgram()
+            File.Delete(strFile)
         End Try
     End Sub
 
