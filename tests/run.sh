@@ -8,9 +8,11 @@ dotnet build tests/LANBEZA.Tests/LANBEZA.Tests.vbproj -v q -nologo || exit 1
 cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* bin/
 export XDG_CONFIG_HOME=$(mktemp -d) XDG_DATA_HOME=$(mktemp -d)
 log=$(mktemp)
+# The X server keeps running when its last client leaves (-noreset): a viewer that starts and ends between tests
+# would otherwise reset it under the runner.
 # Mono now and then dies of a native crash before the runner prints its totals: then the run is made once more.
 for try in 1 2; do
-  xvfb-run -a -s "+xinerama -screen 0 1024x768x24 -screen 1 800x600x24" \
+  xvfb-run -a -s "-noreset +xinerama -screen 0 1024x768x24 -screen 1 800x600x24" \
     mono bin/xunit.console.exe bin/LANBEZA.Tests.dll -noshadow -parallel none 2>&1 | tee "$log"
   status=${PIPESTATUS[0]}
   grep -q 'Total: [0-9]' "$log" && break
