@@ -179,7 +179,9 @@ End If
 End If
 Next
 Else
-Object.Equals(objectA, objectB)
+If Not Object.Equals(objectA, objectB) Then
+AreObjectsEqual = "Mismatch with object found."
+End If
 End If
 End Function
 
