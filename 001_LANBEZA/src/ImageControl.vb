@@ -105,8 +105,6 @@ Partial Public Class ImageControl
         ' below the picture at margin 1. It leaves out the label.
         Dim borderRect As New Rectangle(0, 0, Width, _pictureBox.Height + 2)
         ControlPaint.DrawBorder(g, borderRect, SystemColors.Control, ButtonBorderStyle.Solid)
-
-        g.Dispose()
     End Sub
 
     Protected Overrides Sub OnSizeChanged(ByVal e As System.EventArgs)
