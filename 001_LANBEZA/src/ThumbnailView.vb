@@ -48,6 +48,7 @@ Public Class ThumbnailView
     Private _rows As Integer = 0
     Private _cols As Integer = 0
     Private _showLabels As Boolean = True
+    Private _contextMenu As ContextMenu = Nothing
 
 #End Region
 
@@ -382,10 +383,12 @@ Public Class ThumbnailView
     ''' panel's client coordinates.
     ''' </summary>
     Protected Overridable Sub ShowContextMenu(ByVal point As Point)
-        Dim menu As New ContextMenu
+        If _contextMenu Is Nothing Then
+            _contextMenu = New ContextMenu
+            _contextMenu.MenuItems.Add(New MenuItem("Select", AddressOf Select_Click))
+        End If
 
-        menu.MenuItems.Add(New MenuItem("Select", AddressOf Select_Click))
-        menu.Show(Me, point)
+        _contextMenu.Show(Me, point)
     End Sub
 #End Region
 
@@ -453,7 +456,15 @@ Public Class ThumbnailView
     Private Sub CreateChildren()
         ' Removing the controls here means SetImageControlLocation starts again from an empty
         ' grid.
+        If _currentSelection IsNot Nothing Then
+            _currentSelection = Nothing
+            RaiseEvent SelectionChanged(Me, System.EventArgs.Empty)
+        End If
+        For i As Integer = Me.Controls.Count - 1 To 0 Step -1
+            Me.Controls(i).Dispose()
+        Next
         Me.Controls.Clear()
+        _fileToControlMap.Clear()
         Me.SuspendLayout()
 
         ' The row and column counters are advanced by every placement, so they must be reset
@@ -708,7 +719,7 @@ Public Class ThumbnailView
                 Return
             End If
 
-            Dim fileIdx As Integer = _files.BinarySearch(Me.SelectedFileName)
+            Dim fileIdx As Integer = _files.IndexOf(Me.SelectedFileName)
             ' VB's "/" divides as floating point, so Floor is needed to get the row. With
             ' _cols 3, index 7 gives column 1 and row 2. _cols is 0 until a layout has run,
             ' and then this line throws; the catch below turns that into a message box.
