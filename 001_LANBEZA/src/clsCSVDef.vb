@@ -159,6 +159,7 @@ Public Class clsCSVDef
       mdsData.Tables("data").Columns.Add("_Index", GetType(Integer))
 
       mxrCSV = New IO.StreamReader(mstrFilename, Me.TextEncoding)
+      Try
       mblnFirstLine = True
       lngIndex = 0
 
@@ -189,13 +190,15 @@ Public Class clsCSVDef
          End If
          If mblnFirstLine And mblnFirstLineColumns Then mblnFirstLine = False
       End While
-      mxrCSV.Close()
-      mxrCSV.Dispose()
       If mstrSort <> "" Then
          mdsData.Tables("data").DefaultView.Sort = mstrSort
       End If
 
-      Cursor.Current = Cursors.Default
+      Finally
+         mxrCSV.Close()
+         mxrCSV.Dispose()
+         Cursor.Current = Cursors.Default
+      End Try
    End Sub
 
    Public Sub New()
