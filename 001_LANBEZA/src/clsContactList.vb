@@ -61,7 +61,7 @@ Public Class clsContactList
             Dim intI As Integer
 
             strWhereClause = ""
-            blnWC = True
+            blnWC = False
             For Each recSearchCriteria As SearchCriteria In Me.Search
                 If recSearchCriteria.FieldName <> "" Then
                     If strWhereClause <> "" Then
