@@ -218,7 +218,7 @@ Public Class clsCustomMessage
         ' Booleans are written as -1/0, the VB True/False values, so they convert straight back to
         ' Boolean in ProcessXML.
         outfile.WriteLine("<include>" & IIf(Include, "-1", "0") & "</include>")
-        outfile.WriteLine("<includeRule>" & IncludeRule & "</includeRule>")
+        outfile.WriteLine("<includeRule>" & XMLFix(IncludeRule) & "</includeRule>")
         outfile.WriteLine("<animate>" & IIf(Animate, "-1", "0") & "</animate>")
         outfile.WriteLine("<autoAdvance>" & IIf(AutoAdvance, "-1", "0") & "</autoAdvance>")
         outfile.WriteLine("<loop>" & IIf([Loop], "-1", "0") & "</loop>")
@@ -238,7 +238,7 @@ Public Class clsCustomMessage
         outfile.WriteLine("<gradientColor>" & Background.GradientColor.ToString & "</gradientColor>")
         outfile.WriteLine("<gradientDirection>" & Background.GradientDirection.ToString & "</gradientDirection>")
         outfile.WriteLine("<backgroundDefault>" & IIf(Background.UseDefault, "-1", "0").ToString & "</backgroundDefault>")
-        outfile.WriteLine("<imageFile>" & Background.ImageFile & "</imageFile>")
+        outfile.WriteLine("<imageFile>" & XMLFix(Background.ImageFile) & "</imageFile>")
 
         ' Write rather than WriteLine: the sync fragment supplies its own line breaks.
         outfile.Write(SyncData.SyncXML)
@@ -534,8 +534,8 @@ ExitProcedure:
         If rsref.Read = True Then
             'reference exists
             blnRef = True
-            rsref.Close()
         End If
+        rsref.Close()
 
         ' The text is built in every case, but it is shown only when a reference exists and the
         ' call is not silent.
@@ -652,6 +652,7 @@ ExitProcedure:
                         mlngCheckID = obj.ReturnID
                     End Using
                 Else
+                    mlngCheckID = rsTemp("ID")
                     lngResponse = pintOverride
                 End If
             End If
