@@ -32,7 +32,9 @@ Public Class clsImportContactCSV
 
                 cImport = New clsContact
                 cImport.Surname = ImportDefinition.RawTable.Rows(lngIndex)("Surname").ToString
-                cImport.FirstName = ImportDefinition.RawTable.Rows(lngIndex)("FirstName").ToString
+                If Not ImportDefinition.RawTable.Columns.Item("FirstName") Is Nothing Then
+                    cImport.FirstName = ImportDefinition.RawTable.Rows(lngIndex)("FirstName").ToString
+                End If
 
                 ' Optional columns are read only when present and are trimmed. Surname and
                 ' FirstName are copied as they stand.
