@@ -99,7 +99,7 @@ Public Class clsImportContactLANBEZA
             strReadLine = strReadLine & Environment.NewLine & "</contact>"
             If strReadLine.Contains("<contacts>") Then
                 '5.4.36
-                strReadLine = strReadLine.Substring(strReadLine.IndexOf("<contacts>", StringComparison.OrdinalIgnoreCase) + 12)
+                strReadLine = strReadLine.Substring(strReadLine.IndexOf("<contacts>", StringComparison.OrdinalIgnoreCase) + 10).TrimStart()
             End If
 
             strText = GetItemData(strReadLine, "<name>")
