@@ -30,7 +30,7 @@ Public Class clsImportMeetingCSV
                 ' ListEntries listed only rows whose date passed TryParse, so this parse holds for
                 ' every checked row.
                 cMeeting.MeetingDate = Date.Parse(ImportDefinition.RawTable.Rows(iRow).Item("MeetingDate").ToString)
-                cMeeting.MeetingTypeID = LookForMeetingType(ImportDefinition.RawTable.Rows(iRow).Item("MeetingType").ToString.Trim)
+                If ImportDefinition.RawTable.Columns("MeetingType") IsNot Nothing Then cMeeting.MeetingTypeID = LookForMeetingType(ImportDefinition.RawTable.Rows(iRow).Item("MeetingType").ToString.Trim)
 
                 ' These columns are optional and are only copied when present.
                 If ImportDefinition.RawTable.Columns("Description") IsNot Nothing Then cMeeting.Description = ImportDefinition.RawTable.Rows(iRow).Item("Description").ToString.Trim
