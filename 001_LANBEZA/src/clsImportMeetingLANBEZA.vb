@@ -105,6 +105,7 @@ Public Class clsImportMeetingLANBEZA
         Dim strMeetingData As String = ""
         Dim strDescrip As String
         Dim intCount As Integer
+        Dim dtmHold As Date
 
         If mstrFile = "" Then
 
@@ -158,13 +159,12 @@ Public Class clsImportMeetingLANBEZA
 
                 If strMeetingData.Contains("<meetings>") Then
 
-                    ' 10 characters for "<meetings>" plus 2 for the CRLF after it. For example,
-                    ' "<meetings>\r\n<meeting>…" then begins at "<meeting>".
-                    strMeetingData = strMeetingData.Substring(strMeetingData.IndexOf("<meetings>", System.StringComparison.OrdinalIgnoreCase) + 12)
+                    ' Skips the 10-character "<meetings>" tag from its start.
+                    strMeetingData = strMeetingData.Substring(strMeetingData.IndexOf("<meetings>", System.StringComparison.OrdinalIgnoreCase) + 10)
 
                 End If
 
-                strHold = Convert.ToDateTime(GetItemData(strMeetingData, "<date>")).ToString(gsDateFormat)
+                If Date.TryParse(GetItemData(strMeetingData, "<date>"), dtmHold) Then strHold = dtmHold.ToString(gsDateFormat) Else strHold = ""
 
                 If strHold <> "" Then
 
