@@ -174,6 +174,8 @@ Public Class clsImportOpenLP
         Catch ex As Exception
             sError = ex.Message
             Abort = True
+            If oReader IsNot Nothing Then oReader.Close()
+            mconOLPDB.Close()
         End Try
 
         ' One transaction covers every song in this run. Any abort ends it with
@@ -233,6 +235,8 @@ Public Class clsImportOpenLP
             End If
 
         Catch ex As Exception
+            If oReader IsNot Nothing Then oReader.Close()
+            mconOLPDB.Close()
             MessageBox.Show("Unable to open file '" & Path.GetFileName(mstrFile) & "'. Error is: " & ex.Message, "Error opening file", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Abort = True
             Raise_AbortProcess()
