@@ -30,9 +30,9 @@ Public Class clsImportOpenLyrics
                     'This item has been selected.
                     Dim oImportExport As New clsOpenLyricsImportExport
 
-                    strItem = System.IO.File.ReadAllText(CType(lstItems.Items(iLoop), clsListItem).Value, TextEncoding)
                     ' strLastItem names the file in the error report.
                     strLastItem = CType(lstItems.Items(iLoop), clsListItem).Value
+                    strItem = System.IO.File.ReadAllText(CType(lstItems.Items(iLoop), clsListItem).Value, TextEncoding)
 
                     ' ProcessXML returns "Error" on failure, otherwise the new song id as text.
                     ' The group is applied inside it.
@@ -83,6 +83,7 @@ Public Class clsImportOpenLyrics
     ''' </summary>
     Public Overrides Sub ListEntries(ByVal lstItems As CheckedListBox)
         Dim sText As String = ""
+        Dim sTitle As String = ""
         Dim sFile As String
         Dim iCount As Integer
         Dim blnVersionCheck As Boolean
@@ -90,6 +91,7 @@ Public Class clsImportOpenLyrics
 
         For Each sFile In System.IO.Directory.GetFiles(mstrPath, "*.xml", SearchOption.TopDirectoryOnly)
             blnVersionCheck = False
+            sTitle = ""
             srReader = New StreamReader(sFile)
             Do While Not srReader.EndOfStream
                 sText = srReader.ReadLine
@@ -101,13 +103,13 @@ Public Class clsImportOpenLyrics
                     ' culture's name or its two-letter language code. The first acceptable title
                     ' ends the scan.
                     If Not sText.ToLower.Contains("lang") OrElse sText.ToLower.Contains("lang=""" & System.Globalization.CultureInfo.CurrentCulture.Name) OrElse sText.ToLower.Contains("lang=""" & System.Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName) Then
-                        sText = GetItemContent(sText, "title")
+                        sTitle = GetItemContent(sText, "title")
                         Exit Do
                     End If
                 End If
             Loop
             If blnVersionCheck Then
-                lstItems.Items.Add(New clsListItem(sText, sFile), True)
+                lstItems.Items.Add(New clsListItem(sTitle, sFile), True)
             End If
             srReader.Close()
             srReader.Dispose()
