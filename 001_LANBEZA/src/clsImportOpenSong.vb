@@ -51,14 +51,14 @@ Public Class clsImportOpenSong
                 If lstItems.GetItemChecked(i) Then
                     Dim cSong As clsSong
 
-                    Dim strContent As String = System.IO.File.ReadAllText(DirectCast(lstItems.Items(i), clsListItem).Value, TextEncoding)
                     strCurrentFile = DirectCast(lstItems.Items(i), clsListItem).Value
+                    Dim strContent As String = System.IO.File.ReadAllText(DirectCast(lstItems.Items(i), clsListItem).Value, TextEncoding)
                     Dim strLines() As String
 
                     ' The lyrics tags are pushed onto their own lines so that the first and last
                     ' lyric lines are not joined to a tag. This matters because lyric mode is
                     ' switched on and off by whole-line tests.
-                    strLines = Regex.Split(XMLUnfix(strContent).Replace("<lyrics>", "<lyrics>" & Environment.NewLine).Replace("</lyrics>", Environment.NewLine & "</lyrics>"), Environment.NewLine)
+                    strLines = Regex.Split(XMLUnfix(strContent).Replace("<lyrics>", "<lyrics>" & Environment.NewLine).Replace("</lyrics>", Environment.NewLine & "</lyrics>"), "\r?\n")
                     cSong = New clsSong
 
                     Dim strOrder As String = ""
@@ -308,7 +308,7 @@ Public Class clsImportOpenSong
                             End If
                         Else
                             If strWords(1) <> strPreviousVerseOrder Then
-                                cSong.Chords &= IIf(cSong.Chords = "", "", Environment.NewLine).ToString & "[V" & ValInt(strWords(1)).ToString & "]"
+                                cSong.Chords &= IIf(cSong.Chords = "", "", Environment.NewLine).ToString & "[" & IIf(strWords(0) = "AV", "V", strWords(0).Substring(0, 1)).ToString & ValInt(strWords(1)).ToString & "]"
                             End If
                         End If
                         cSong.Chords &= strWords(3).Trim & Environment.NewLine
@@ -445,6 +445,7 @@ Public Class clsImportOpenSong
 
             If strFiles.Length = 0 Then
                 MessageBox.Show("No OpenSong files were found in the selected folder", "No OpenSong files found.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                fbd.Dispose()
                 Exit Sub
             Else
                 blnIsSongList = False
@@ -452,9 +453,9 @@ Public Class clsImportOpenSong
                 ' first such file.
                 For Each strFile As String In strFiles
                     reader = New StreamReader(strFile, TextEncoding)
-                    Do
+                    Do Until reader.EndOfStream Or blnIsSongList
                         If reader.ReadLine.Contains("<song>") Then blnIsSongList = True
-                    Loop Until reader.EndOfStream Or blnIsSongList
+                    Loop
 
                     reader.Close()
                     reader.Dispose()
