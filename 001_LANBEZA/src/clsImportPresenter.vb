@@ -57,14 +57,14 @@ Public Class clsImportPresenter
                         ' Read data from the file
                         strLine = istm.ReadLine
                         ' Tag lines carry their value after a two-character tag and one separator,
-                        ' hence Substring(3). Setting the line to "--" marks it as used so it is
+                        ' hence Mid(strLine, 4). Setting the line to "--" marks it as used so it is
                         ' not added to the words.
                         If strLine.StartsWith(".i") Then
-                            song.Copyright = strLine.Substring(3)
+                            song.Copyright = Mid(strLine, 4)
                             strLine = "--"
                         End If
                         If strLine.StartsWith(".k") Then
-                            strLine = strLine.Substring(3).Trim
+                            strLine = Mid(strLine, 4).Trim
                             ' A key line containing a comma is kept as notes, one starting with a
                             ' digit is dropped, and anything else is the key.
                             If strLine.Contains(",") Then
@@ -75,7 +75,7 @@ Public Class clsImportPresenter
                             strLine = "--"
                         End If
                         If strLine.StartsWith(".s") Then
-                            strLine = strLine.Substring(3).Trim
+                            strLine = Mid(strLine, 4).Trim
                             ' Example: ".s V1 TAG V2 CH" gives "1  2 c" after the replacements,
                             ' and the final space pass turns it into "1 2 c".
                             strLine = strLine.Replace("V", "")
