@@ -42,15 +42,17 @@ Public Class clsImportResourceCSV
                 ' parses. Otherwise the property keeps its default.
                 If ImportDefinition.RawTable.Columns("Purchased") IsNot Nothing AndAlso
                     (ImportDefinition.RawTable.Rows(intLoop)("Purchased").ToString.Trim <> "" And DateTime.TryParse(ImportDefinition.RawTable.Rows(intLoop)("Purchased").ToString.Trim, dtValue)) Then objResource.Purchased = DateTime.Parse(ImportDefinition.RawTable.Rows(intLoop)("Purchased").ToString.Trim)
-                ' When the Cost or Copies columns exist, every checked row must hold a number for
-                ' CDbl or CInt to convert.
-                If ImportDefinition.RawTable.Columns("Cost") IsNot Nothing Then objResource.Cost = CDbl(ImportDefinition.RawTable.Rows(intLoop)("Cost").ToString.Trim)
+                ' Cost and Copies are set only when their column exists and the value is numeric.
+                ' Otherwise the property keeps its default.
+                If ImportDefinition.RawTable.Columns("Cost") IsNot Nothing AndAlso
+                    IsNumeric(ImportDefinition.RawTable.Rows(intLoop)("Cost").ToString.Trim) Then objResource.Cost = CDbl(ImportDefinition.RawTable.Rows(intLoop)("Cost").ToString.Trim)
                 If ImportDefinition.RawTable.Columns("LastMaintenance") IsNot Nothing AndAlso
                     (ImportDefinition.RawTable.Rows(intLoop)("LastMaintenance").ToString.Trim <> "" And DateTime.TryParse(ImportDefinition.RawTable.Rows(intLoop)("LastMaintenance").ToString.Trim, dtValue)) Then objResource.LastMaintenance = DateTime.Parse(ImportDefinition.RawTable.Rows(intLoop)("LastMaintenance").ToString.Trim)
                 If ImportDefinition.RawTable.Columns("NextMaintenance") IsNot Nothing AndAlso
                     (ImportDefinition.RawTable.Rows(intLoop)("NextMaintenance").ToString.Trim <> "" And DateTime.TryParse(ImportDefinition.RawTable.Rows(intLoop)("NextMaintenance").ToString.Trim, dtValue)) Then objResource.NextMaintenance = DateTime.Parse(ImportDefinition.RawTable.Rows(intLoop)("NextMaintenance").ToString.Trim)
                 If ImportDefinition.RawTable.Columns("SerialNumber") IsNot Nothing Then objResource.SerialNumber = ImportDefinition.RawTable.Rows(intLoop)("SerialNumber").ToString.Trim
-                If ImportDefinition.RawTable.Columns("Copies") IsNot Nothing Then objResource.Copies = CInt(ImportDefinition.RawTable.Rows(intLoop)("Copies").ToString.Trim)
+                If ImportDefinition.RawTable.Columns("Copies") IsNot Nothing AndAlso
+                    IsNumeric(ImportDefinition.RawTable.Rows(intLoop)("Copies").ToString.Trim) Then objResource.Copies = CInt(ImportDefinition.RawTable.Rows(intLoop)("Copies").ToString.Trim)
                 If ImportDefinition.RawTable.Columns("Notes") IsNot Nothing Then objResource.Notes = ImportDefinition.RawTable.Rows(intLoop)("Notes").ToString.Trim
 
                 If Not objResource.SaveRecord() Then
