@@ -98,9 +98,8 @@ Public Class clsImportResourceLANBEZA
                 If strLine = "" Then Exit For
 
                 strLine &= Environment.NewLine & "</resource>"
-                ' Skips 13 characters from the start of "<resources>": the 11-character tag plus
-                ' the two characters after it.
-                If strLine.Contains("<resources>") Then strLine = strLine.Substring(strLine.IndexOf("<resources>", StringComparison.OrdinalIgnoreCase) + 13)
+                ' Skips the 11-character "<resources>" tag from its start.
+                If strLine.Contains("<resources>") Then strLine = strLine.Substring(strLine.IndexOf("<resources>", StringComparison.OrdinalIgnoreCase) + 11)
 
                 strItem = GetItemData(strLine, "<description>")
                 If ValInt(GetItemData(strLine, "<type>")) = 0 Then
