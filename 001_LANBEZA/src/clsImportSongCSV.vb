@@ -46,25 +46,24 @@ Public Class clsImportSongCSV
                 If ImportDefinition.RawTable.Columns("Arranged") IsNot Nothing Then objSong.Arranged = ImportDefinition.RawTable.Rows(intIndex)("Arranged").ToString.Trim
                 If ImportDefinition.RawTable.Columns("Source") IsNot Nothing Then objSong.Source = ImportDefinition.RawTable.Rows(intIndex)("Source").ToString.Trim
                 If ImportDefinition.RawTable.Columns("Copyright") IsNot Nothing Then objSong.Copyright = ImportDefinition.RawTable.Rows(intIndex)("Copyright").ToString.Trim
-                ' CType from String to Integer throws InvalidCastException on an empty or
-                ' non-numeric cell. The same applies to the CCLI, CCLIPrint, CCLIDigital,
-                ' CCLIRecord, CCLITranslation and CCLIMusic columns, and this method does not
-                ' catch it.
-                If ImportDefinition.RawTable.Columns("SongNumber") IsNot Nothing Then objSong.SourceNumber = CType(ImportDefinition.RawTable.Rows(intIndex)("SongNumber").ToString.Trim, Integer)
-                If ImportDefinition.RawTable.Columns("Overhead") IsNot Nothing Then objSong.OverheadNumber = CType(ImportDefinition.RawTable.Rows(intIndex)("Overhead").ToString.Trim, Integer)
+                ' An empty or non-numeric cell cannot be converted to Integer; the song keeps its
+                ' existing value. The same applies to the CCLI, CCLIPrint, CCLIDigital,
+                ' CCLIRecord, CCLITranslation and CCLIMusic columns.
+                If ImportDefinition.RawTable.Columns("SongNumber") IsNot Nothing Then objSong.SourceNumber = CellToInteger(ImportDefinition.RawTable.Rows(intIndex)("SongNumber").ToString.Trim, objSong.SourceNumber)
+                If ImportDefinition.RawTable.Columns("Overhead") IsNot Nothing Then objSong.OverheadNumber = CellToInteger(ImportDefinition.RawTable.Rows(intIndex)("Overhead").ToString.Trim, objSong.OverheadNumber)
                 If ImportDefinition.RawTable.Columns("Signature") IsNot Nothing Then objSong.KeySignature = ImportDefinition.RawTable.Rows(intIndex)("Signature").ToString.Trim
                 If ImportDefinition.RawTable.Columns("Tempo") IsNot Nothing Then objSong.Tempo = ImportDefinition.RawTable.Rows(intIndex)("Tempo").ToString.Trim
                 If ImportDefinition.RawTable.Columns("Beat") IsNot Nothing Then objSong.Beat = ImportDefinition.RawTable.Rows(intIndex)("Beat").ToString.Trim
                 If ImportDefinition.RawTable.Columns("BibleReference") IsNot Nothing Then objSong.BibleReference = ImportDefinition.RawTable.Rows(intIndex)("BibleReference").ToString.Trim
-                If ImportDefinition.RawTable.Columns("CCLI") IsNot Nothing Then objSong.CCLINumber = CType(ImportDefinition.RawTable.Rows(intIndex)("CCLI").ToString.Trim, Integer)
+                If ImportDefinition.RawTable.Columns("CCLI") IsNot Nothing Then objSong.CCLINumber = CellToInteger(ImportDefinition.RawTable.Rows(intIndex)("CCLI").ToString.Trim, objSong.CCLINumber)
                 If ImportDefinition.RawTable.Columns("Words") IsNot Nothing Then objSong.Words = ImportDefinition.RawTable.Rows(intIndex)("Words").ToString.Trim
                 If ImportDefinition.RawTable.Columns("Notes") IsNot Nothing Then objSong.Notes = ImportDefinition.RawTable.Rows(intIndex)("Notes").ToString.Trim
                 If ImportDefinition.RawTable.Columns("WebLink") IsNot Nothing Then objSong.WebLink = ImportDefinition.RawTable.Rows(intIndex)("WebLink").ToString.Trim
-                If ImportDefinition.RawTable.Columns("CCLIPrint") IsNot Nothing Then objSong.CCLIPrint = CType(ImportDefinition.RawTable.Rows(intIndex)("CCLIPrint").ToString.Trim, Integer)
-                If ImportDefinition.RawTable.Columns("CCLIDigital") IsNot Nothing Then objSong.CCLIDigital = CType(ImportDefinition.RawTable.Rows(intIndex)("CCLIDigital").ToString.Trim, Integer)
-                If ImportDefinition.RawTable.Columns("CCLIRecord") IsNot Nothing Then objSong.CCLIRecord = CType(ImportDefinition.RawTable.Rows(intIndex)("CCLIRecord").ToString.Trim, Integer)
-                If ImportDefinition.RawTable.Columns("CCLITranslation") IsNot Nothing Then objSong.CCLITranslation = CType(ImportDefinition.RawTable.Rows(intIndex)("CCLITranslation").ToString.Trim, Integer)
-                If ImportDefinition.RawTable.Columns("CCLIMusic") IsNot Nothing Then objSong.CCLIMusic = CType(ImportDefinition.RawTable.Rows(intIndex)("CCLIMusic").ToString.Trim, Integer)
+                If ImportDefinition.RawTable.Columns("CCLIPrint") IsNot Nothing Then objSong.CCLIPrint = CellToInteger(ImportDefinition.RawTable.Rows(intIndex)("CCLIPrint").ToString.Trim, objSong.CCLIPrint)
+                If ImportDefinition.RawTable.Columns("CCLIDigital") IsNot Nothing Then objSong.CCLIDigital = CellToInteger(ImportDefinition.RawTable.Rows(intIndex)("CCLIDigital").ToString.Trim, objSong.CCLIDigital)
+                If ImportDefinition.RawTable.Columns("CCLIRecord") IsNot Nothing Then objSong.CCLIRecord = CellToInteger(ImportDefinition.RawTable.Rows(intIndex)("CCLIRecord").ToString.Trim, objSong.CCLIRecord)
+                If ImportDefinition.RawTable.Columns("CCLITranslation") IsNot Nothing Then objSong.CCLITranslation = CellToInteger(ImportDefinition.RawTable.Rows(intIndex)("CCLITranslation").ToString.Trim, objSong.CCLITranslation)
+                If ImportDefinition.RawTable.Columns("CCLIMusic") IsNot Nothing Then objSong.CCLIMusic = CellToInteger(ImportDefinition.RawTable.Rows(intIndex)("CCLIMusic").ToString.Trim, objSong.CCLIMusic)
 
                 ' A failed save sets Abort, which ends the loop and rolls back every song saved in
                 ' this transaction.
@@ -195,4 +194,17 @@ Public Class clsImportSongCSV
     Private Sub SubImportComplete(pintSection As ListTypes, pblnGrouping As Boolean)
         Raise_PostLoadUpdate(pintSection, pblnGrouping)
     End Sub
+
+    ''' <summary>
+    ''' Converts a cell to Integer, returning pintCurrent when the cell cannot be converted.
+    ''' </summary>
+    Private Function CellToInteger(pstrValue As String, pintCurrent As Integer) As Integer
+        Try
+            Return CType(pstrValue, Integer)
+        Catch ex As InvalidCastException
+            Return pintCurrent
+        Catch ex As OverflowException
+            Return pintCurrent
+        End Try
+    End Function
 End Class
