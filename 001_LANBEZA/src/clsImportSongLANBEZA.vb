@@ -86,9 +86,8 @@ Public Class clsImportSongLANBEZA
                 ' Split drops the delimiter, so putting it back makes each entry a complete song
                 ' element for ProcessXML.
                 strBuffer &= Environment.NewLine & "</song>"
-                ' "<songs>" is 7 characters, so the +9 also skips the 2 characters after the tag
-                ' (a CR LF when the tag ends its line).
-                If strBuffer.Contains("<songs>") Then strBuffer = strBuffer.Substring(strBuffer.IndexOf("<songs>", StringComparison.OrdinalIgnoreCase) + 9)
+                ' Skips the 7-character "<songs>" tag from its start.
+                If strBuffer.Contains("<songs>") Then strBuffer = strBuffer.Substring(strBuffer.IndexOf("<songs>", StringComparison.OrdinalIgnoreCase) + 7)
                 strName = GetItemData(strBuffer, "<songTitle>")
                 If strName <> "" Then
                     strCopyright = GetItemData(strBuffer, "<copyright>")
@@ -148,7 +147,7 @@ Public Class clsImportSongLANBEZA
             Dim strReader As New StreamReader(strFile, TextEncoding)
 
             'check for DB version, namespace and check data type
-            Do
+            Do Until strReader.EndOfStream Or blnUseLANBEZAImportRoutine
                 ' Scanning stops at the first line that is exactly a record's opening tag, so only
                 ' one record type is detected per file. A <dbVersion> line after that tag is never
                 ' checked, and blnDBOK stays True.
@@ -189,7 +188,7 @@ Public Class clsImportSongLANBEZA
                     blnUseLANBEZAImportRoutine = True
                     blnMessage = True
                 End If
-            Loop Until strReader.EndOfStream Or blnUseLANBEZAImportRoutine
+            Loop
 
             strReader.Close()
             strReader.Dispose()
