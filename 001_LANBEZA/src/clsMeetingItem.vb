@@ -167,9 +167,9 @@ Public Class clsMeetingItem
 				objSong = New clsSong()
 				objSong.LoadRecord(SongID)
 				' Example: "Key: G  Tempo: 120  Beat: 4/4"; empty parts are left out.
-				strKeyTempoBeat = IIf(objSong.KeySignature <> "", "Key: " & objSong.KeySignature & "  ", "").ToString &
+				strKeyTempoBeat = (IIf(objSong.KeySignature <> "", "Key: " & objSong.KeySignature & "  ", "").ToString &
 				IIf(objSong.Tempo <> "", "Tempo: " & objSong.Tempo & "  ", "").ToString &
-				IIf(objSong.Beat <> "", "Beat: " & objSong.Beat, "").ToString.Trim
+				IIf(objSong.Beat <> "", "Beat: " & objSong.Beat, "").ToString).Trim
 				' IIf evaluates both arms, so Notes.Replace runs even when pblnEnhanced is False;
 				' Notes must not be Nothing. Enhanced example: "10:30<Tab>Song: Title  (OHD: 12)
 				' (Source: Hymnal #45)" with the notes below, indented two tabs.
@@ -320,7 +320,7 @@ Public Class RegistryAccess
     ''' be stored in registry.</param>
     Public Shared Sub SetKeyValue(ByVal rootLocation As RegistryRoot, ByVal machineName As String, ByVal keyPath As String, ByVal keyName As String, ByVal value As Object)
 
-        GetRootKey(rootLocation, machineName).OpenSubKey(keyPath).SetValue(keyName, value)
+        GetRootKey(rootLocation, machineName).OpenSubKey(keyPath, True).SetValue(keyName, value)
 
     End Sub
 
