@@ -144,7 +144,7 @@ Public Class clsMeetingList
             If pstrWhere.Length <> 0 Then
                 ' This excludes meetings whose date is the default Date value, i.e. meetings
                 ' without a date.
-                pstrWhere = "WHERE MeetingDate <> '0001-01-01' and " & pstrWhere
+                pstrWhere = "WHERE MeetingDate <> '0001-01-01' and (" & pstrWhere & ") "
             Else
                 pstrWhere = "WHERE MeetingDate <> '0001-01-01' "
             End If
