@@ -91,6 +91,7 @@ Public Class clsReport
         sanSQL = "select * from Reports where ID=" & pintID
         mintID = pintID
         trsData = DBDataReader(sanSQL, False)
+        Try
         While trsData.Read 'should only be 1
             mstrReportName = trsData("ReportName").ToString
             mstrSQL = trsData("SQL").ToString
@@ -101,8 +102,10 @@ Public Class clsReport
             ProcessOptions(strData)
             LoadRecord = True
         End While
+        Finally
         trsData.Close()
         trsData = Nothing
+        End Try
     End Function
 
     ''' <summary>
@@ -145,7 +148,7 @@ Public Class clsReport
         Dim intLoop As Integer
         Dim astrTmp1() As String
         Dim astrTmp2() As String
-        astrTmp1 = pstrOptions.Split("|")
+        astrTmp1 = pstrOptions.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
         ReDim mstrOptions(astrTmp1.Length - 1)
         ReDim mblnOptions(astrTmp1.Length - 1)
         For intLoop = 0 To astrTmp1.Length - 1
