@@ -190,7 +190,7 @@ Public Class clsRoster
         rsData = DBDataReader("select * from Rosters where ID = " & pintRosterID.ToString, False)
         If rsData IsNot Nothing Then
 
-            rsData.Read()
+            If rsData.Read() Then
 
             RosterName = rsData.Item("RosterName").ToString
             ' A NULL Selected leaves the current value, which is False on a new object.
@@ -199,9 +199,11 @@ Public Class clsRoster
 
             blnResult = True
 
+            End If
+
         End If
 
-        rsData.Close()
+        If rsData IsNot Nothing Then rsData.Close()
         rsData = Nothing
 
         'get the roster items
@@ -607,6 +609,7 @@ Public Class clsRoster
 
                 Else
 
+                    mlngCheckID = CType(rsData.Item("ID"), Integer)
                     CheckForExistingRecord = pintOverride
 
                 End If
