@@ -128,7 +128,7 @@ Public Class clsSongList
         ' Sorted without regard to case, so FindSource returns the first match in that order.
         lrsList = DBDataReader("select distinct Source from Songs order by lower(Source)", False)
         lngCount = 0
-        Do While lrsList.Read
+        Do While lrsList IsNot Nothing AndAlso lrsList.Read
             ' Blank or whitespace-only sources are left out of the list.
             If lrsList("Source").ToString.Trim <> "" Then
                 ReDim Preserve mstrSourceList(lngCount)
@@ -136,6 +136,7 @@ Public Class clsSongList
                 lngCount += 1
             End If
         Loop
+        If lrsList IsNot Nothing Then lrsList.Close()
         lrsList = Nothing
 
         ' Raised after the list is complete, so handlers see the new sources.
