@@ -251,7 +251,7 @@ Public Class clsSync
     ''' </summary>
     Public Sub DeleteTheme(ByVal pstrTheme As String)
         If INIFile.SyncDBSettings.SyncDB Then
-            If Date.Parse(ReturnKeyValue("select SyncDate from Themes where Description = '" & pstrTheme.Replace("'", "''") & "'")) > mdteNullDate Then
+            If Date.Parse(ReturnKeyValue("select ifnull((select SyncDate from Themes where Description = '" & pstrTheme.Replace("'", "''") & "'), date('1900-01-01'))")) > mdteNullDate Then
                 DBExecute("insert into Deletions (TableName, SyncID, ChangeDate, SyncDate)" &
                           " select 'Themes', SyncID, datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "'), SyncDate from Themes" &
                           " where [Description] = '" & pstrTheme.Replace("'", "''") & "'")
@@ -264,7 +264,7 @@ Public Class clsSync
     ''' </summary>
     Public Sub DeleteGroupTitle(ByVal pstrGroup As String, ByVal pstrType As String)
         If INIFile.SyncDBSettings.SyncDB Then
-            If Date.Parse(ReturnKeyValue("select SyncDate from GroupTitles where GroupTitle = '" & pstrGroup.Replace("'", "''") & "'" &
+            If Date.Parse(ReturnKeyValue("select ifnull(SyncDate,date('1900-01-01')) from GroupTitles where GroupTitle = '" & pstrGroup.Replace("'", "''") & "'" &
                                          " and [Type] = '" & Replace(pstrType, "'", "''") & "'")) > mdteNullDate Then
                 DBExecute("insert into Deletions (TableName, SyncID, ChangeDate, SyncDate)" &
                         " select 'GroupTitles', SyncID, datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "'), SyncDate from GroupTitles" &
@@ -275,7 +275,7 @@ Public Class clsSync
 
     Public Sub DeleteItemType(ByVal pstrItemType As String)
         If INIFile.SyncDBSettings.SyncDB Then
-            If Date.Parse(ReturnKeyValue("select SyncDate from ItemTypes where Description = '" & pstrItemType.Replace("'", "''") & "'")) > mdteNullDate Then
+            If Date.Parse(ReturnKeyValue("select ifnull(SyncDate,date('1900-01-01')) from ItemTypes where Description = '" & pstrItemType.Replace("'", "''") & "'")) > mdteNullDate Then
                 DBExecute("insert into Deletions (TableName, SyncID, ChangeDate, SyncDate)" &
                           " select 'ItemTypes', SyncID, datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "'), SyncDate from ItemTypes" &
                           " where [Description] = '" & pstrItemType.Replace("'", "''") & "'")
@@ -285,7 +285,7 @@ Public Class clsSync
 
     Public Sub DeleteMeetingType(ByVal pstrMeetingType As String)
         If INIFile.SyncDBSettings.SyncDB Then
-            If Date.Parse(ReturnKeyValue("select SyncDate from MeetingTypes where Description = '" & pstrMeetingType.Replace("'", "''") & "'")) > mdteNullDate Then
+            If Date.Parse(ReturnKeyValue("select ifnull(SyncDate,date('1900-01-01')) from MeetingTypes where Description = '" & pstrMeetingType.Replace("'", "''") & "'")) > mdteNullDate Then
                 DBExecute("insert into Deletions (TableName, SyncID, ChangeDate, SyncDate)" &
                           " select 'MeetingTypes', SyncID, datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "'), SyncDate from MeetingTypes" &
                           " where [Description] = '" & pstrMeetingType.Replace("'", "''") & "'")
@@ -295,7 +295,7 @@ Public Class clsSync
 
     Public Sub DeleteResourceType(ByVal pstrResourceType As String)
         If INIFile.SyncDBSettings.SyncDB Then
-            If Date.Parse(ReturnKeyValue("select SyncDate from ResourceTypes where Description = '" & pstrResourceType.Replace("'", "''") & "'")) > mdteNullDate Then
+            If Date.Parse(ReturnKeyValue("select ifnull(SyncDate,date('1900-01-01')) from ResourceTypes where Description = '" & pstrResourceType.Replace("'", "''") & "'")) > mdteNullDate Then
                 DBExecute("insert into Deletions (TableName, SyncID, ChangeDate, SyncDate)" &
                           " select 'ResourceTypes', SyncID, datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "'), SyncDate from ResourceTypes" &
                           " where [Description] = '" & pstrResourceType.Replace("'", "''") & "'")
@@ -305,7 +305,7 @@ Public Class clsSync
 
     Public Sub DeleteRoleType(ByVal pstrRoleType As String)
         If INIFile.SyncDBSettings.SyncDB Then
-            If Date.Parse(ReturnKeyValue("select SyncDate from RoleTypes where Description = '" & pstrRoleType.Replace("'", "''") & "'")) > mdteNullDate Then
+            If Date.Parse(ReturnKeyValue("select ifnull(SyncDate,date('1900-01-01')) from RoleTypes where Description = '" & pstrRoleType.Replace("'", "''") & "'")) > mdteNullDate Then
                 DBExecute("insert into Deletions (TableName, SyncID, ChangeDate, SyncDate)" &
                           " select 'RoleTypes', SyncID, datetime('" & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & "'), SyncDate from RoleTypes" &
                           " where [Description] = '" & pstrRoleType.Replace("'", "''") & "'")
