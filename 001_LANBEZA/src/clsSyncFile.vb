@@ -52,12 +52,15 @@ Public Class clsSyncFile
                     'load the file thta was passed into the byte array
                     Dim fileRead As New IO.FileStream(pstrFullFilename, IO.FileMode.Open, IO.FileAccess.Read)
                     Dim binRead As New IO.BinaryReader(fileRead)
-                    ' CInt throws OverflowException for a file longer than 2,147,483,647 bytes.
-                    FileData = binRead.ReadBytes(CInt(binRead.BaseStream.Length))
-                    binRead.Close()
-                    fileRead.Close()
-                    fileRead.Dispose()
-                    binRead.Dispose()
+                    Try
+                        ' CInt throws OverflowException for a file longer than 2,147,483,647 bytes.
+                        FileData = binRead.ReadBytes(CInt(binRead.BaseStream.Length))
+                    Finally
+                        binRead.Close()
+                        fileRead.Close()
+                        fileRead.Dispose()
+                        binRead.Dispose()
+                    End Try
                 End If
 
                 'save the file
@@ -79,8 +82,11 @@ Public Class clsSyncFile
                 sqlCommand.Parameters.Add(paramFile)
                 sqlCommand.Parameters.Add(paramID)
 
-                sqlCommand.ExecuteNonQuery()
-                sqlCommand.Dispose()
+                Try
+                    sqlCommand.ExecuteNonQuery()
+                Finally
+                    sqlCommand.Dispose()
+                End Try
 
                 SaveRecord = True
 
@@ -111,17 +117,20 @@ Public Class clsSyncFile
         ID = pintID
 
         sdrFiles = DBDataReader(strSQL, False)
-        While sdrFiles.Read
-            SourceIDType = sdrFiles("SourceIDType").ToString
-            SourceID = CInt(sdrFiles("SourceID"))
-            Filename = sdrFiles("Filename").ToString
-            ' A NULL Added leaves the previous value in place.
-            If Convert.IsDBNull(sdrFiles("Added")) = False Then Added = DateTime.Parse(sdrFiles("Added").ToString)
-            ' A NULL FileData throws here when the file is requested.
-            If pblnLoadFile = True Then FileData = CType(sdrFiles("FileData"), Byte())
-            LoadRecord_Sync = True
-        End While
-        sdrFiles.Close()
+        Try
+            While sdrFiles.Read
+                SourceIDType = sdrFiles("SourceIDType").ToString
+                SourceID = CInt(sdrFiles("SourceID"))
+                Filename = sdrFiles("Filename").ToString
+                ' A NULL Added leaves the previous value in place.
+                If Convert.IsDBNull(sdrFiles("Added")) = False Then Added = DateTime.Parse(sdrFiles("Added").ToString)
+                ' A NULL FileData throws here when the file is requested.
+                If pblnLoadFile = True Then FileData = CType(sdrFiles("FileData"), Byte())
+                LoadRecord_Sync = True
+            End While
+        Finally
+            sdrFiles.Close()
+        End Try
         sdrFiles = Nothing
     End Function
 End Class
