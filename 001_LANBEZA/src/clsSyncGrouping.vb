@@ -37,6 +37,7 @@ Public Class clsSyncGrouping
             intPos += 1
         End While
         sdrGroupings.Close()
+        LoadRecords = True
     End Function
     ''' <summary>
     ''' Save the groups to the database
@@ -92,6 +93,7 @@ Public Class clsSyncGrouping
                         AddGroup(arrGroups(intLoop).Trim)
                     End If
                 Next
+                Return True
             Else
                 Return False
             End If
