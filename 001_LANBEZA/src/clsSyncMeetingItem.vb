@@ -60,7 +60,7 @@ Public Class clsSyncMeetingItem
                 lcSong = New clsSyncSong
                 'load song
                 lcSong.LoadRecord(Me.SongID)
-                Dim lstrSongKey As String = IIf(lcSong.KeySignature <> "", "Key: " & lcSong.KeySignature & "  ", "").ToString & IIf(lcSong.Tempo <> "", "Tempo: " & lcSong.Tempo & "  ", "").ToString & IIf(lcSong.Beat <> "", "Beat: " & lcSong.Beat, "").ToString.Trim
+                Dim lstrSongKey As String = (IIf(lcSong.KeySignature <> "", "Key: " & lcSong.KeySignature & "  ", "").ToString & IIf(lcSong.Tempo <> "", "Tempo: " & lcSong.Tempo & "  ", "").ToString & IIf(lcSong.Beat <> "", "Beat: " & lcSong.Beat, "").ToString).Trim
                 ' Zero overhead or source numbers and empty source or key details are left out,
                 ' e.g. "Song: Title  (OHD: 12)".
                 lstrSong &= IIf(pblnEnhanced = True, Me.Time & vbTab, "").ToString &
