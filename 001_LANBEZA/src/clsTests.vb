@@ -276,7 +276,7 @@ Public Class clsTests
     objSong = New clsSong
     With objSong
       .Title = "A test song"
-      .AuthorMusic = "Some author"
+      .AuthorWords = "Some author"
       .AuthorMusic = "Some composer"
       .Source = "The Source"
       If Not .SaveRecord Then
@@ -1100,14 +1100,14 @@ Public Class clsTests
 
     'Create chord sheet
     objSong = New clsSong()
-    ' Expected output for the song from t_02 after t_07. It is the title, then AuthorMusic, then
+    ' Expected output for the song from t_02 after t_07. It is the title, then AuthorWords, then
     ' the t_07 chords shifted by Transpose -1 and placed over the words at each chord position.
     ' For example C becomes B, D becomes C#, A# and Bb both become A, and Gm7 becomes F#m7. The
     ' trailer follows the CCLI settings: with no OutputFormat it is "CCLI Licence # " and the
     ' number, otherwise OutputFormat with "<#>" replaced, so "Licence <#>" and 12345 give "Licence
     ' 12345".
     strChordSheet = "A test song" & Environment.NewLine & _
-                    "Some composer" & Environment.NewLine & _
+                    "Some author" & Environment.NewLine & _
                     Environment.NewLine & _
                     "    B    C# D# B   F#" & Environment.NewLine & _
                     "V1  This is a  new song" & Environment.NewLine & _
@@ -2246,27 +2246,27 @@ Public Class clsTests
 
         'now, compare files
         mstrError = ""
-        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all songs.xml"), Path.Combine(mstrTempPath, "all songs dest.xml"))
+        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all songs.xml"), Path.Combine(mstrTempPath, "all songs dest.xml")) And t_57_Sync_SyncDestination
         If mstrError <> "" Then
           strError &= IIf(strError = "", "", Environment.NewLine).ToString & mstrError
         End If
         mstrError = ""
-        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all contacts.xml"), Path.Combine(mstrTempPath, "all contacts dest.xml"))
+        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all contacts.xml"), Path.Combine(mstrTempPath, "all contacts dest.xml")) And t_57_Sync_SyncDestination
         If mstrError <> "" Then
           strError &= IIf(strError = "", "", Environment.NewLine).ToString & mstrError
         End If
         mstrError = ""
-        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all custommessages.xml"), Path.Combine(mstrTempPath, "all custommessages dest.xml"))
+        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all custommessages.xml"), Path.Combine(mstrTempPath, "all custommessages dest.xml")) And t_57_Sync_SyncDestination
         If mstrError <> "" Then
           strError &= IIf(strError = "", "", Environment.NewLine).ToString & mstrError
         End If
         mstrError = ""
-        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all resources.xml"), Path.Combine(mstrTempPath, "all resources dest.xml"))
+        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all resources.xml"), Path.Combine(mstrTempPath, "all resources dest.xml")) And t_57_Sync_SyncDestination
         If mstrError <> "" Then
           strError &= IIf(strError = "", "", Environment.NewLine).ToString & mstrError
         End If
         mstrError = ""
-        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all meetings.xml"), Path.Combine(mstrTempPath, "all meetings dest.xml"))
+        t_57_Sync_SyncDestination = FileCompare(Path.Combine(mstrTempPath, "all meetings.xml"), Path.Combine(mstrTempPath, "all meetings dest.xml")) And t_57_Sync_SyncDestination
         If mstrError <> "" Then
           strError &= IIf(strError = "", "", Environment.NewLine).ToString & mstrError
         End If
