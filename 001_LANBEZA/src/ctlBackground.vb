@@ -132,7 +132,7 @@ Public Class ctlBackground
     End Sub
 
     Private Sub LoadImage()
-        Dim objOriginal As Image
+        Dim objOriginal As Image = Nothing
 
         Dim backGround As Bitmap
         Dim grfDraw As Graphics
@@ -144,6 +144,8 @@ Public Class ctlBackground
 
         backGround = New Bitmap(x, y)
         grfDraw = Graphics.FromImage(backGround)
+
+        Try
 
         ' An empty name, or a file missing under INIFile.ImagePath, draws the placeholder text
         ' instead.
@@ -212,13 +214,21 @@ Public Class ctlBackground
             sf.LineAlignment = StringAlignment.Center
 
             grfDraw.Clear(ColorTranslator.FromOle(RGB(0, 0, 0)))
-            Using myBrush As Brush = New SolidBrush(Drawing.Color.White)
-                grfDraw.DrawString("No image selected", New Font("Tahoma", 8), myBrush, New RectangleF(0, 0, CType(x, Single), CType(y, Single)), sf)
+            Using myBrush As Brush = New SolidBrush(Drawing.Color.White), myFont As New Font("Tahoma", 8)
+                grfDraw.DrawString("No image selected", myFont, myBrush, New RectangleF(0, 0, CType(x, Single), CType(y, Single)), sf)
             End Using
 
         End If
+        Catch
+            If objOriginal IsNot Nothing Then objOriginal.Dispose()
+            grfDraw.Dispose()
+            backGround.Dispose()
+            Throw
+        End Try
 
+        Dim oldBackground As Image = pbImage.BackgroundImage
         pbImage.BackgroundImage = backGround
+        If oldBackground IsNot Nothing Then oldBackground.Dispose()
 
         grfDraw.Dispose()
     End Sub
