@@ -13,6 +13,11 @@ Public Class ctlDisplay
         ' Only the reference to the settings object is dropped. The object itself is not disposed
         ' here.
         If Not mtINI Is Nothing Then mtINI = Nothing
+        If Not mPPTimer Is Nothing Then
+            mPPTimer.Stop()
+            mPPTimer.Dispose()
+            mPPTimer = Nothing
+        End If
     End Sub
 #End Region
 
@@ -192,6 +197,7 @@ Public Class ctlDisplay
         ' countdown.
         mstrCountdown = ""
         mintAnimateLines = 0
+        mblnAnimate = False
         tmrAnimate.Enabled = False
         tmrAutoAdvance.Enabled = False
         If mcSong Is Nothing Then mcSong = New clsSong
@@ -788,7 +794,7 @@ SkipCopyright:
                     pintFontSize = mtINI.OHD.MinFontSize * iChrPxlCal
                 End If
                 'get the actual size of the string and see how big we can go - in 1 point increments.
-                While Not (gCanvas.MeasureString(mcSong.Verses(miPage), New Font(sFontLyrics, pintFontSize, iCWFS)).Width + OutlineWidth * 2 > DisplayWidth)
+                While Not (MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, pintFontSize, iCWFS).Width + OutlineWidth * 2 > DisplayWidth)
                     pintFontSize = (pintFontSize + 1)
                     If (pintFontSize >= ((mtINI.OHD.MaxFontSize * iChrPxlCal) + 1)) Then
                         Exit While
@@ -799,8 +805,9 @@ SkipCopyright:
                 pintFontSize = pintFontSize - 1
             End If
             If pintFontSize <= 0 Then pintFontSize = 1
-            If gCanvas.MeasureString(mcSong.Verses(miPage), New Font(sFontLyrics, pintFontSize, iCWFS), DisplayWidth - (OutlineWidth * 2)).Height >= Me.Bounds.Height - (pintCHt + intMinFromTop) Then
-                While Not (gCanvas.MeasureString(mcSong.Verses(miPage), New Font(sFontLyrics, pintFontSize, iCWFS), DisplayWidth - (OutlineWidth * 2)).Height < Me.Bounds.Height - (pintCHt + intMinFromTop))
+            If MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, pintFontSize, iCWFS, DisplayWidth - (OutlineWidth * 2)).Height >= Me.Bounds.Height - (pintCHt + intMinFromTop) Then
+                While Not (MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, pintFontSize, iCWFS, DisplayWidth - (OutlineWidth * 2)).Height < Me.Bounds.Height - (pintCHt + intMinFromTop))
+                    If pintFontSize <= 1 Then Exit While
                     pintFontSize = pintFontSize - 1
                 End While
             End If
@@ -987,7 +994,7 @@ SkipCopyright:
                 If mcSong.Verses(pintPage).Contains(Environment.NewLine) Then
                     strOutput = strOutput & mcSong.Verses(pintPage).Substring(0, mcSong.Verses(pintPage).IndexOf(Environment.NewLine)).Trim
                 Else
-                    strOutput = mcSong.Verses(pintPage).Trim
+                    strOutput = strOutput & mcSong.Verses(pintPage).Trim
                 End If
                 '* and remove any comma at the end of the string.
                 If strOutput.EndsWith(",") Or strOutput.EndsWith(":") Or strOutput.EndsWith(";") Then
@@ -1007,6 +1014,18 @@ SkipCopyright:
 
     Private Function DisplayWidth() As Integer
         Return Me.Bounds.Width
+    End Function
+
+    Private Function MeasureWithFont(ByVal g As Graphics, ByVal text As String, ByVal fontName As String, ByVal size As Single, ByVal style As FontStyle) As SizeF
+        Using f As New Font(fontName, size, style)
+            Return g.MeasureString(text, f)
+        End Using
+    End Function
+
+    Private Function MeasureWithFont(ByVal g As Graphics, ByVal text As String, ByVal fontName As String, ByVal size As Single, ByVal style As FontStyle, ByVal width As Integer) As SizeF
+        Using f As New Font(fontName, size, style)
+            Return g.MeasureString(text, f, width)
+        End Using
     End Function
 
     Private Function PreProcessLyrics(ByVal pstrLyrics As String) As String
@@ -1045,7 +1064,7 @@ SkipCopyright:
         Dim ts As TimeSpan = (mdteInitial - Now)
         ' The format is minutes then two-digit seconds. For 5 minutes this gives "5:00" or "4:59".
         ' The ";0" sections drop the minus sign for negative spans.
-        mstrCountdown = ts.Minutes.ToString("0;0") & ":" & ts.Seconds.ToString("00;00")
+        mstrCountdown = CInt(Math.Truncate(ts.TotalMinutes)).ToString("0;0") & ":" & ts.Seconds.ToString("00;00")
     End Sub
 
     Private Sub tmrAnimate_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrAnimate.Tick
@@ -1056,7 +1075,7 @@ SkipCopyright:
             ' After the end time passes, the text keeps its last value rather than going negative.
             If mdteInitial >= Now Then
                 Dim ts As TimeSpan = (mdteInitial - Now)
-                mstrCountdown = ts.Minutes.ToString("0") & ":" & ts.Seconds.ToString("00")
+                mstrCountdown = CInt(Math.Truncate(ts.TotalMinutes)).ToString("0") & ":" & ts.Seconds.ToString("00")
             End If
         End If
         ' The offset moves 2 px per tick in the current direction and turns back downward once it
@@ -1077,7 +1096,7 @@ SkipCopyright:
         If mstrCountdown <> "" Then
             If mdteInitial >= Now Then
                 Dim ts As TimeSpan = (mdteInitial - Now)
-                mstrCountdown = ts.Minutes.ToString("0") & ":" & ts.Seconds.ToString("00")
+                mstrCountdown = CInt(Math.Truncate(ts.TotalMinutes)).ToString("0") & ":" & ts.Seconds.ToString("00")
             End If
         End If
         Application.DoEvents()
@@ -1222,13 +1241,13 @@ SkipCopyright:
         DrawSongLyrics()
     End Sub
     ''' <summary>
-    ''' Returns "00:m:ss" (for example, "00:4:05") while the countdown runs, and "" once it has
+    ''' Returns "hh:m:ss" (for example, "00:4:05") while the countdown runs, and "" once it has
     ''' passed or when no countdown is set.
     ''' </summary>
     Public Function GetCountdown() As String
         If mdteInitial >= Now Then
             Dim ts As TimeSpan = (mdteInitial - Now)
-            GetCountdown = "00:" & ts.Minutes.ToString("0;0") & ":" & ts.Seconds.ToString("00;00")
+            GetCountdown = CInt(Math.Truncate(ts.TotalHours)).ToString("00") & ":" & ts.Minutes.ToString("0;0") & ":" & ts.Seconds.ToString("00;00")
         Else
             GetCountdown = ""
         End If
@@ -1241,10 +1260,12 @@ SkipCopyright:
         Using TSG As Graphics = Graphics.FromImage(newbmp)
             TSG.CopyFromScreen(Screen.AllScreens(mintMainDisplay).Bounds.Location, Point.Empty, Screen.AllScreens(mintMainDisplay).Bounds.Size)
         End Using
-        Dim bmpGraph As Graphics = Graphics.FromImage(newbmp)
+        Dim scaledbmp As New Bitmap(Me.Width, Me.Height)
+        Dim bmpGraph As Graphics = Graphics.FromImage(scaledbmp)
         bmpGraph.DrawImage(newbmp, 0, 0, Me.Width, Me.Height)
-        Me.BackgroundImage = newbmp
+        Me.BackgroundImage = scaledbmp
         bmpGraph.Dispose()
+        newbmp.Dispose()
         miGCCounter += 1
         ' A full collection is forced every 10 ticks, so roughly every 20 seconds.
         If miGCCounter >= 10 Then
