@@ -401,6 +401,7 @@ Partial Public Class ctlListBoxPlus
             Me.ToolTip1.SetToolTip(Me, "")
         End If
 
+        g.Dispose()
     End Sub
 #End Region
 
@@ -479,6 +480,7 @@ Partial Public Class ctlListBoxPlus
             '  been selected
             brush = New SolidBrush(bkcolor)
             e.Graphics.FillRectangle(brush, e.Bounds)
+            brush.Dispose()
             brush = New SolidBrush(fgcolor)
 
             '--Draw the text within the given bounds using the chosen foreground
@@ -836,13 +838,15 @@ Partial Public Class ctlListBoxPlus
         If Not Me.DesignMode() AndAlso Me.DrawMode = Windows.Forms.DrawMode.OwnerDrawVariable Then
             lbl = DirectCast(sender, ctlListBoxPlus)
             For item = 0 To lbl.Items.Count - 1
-                ev = New MeasureItemEventArgs( _
-                    System.Drawing.Graphics.FromImage(New System.Drawing.Bitmap(1, 1)), _
-                    item, _
-                    lbl.ItemHeight _
-                   )
-                clsListBoxPlus_MeasureItem(sender, ev)
-                SendMessage(lbl.Handle, LB_SETITEMHEIGHT, item, ev.ItemHeight)
+                Using bmp As New System.Drawing.Bitmap(1, 1), gr As Graphics = System.Drawing.Graphics.FromImage(bmp)
+                    ev = New MeasureItemEventArgs( _
+                        gr, _
+                        item, _
+                        lbl.ItemHeight _
+                       )
+                    clsListBoxPlus_MeasureItem(sender, ev)
+                    SendMessage(lbl.Handle, LB_SETITEMHEIGHT, item, ev.ItemHeight)
+                End Using
             Next
         End If
     End Sub
