@@ -482,9 +482,9 @@ Public Class ctlListControl
                 ' Change its checked property to..
                 CType(nextMenu, ToolStripMenuItem).Checked = CType(sender, ToolStripMenuItem).Checked
                 If CType(sender, ToolStripMenuItem).Checked = False Then
-                    lstItems.RecordList.Grouping.DeleteGroup(CType(nextMenu, ToolStripMenuItem).Text)
+                    lstItems.RecordList.Grouping.DeleteGroup(CType(nextMenu, ToolStripMenuItem).Text.Replace("&&", "&"))
                 Else
-                    lstItems.RecordList.Grouping.AddGroup(CType(nextMenu, ToolStripMenuItem).Text)
+                    lstItems.RecordList.Grouping.AddGroup(CType(nextMenu, ToolStripMenuItem).Text.Replace("&&", "&"))
                 End If
             End If
         Next
@@ -580,7 +580,9 @@ Public Class ctlListControl
                 ' The tab is 70 px for fonts up to 8.25 pt and 90 px otherwise, scaled from 96
                 ' DPI. At 144 DPI, 90 becomes 135. Reading Me.Handle creates the window handle if
                 ' it does not exist yet.
-                lstItems.AddTab((CInt(IIf(INIFile.FontSize <= 8.25, 70, 90)) * (System.Drawing.Graphics.FromHwndInternal(Me.Handle).DpiX / 96)))
+                Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromHwndInternal(Me.Handle)
+                    lstItems.AddTab((CInt(IIf(INIFile.FontSize <= 8.25, 70, 90)) * (g.DpiX / 96)))
+                End Using
             Case ListTypes.ContactList
                 UpdateListGroupingMenus()
                 strColumnsExtra = "Phone|Mobile|Email|Preferred Role"
