@@ -96,7 +96,7 @@ Public Class ctlTextBoxSearch
             mnuComparison.Name = "mnuComparison"
             mnuComparison.DropDownItems.Add("Contains", My.Resources.tick, AddressOf SetComparison_Handler)
             mnuComparison.DropDownItems.Add("Does not contain", Nothing, AddressOf SetComparison_Handler)
-            mnuComparison.DropDownItems.Add("Equals (=)", My.Resources.tick, AddressOf SetComparison_Handler)
+            mnuComparison.DropDownItems.Add("Equals (=)", Nothing, AddressOf SetComparison_Handler)
             mnuComparison.DropDownItems.Add("Does not equal (!=)", Nothing, AddressOf SetComparison_Handler)
             mnuComparison.DropDownItems.Add("Greater than (>)", Nothing, AddressOf SetComparison_Handler)
             mnuComparison.DropDownItems.Add("Greater than or equal to (>=)", Nothing, AddressOf SetComparison_Handler)
@@ -310,8 +310,8 @@ Public Class ctlTextBoxSearch
                     Me.Text &= IIf(Me.Text = "", "", " ").ToString & mcRecordList.Search(i).Value.ToString.Trim.Replace("%", "*")
                 Else
                     ' This mirrors the blank clauses written by AddSearchClause: a value of "" or
-                    ' "0" with "=" shows as B, any other operator as NB. "%" is shown back as "*".
-                    If mcRecordList.Search(i).Value.ToString = "" Or mcRecordList.Search(i).Value.ToString = "0" Then
+                    ' "0" with "=" shows as B, with "<>" as NB. "%" is shown back as "*".
+                    If (mcRecordList.Search(i).Value.ToString = "" Or mcRecordList.Search(i).Value.ToString = "0") And (mcRecordList.Search(i).[Operator] = "=" Or mcRecordList.Search(i).[Operator] = "<>") Then
                         If mcRecordList.Search(i).[Operator] = "=" Then
                             Comparison = "B"
                         Else
@@ -332,7 +332,7 @@ Public Class ctlTextBoxSearch
     End Sub
 
     ''' <summary>
-    ''' Spaces inside double quotes become "_" and commas inside quotes become char 255, so neither
+    ''' Spaces inside double quotes become char 254 and commas inside quotes become char 255, so neither
     ''' splits a quoted phrase; commas outside quotes become spaces, quotes are dropped, and both
     ''' markers are restored after the split. With SplitChar " ", rock "hip hop,soul" gives "rock"
     ''' and "hip hop,soul". "*" becomes the "%" wildcard first.
@@ -351,7 +351,7 @@ Public Class ctlTextBoxSearch
                 End If
             End If
             If pstrText.Substring(y, 1) = " " And blnInQuotes = True Then
-                txtArray(y) = Convert.ToChar("_")
+                txtArray(y) = Convert.ToChar(254)
             End If
             If pstrText.Substring(y, 1) = "," And blnInQuotes = True Then
                 txtArray(y) = Convert.ToChar(255)
@@ -365,7 +365,7 @@ Public Class ctlTextBoxSearch
         pstrOutput = pstrText.Split(Me.SplitChar)
         For i As Integer = 0 To pstrOutput.Length - 1
             pstrOutput(i) = pstrOutput(i).Replace(Convert.ToChar(255).ToString, ",")
-            pstrOutput(i) = pstrOutput(i).Replace("_", " ")
+            pstrOutput(i) = pstrOutput(i).Replace(Convert.ToChar(254).ToString, " ")
         Next
         Return pstrOutput
     End Function
@@ -405,8 +405,8 @@ Public Class ctlTextBoxSearch
     End Sub
 
     Private Sub ctlTextBoxSearch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
-        ' The colour is refreshed here only while text is present.
-        If Me.Text <> "" Then UpdateBackgroundColor()
+        ' The colour is refreshed here whenever the text changes.
+        UpdateBackgroundColor()
     End Sub
 
 End Class
