@@ -29,11 +29,12 @@ Public Class ctlTimeSelector
                 mintSecond = 0
             Else
                 ' Expects at least three colon-separated numeric parts, and the parts are not
-                ' range-checked. Setting the value raises no ValueChanged and does not repaint.
+                ' range-checked. Setting the value raises no ValueChanged.
                 mintHour = CInt(value.Split(":"c)(0))
                 mintMinute = CInt(value.Split(":"c)(1))
                 mintSecond = CInt(value.Split(":"c)(2))
             End If
+            Me.Invalidate()
         End Set
     End Property
 
@@ -91,8 +92,10 @@ Public Class ctlTimeSelector
         If My.Computer.Keyboard.ShiftKeyDown Then lintIncrement = 10
 
         ' Hours clamp at 24. For example 20 shifted up gives 24, which shows as "24:00:00".
-        If mintHour + lintIncrement > 24 Then
+        If mintHour + lintIncrement >= 24 Then
             mintHour = 24
+            mintMinute = 0
+            mintSecond = 0
             RaiseEvent ValueChanged(Me.Value)
             Me.Invalidate()
         Else
@@ -198,7 +201,7 @@ Public Class ctlTimeSelector
         Dim strText As String = Me.Value
         e.Graphics.Clear(Me.BackColor)
         ' Text is centred vertically, one pixel up, in a box one line of digits high.
-        TextRenderer.DrawText(e.Graphics, strText, Me.Font, New Rectangle(e.ClipRectangle.X + 1, CInt((Me.Height / 2) - e.Graphics.MeasureString(strText, Me.Font).Height / 2 - 1), e.ClipRectangle.Width, CInt(e.Graphics.MeasureString("0", Me.Font).Height)), Me.ForeColor)
+        TextRenderer.DrawText(e.Graphics, strText, Me.Font, New Rectangle(1, CInt((Me.Height / 2) - e.Graphics.MeasureString(strText, Me.Font).Height / 2 - 1), Me.Width, CInt(e.Graphics.MeasureString("0", Me.Font).Height)), Me.ForeColor)
     End Sub
 
 End Class
