@@ -45,11 +45,11 @@ Public Class frmBaseForm
                         ' area instead.
                         If (Me.StartPosition = FormStartPosition.CenterParent) And (Not Me.Parent Is Nothing) Then rect = Me.Parent.RectangleToScreen(Me.Parent.ClientRectangle)
                         ' For example, a 1920 px wide area and an 800 px form give a left of 560.
-                        ' Both coordinates are clamped at 0, not at the area's own edge.
+                        ' Both coordinates are clamped at the area's own edge.
                         nLeft = rect.Left + (rect.Width - Me.Width) \ 2
-                        If nLeft < 0 Then nLeft = 0
+                        If nLeft < rect.Left Then nLeft = rect.Left
                         nTop = rect.Top + (rect.Height - Me.Height) \ 2
-                        If nTop < 0 Then nTop = 0
+                        If nTop < rect.Top Then nTop = rect.Top
                         Me.Location = New Point(nLeft, nTop)
                     End If
                 End If
