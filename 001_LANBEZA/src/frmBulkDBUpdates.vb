@@ -513,7 +513,7 @@ Public Class frmBulkDBUpdates
         ' in PopulateFields.
         Select Case cboElement.Text
             Case "CCLI values"
-                If chkFields.SelectedItems.Count = 0 Then
+                If chkFields.CheckedItems.Count = 0 Then
                     MessageBox.Show("No CCLI fields have been included to update.", "Data update error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     chkFields.Focus()
                     Exit Sub
@@ -580,7 +580,7 @@ Public Class frmBulkDBUpdates
                 End If
                 Cursor.Current = Cursors.Default
             Case "Groups"
-                If chkFields.SelectedItems.Count = 0 Then
+                If chkFields.CheckedItems.Count = 0 Then
                     MessageBox.Show("No groups have been included to apply.", "Data update error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     chkFields.Focus()
                     Exit Sub
@@ -710,7 +710,7 @@ Public Class frmBulkDBUpdates
             ' Themes is offered only in the song section, so every ID in the selected list is a
             ' song ID here.
             Case "Themes"
-                If chkFields.SelectedItems.Count = 0 Then
+                If chkFields.CheckedItems.Count = 0 Then
                     MessageBox.Show("No themes have been included to apply.", "Data update error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     chkFields.Focus()
                     Exit Sub
@@ -738,12 +738,12 @@ Public Class frmBulkDBUpdates
                     For Each strTheme In chkFields.CheckedItems
                         Select Case cboUpdateType.SelectedItem.ToString
                             Case "Add theme to items"
-                                If strThemes.Contains(strTheme & Environment.NewLine) = False Then
+                                If (Environment.NewLine & strThemes).Contains(Environment.NewLine & strTheme & Environment.NewLine) = False Then
                                     strThemes &= strTheme & Environment.NewLine
                                 End If
                             Case "Remove theme from items"
-                                If strThemes.Contains(strTheme & Environment.NewLine) Then
-                                    strThemes = strThemes.Replace(strTheme & Environment.NewLine, "")
+                                If (Environment.NewLine & strThemes).Contains(Environment.NewLine & strTheme & Environment.NewLine) Then
+                                    strThemes = (Environment.NewLine & strThemes).Replace(Environment.NewLine & strTheme & Environment.NewLine, Environment.NewLine).Substring(Environment.NewLine.Length)
                                 End If
                         End Select
                     Next
