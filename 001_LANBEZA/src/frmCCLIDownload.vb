@@ -92,9 +92,8 @@ Public Class frmCCLIDownload
         'Disable the navigation sound (windows sound), because it can be quite annoying unless it is genuinely needed
         URLSecurityZoneAPI.InternetSetFeatureEnabled(URLSecurityZoneAPI.InternetFeaturelist.DISABLE_NAVIGATION_SOUNDS, URLSecurityZoneAPI.SetFeatureOn.PROCESS, True)
 
-        ' Only spaces are converted for the query string. Other characters go into the address as
-        ' typed.
-        mstrSearchTerm = txtSearch.Text.Replace(" ", "+")
+        ' The search text is encoded for the query string, with spaces as plus signs.
+        mstrSearchTerm = System.Net.WebUtility.UrlEncode(txtSearch.Text)
         If WebBrowser1.Document Is Nothing And mintStage = 0 Then
             'Not logged in first time here
             mintStage = 1
@@ -189,15 +188,20 @@ Public Class frmCCLIDownload
                 WebBrowser1.Document.GetElementsByTagName("button")(0).InvokeMember("click")
                 Exit Sub
             End If
+            lblMessages.Text = ""
+            cmdSubmit.Enabled = True
+            mintStage = 0
         ElseIf mintStage = 3 Then
             If WebBrowser1.Document.Body.OuterHtml.Contains("please select an organization") Then
                 Dim lblnOK As Boolean = False
                 Dim lintSelect As Integer = -1
+                Dim lobjButtonIndexes As New List(Of Integer)
                 Using lfrmSelect As New frmCCLISelectOrganisation
                     With WebBrowser1.Document.GetElementsByTagName("button")
                         For lintIndex = 0 To .Count - 1
                             If Not .Item(lintIndex).InnerText.Contains("Join an organization") And .Item(lintIndex).InnerText.Trim <> "" Then
                                 lfrmSelect.AddOrganisation(.Item(lintIndex).InnerText.Trim)
+                                lobjButtonIndexes.Add(lintIndex)
                             End If
                         Next
                     End With
@@ -210,9 +214,10 @@ Public Class frmCCLIDownload
                 If Not lblnOK Then
                     mintStage = 0
                     lblMessages.Text = ""
+                    cmdSubmit.Enabled = True
                     Exit Sub
                 End If
-                WebBrowser1.Document.GetElementsByTagName("button")(lintSelect).InvokeMember("click")
+                WebBrowser1.Document.GetElementsByTagName("button")(lobjButtonIndexes(lintSelect)).InvokeMember("click")
                 Exit Sub
             End If
             If WebBrowser1.Document.Body.OuterHtml.Contains("Sorry, we couldn&#39;t find that email/password combination") Or WebBrowser1.Document.Body.OuterHtml.Contains("Email or password not found") Then
@@ -232,7 +237,7 @@ Public Class frmCCLIDownload
             lblMessages.Text = "Extracting results..."
             Dim lobjDOC As HtmlDocument
             lobjDOC = WebBrowser1.Document
-            Dim lstrHTML As String = lobjDOC.Body.InnerHtml.Replace(""" & vbLf & """, "")
+            Dim lstrHTML As String = lobjDOC.Body.InnerHtml.Replace(vbLf, "")
             grdResults.Visible = True
             grdResults.Rows.Clear()
             Label3.Text = "Search results"
@@ -275,7 +280,8 @@ Public Class frmCCLIDownload
             ' Without a pagination list the page is not a results list. Clicking "Back to Search
             ' Results" loads another page while the stage stays 4, so this branch runs again on
             ' the next completion.
-            If lobjDOC.GetElementsByTagName("ul")(GetElementIndexByKey("ul", "pagination")) Is Nothing Then
+            Dim lintPagination As Integer = GetElementIndexByKey("ul", "pagination")
+            If lintPagination = -1 OrElse lobjDOC.GetElementsByTagName("ul")(lintPagination) Is Nothing Then
                 For Each lobjElement As HtmlElement In lobjDOC.GetElementsByTagName("a")
                     If lobjElement.InnerText.Contains("Back to Search Results") Then
                         lobjElement.InvokeMember("click")
@@ -284,7 +290,7 @@ Public Class frmCCLIDownload
                 Next
             End If
 
-            Dim lstrAllPages As String = lobjDOC.GetElementsByTagName("ul")(GetElementIndexByKey("ul", "pagination")).InnerHtml
+            Dim lstrAllPages As String = If(lintPagination = -1, "", lobjDOC.GetElementsByTagName("ul")(lintPagination).InnerHtml)
             Dim lblnNoNavigation As Boolean = False
 
             lstrSearchResults = GetHTMLElement(lstrHTML, "<section class=""page-section", "</section>", lintElementCount)
@@ -616,7 +622,7 @@ Public Class frmCCLIDownload
                         ' becomes "a~~b<LF>c", then "a~~b<CRLF>c", then "a<CRLF>b<CRLF>c". Any
                         ' literal "~~" in the lyrics also ends up as a line break.
                         lstrLyricsHTML = lstrLyricsHTML.Replace(Environment.NewLine, "~~")
-                        lstrLyricsHTML = lstrLyricsHTML.Replace(vbCr, Environment.NewLine)
+                        lstrLyricsHTML = lstrLyricsHTML.Replace(vbCr, vbLf)
                         lstrLyricsHTML = lstrLyricsHTML.Replace(vbLf, Environment.NewLine)
                         lstrLyricsHTML = lstrLyricsHTML.Replace("~~", Environment.NewLine)
 
@@ -761,7 +767,7 @@ Public Class frmCCLIDownload
 
         If lstrLyrics Is Nothing Then lstrLyrics = ""
         lstrLyrics = lstrLyrics.Replace(Environment.NewLine, "~~~")
-        lstrLyrics = lstrLyrics.Replace(vbCr, Environment.NewLine)
+        lstrLyrics = lstrLyrics.Replace(vbCr, vbLf)
         lstrLyrics = lstrLyrics.Replace(vbLf, Environment.NewLine)
         lstrLyrics = lstrLyrics.Replace("~~~", Environment.NewLine)
 
