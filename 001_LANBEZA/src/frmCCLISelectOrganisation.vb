@@ -15,10 +15,10 @@ Public Class frmCCLISelectOrganisation
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        If chkRemember.Checked = True Then
+        If chkRemember.Checked = True AndAlso lstOrganisation.SelectedIndex >= 0 Then
             INIFile.CCLI.OrganisationSelection = msOrgArray & lstOrganisation.SelectedIndex
         Else
-            ' Unticking clears the saved choice, so the list is shown again.
+            ' Unticking, or choosing no organisation, clears the saved choice, so the list is shown again.
             INIFile.CCLI.OrganisationSelection = ""
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
