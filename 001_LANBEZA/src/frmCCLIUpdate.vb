@@ -253,7 +253,7 @@ Public Class frmCCLIUpdate
         Dim aSong As New clsSong()
         aSong.LoadRecord(CInt(grdSongs.Rows(mintCurrent).Cells("colID").Value))
         If aSong.CCLIMusic <> 0 Then
-            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd hh:mm:ss") & Chr(9) & "MRL Music" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLIMusic.ToString)
+            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd HH:mm:ss") & Chr(9) & "MRL Music" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLIMusic.ToString)
         End If
         aSong.CCLIMusic = 0
         aSong.SaveRecord()
@@ -300,16 +300,16 @@ Public Class frmCCLIUpdate
         ' The logged numbers are the stored counts read before the 9 is taken off below. Each log
         ' line is tab-separated: user, time, report kind, title, song number and count.
         If aSong.CCLIPrint <> 0 Then
-            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd hh:mm:ss") & Chr(9) & "CCL Print" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLIPrint.ToString)
+            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd HH:mm:ss") & Chr(9) & "CCL Print" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLIPrint.ToString)
         End If
         If aSong.CCLIDigital <> 0 Then
-            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd hh:mm:ss") & Chr(9) & "CCL Digital" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLIDigital.ToString)
+            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd HH:mm:ss") & Chr(9) & "CCL Digital" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLIDigital.ToString)
         End If
         If aSong.CCLIRecord <> 0 Then
-            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd hh:mm:ss") & Chr(9) & "CCL Record" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLIRecord.ToString)
+            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd HH:mm:ss") & Chr(9) & "CCL Record" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLIRecord.ToString)
         End If
         If aSong.CCLITranslation <> 0 Then
-            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd hh:mm:ss") & Chr(9) & "CCL Translation" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLITranslation.ToString)
+            LogMessage(INIFile.CCLI.User & Chr(9) & Now.ToString("yyyy-MM-dd HH:mm:ss") & Chr(9) & "CCL Translation" & Chr(9) & aSong.Title & Chr(9) & aSong.CCLINumber.ToString & Chr(9) & aSong.CCLITranslation.ToString)
         End If
 
         ' The database is reduced the same way as the grid, so the leftover count survives for a
