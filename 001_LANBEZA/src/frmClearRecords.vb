@@ -153,7 +153,7 @@ Public Class frmClearRecords
                 Case 2
                     strSQL = "delete from Songs " & IIf(pstrWhere = "", "", pstrWhere).ToString
                 Case 3
-                    strSQL = "delete from GroupItems where [Type] = 'SONG' " & IIf(Not Me.optDeleteGroup.Checked, "", "and GroupTitle = '" & Me.cboGroup.Text.Replace("'", "''") & "'").ToString
+                    strSQL = "delete from GroupItems where [Type] = 'SONG' " & IIf(Not Me.optDeleteGroup.Checked, IIf(pstrWhere = "", "", "and ItemID not in (select ID from Songs)"), "and GroupTitle = '" & Me.cboGroup.Text.Replace("'", "''") & "'").ToString
             End Select
 
             Try
@@ -214,7 +214,7 @@ Public Class frmClearRecords
                 Case 3
                     strSQL = "delete from Meetings " & IIf(pstrWhere = "", "", pstrWhere).ToString
                 Case 4
-                    strSQL = "delete from GroupItems where [Type] = 'MEETING' " & IIf(Not Me.optDeleteGroup.Checked, "", "and GroupTitle = '" & Me.cboGroup.Text.Replace("'", "''") & "'").ToString
+                    strSQL = "delete from GroupItems where [Type] = 'MEETING' " & IIf(Not Me.optDeleteGroup.Checked, IIf(pstrWhere = "", "", "and ItemID not in (select ID from Meetings)"), "and GroupTitle = '" & Me.cboGroup.Text.Replace("'", "''") & "'").ToString
             End Select
 
             Try
@@ -275,7 +275,7 @@ Public Class frmClearRecords
                 Case 4
                     strSQL = "delete from Contacts " & IIf(pstrWhere = "", "", pstrWhere).ToString
                 Case 5
-                    strSQL = "delete from GroupItems where [Type] = 'CONTACT' " & IIf(Not Me.optDeleteGroup.Checked, "", "and GroupTitle = '" & Me.cboGroup.Text.Replace("'", "''") & "'").ToString
+                    strSQL = "delete from GroupItems where [Type] = 'CONTACT' " & IIf(Not Me.optDeleteGroup.Checked, IIf(pstrWhere = "", "", "and ItemID not in (select ID from Contacts)"), "and GroupTitle = '" & Me.cboGroup.Text.Replace("'", "''") & "'").ToString
             End Select
 
             Try
@@ -330,7 +330,7 @@ Public Class frmClearRecords
                 Case 2
                     strSQL = "delete from Resources " & IIf(pstrWhere = "", "", pstrWhere).ToString
                 Case 3
-                    strSQL = "delete from GroupItems where [Type] = 'RESOURCE' " & IIf(Not Me.optDeleteGroup.Checked, "", "and GroupTitle = '" & Me.cboGroup.Text.Replace("'", "''") & "'").ToString
+                    strSQL = "delete from GroupItems where [Type] = 'RESOURCE' " & IIf(Not Me.optDeleteGroup.Checked, IIf(pstrWhere = "", "", "and ItemID not in (select ID from Resources)"), "and GroupTitle = '" & Me.cboGroup.Text.Replace("'", "''") & "'").ToString
             End Select
 
             Try
