@@ -47,7 +47,9 @@ Public Class frmContact
         ' Sets the tab stop for the activity list: 70 for a font of 8.25 pt or less, 90 otherwise,
         ' scaled by DpiX/96. At 120 DPI with the default font, 70 × 1.25 = 87.5, which CInt rounds
         ' to 88.
-        lstActivity.AddTab(CInt(CInt(IIf(Me.Font.Size <= 8.25, 70, 90)) * (Me.CreateGraphics.DpiX / 96)))
+        Using g As Graphics = Me.CreateGraphics
+            lstActivity.AddTab(CInt(CInt(IIf(Me.Font.Size <= 8.25, 70, 90)) * (g.DpiX / 96)))
+        End Using
 
     End Sub
 
@@ -68,7 +70,11 @@ Public Class frmContact
         Dim drawFormat As New StringFormat()
         drawFormat.Alignment = StringAlignment.Near
         drawFormat.LineAlignment = StringAlignment.Center
-        e.Graphics.DrawString(CType(sender, Label).Text, CType(sender, Label).Font, New SolidBrush(CType(sender, Label).ForeColor), New RectangleF(0, 0, CType(sender, Label).Width, CType(sender, Label).Height), drawFormat)
+        Using textBrush As New SolidBrush(CType(sender, Label).ForeColor)
+            e.Graphics.DrawString(CType(sender, Label).Text, CType(sender, Label).Font, textBrush, New RectangleF(0, 0, CType(sender, Label).Width, CType(sender, Label).Height), drawFormat)
+        End Using
+        drawFormat.Dispose()
+        scale.Dispose()
 
     End Sub
 
@@ -915,7 +921,7 @@ Public Class frmContact
                 Select Case MessageBox.Show("Pasting the contact will overwrite whatever contact details are currently being displayed." & Environment.NewLine & Environment.NewLine & _
                                                                    "To continue to paste and overwrite these details, click 'OK'" & Environment.NewLine & _
                                                                    "To cancel the pasting function, click 'Cancel'", "Paste Target", _
-                        MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button3)
+                        MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                     Case Windows.Forms.DialogResult.Cancel
                         Exit Sub
                 End Select
@@ -1002,7 +1008,9 @@ Public Class frmContact
 
             If blnResult Then
                 ' Set image and tag to indicate that the picture needs to be resaved
-                pbContactImage.Image = System.Drawing.Image.FromFile(dlgFile.FileName)
+                Dim oldImage As System.Drawing.Image = pbContactImage.Image
+                pbContactImage.Image = System.Drawing.Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(dlgFile.FileName)))
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 pbContactImage.Tag = "RESET"
 
                 ' Set save required flag
