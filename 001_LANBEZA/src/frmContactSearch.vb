@@ -49,9 +49,9 @@ Public Class frmContactSearch
                 CType(loControl, ctlComboPlus).SelectedIndex = -1
             End If
             If TypeOf loControl Is ctlCheckBoxPlus Then
-                ' Clear sets Checked, not Indeterminate, so a cleared search still filters on
-                ' Active = -1.
-                CType(loControl, ctlCheckBoxPlus).CheckState = CheckState.Checked
+                ' Clear sets Indeterminate, so a cleared search does not filter on
+                ' Active.
+                CType(loControl, ctlCheckBoxPlus).CheckState = CheckState.Indeterminate
             End If
         Next loControl
 
