@@ -32,6 +32,7 @@ Public Class frmCreateDocument
     ''' </summary>
     Private mblnUpdated As Boolean = False              'Flag to determine if the list has been updated
     Private mstrDefFile As String = ""                  'Default file name when saving
+    Private mblnIndividualSaved As Boolean = False      'Were individual files written by the last save
 
     Public Property Meetings() As Boolean
         Get
@@ -510,6 +511,7 @@ Public Class frmCreateDocument
         'Action of print button processes the document and sends it to the printer
 
         Dim renderer As DocumentRenderer
+        If Not mblnUpdated Then cmdRegenerate.PerformClick()
         renderer = mPagePreview.Renderer
         If Not renderer Is Nothing Then
             Dim count As Integer = renderer.FormattedDocument.PageCount
@@ -577,6 +579,7 @@ Public Class frmCreateDocument
         'Get the filename
         If mnuSaveAsIndividual.Checked Then
             SaveAsIndividualFiles("PDF")
+            If Not mblnIndividualSaved Then Exit Sub
             mblnDone = True
             CompileSongList()
             MessageBox.Show("File creation complete.", "Complete", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -587,6 +590,7 @@ Public Class frmCreateDocument
             End If
 
             'Create document
+            If Not mblnUpdated Then cmdRegenerate.PerformClick()
             CreatePDFDocument(lstrFileName, mPagePreview.Document)
 
             'Set complete flag to true for cancellation of new file if form closed
@@ -619,6 +623,7 @@ Public Class frmCreateDocument
         Dim sng As clsSong
         Dim mtg As clsMeeting
 
+        mblnIndividualSaved = False
         Using fbd As New FolderBrowserDialog
             fbd.Description = "Select folder to save individual " & pstrType & " files into"
             fbd.ShowDialog()
@@ -688,6 +693,7 @@ Public Class frmCreateDocument
             dp = Nothing
             doc2 = Nothing
         Next
+        mblnIndividualSaved = True
 
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
@@ -699,6 +705,7 @@ Public Class frmCreateDocument
         'Get the filename
         If mnuSaveAsIndividual.Checked Then
             SaveAsIndividualFiles("RTF")
+            If Not mblnIndividualSaved Then Exit Sub
             mblnDone = True
             CompileSongList()
             MessageBox.Show("File creation complete.", "Complete", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -710,6 +717,7 @@ Public Class frmCreateDocument
             End If
 
             'Create document
+            If Not mblnUpdated Then cmdRegenerate.PerformClick()
             CreateRTFDocument(lstrFileName, mPagePreview.Document)
 
             'Set complete flag to true for cancellation of new file if form closed
@@ -1074,6 +1082,7 @@ Public Class frmCreateDocument
         End If
 
         Me.Controls.Remove(mPagePreview)
+        If Not mPagePreview Is Nothing Then mPagePreview.Dispose()
 
         'Make a new instance
         mPagePreview = Nothing
