@@ -110,13 +110,14 @@ Public Class frmCustomMessages
         Dim i As Integer
         Dim strSuff As String
         cboFreq.Items.Clear()
-        ' The suffix comes from the last digit only: 1 gives "1st", 2 gives "2nd", 4 gives "4th".
+        ' The suffix comes from the last digit, except 11 to 13 which take "th": 1 gives "1st", 2 gives "2nd", 4 gives "4th".
         ' The list position is the value minus 1, which DisplayMessageDetails relies on.
         For i = 1 To 20
             strSuff = "th"
             If RightStr(i.ToString, 1) = "1" Then strSuff = "st"
             If RightStr(i.ToString, 1) = "2" Then strSuff = "nd"
             If RightStr(i.ToString, 1) = "3" Then strSuff = "rd"
+            If i >= 11 And i <= 13 Then strSuff = "th"
             cboFreq.Items.Add(i.ToString & strSuff)
         Next i
         modDB.PopulateList("select Description from ItemTypes order by lower(Description)", cboItems)
@@ -150,7 +151,10 @@ Public Class frmCustomMessages
 
     Private Sub cmdNew_Click(sender As System.Object, e As System.EventArgs) Handles cmdNew.Click
         If formControls.SaveRequired Then
-            If formControls.ConfirmSave Then UpdateMessageDetails()
+            If formControls.ConfirmSave Then
+                UpdateMessageDetails()
+                RefreshList()
+            End If
         End If
         ' Suppresses preview redraws while the defaults are applied. Clearing the list selection
         ' reaches the handler, which returns because nothing is selected.
@@ -299,6 +303,7 @@ Public Class frmCustomMessages
             ' Reset first, so parts of the previous message's rule do not stay selected when this
             ' rule lacks them.
             cboRuleType.SelectedIndex = -1
+            cboMeetingTypes.SelectedIndex = -1
             cboFreq.SelectedIndex = -1
             cboItems.SelectedIndex = -1
             Dim objRule As New clsRule(objMsg.IncludeRule)
@@ -391,9 +396,10 @@ Public Class frmCustomMessages
         For i = pnlPreview.Controls.Count - 1 To 0 Step -1
             If TypeOf pnlPreview.Controls(i) Is ctlDisplay Then
                 Dim ctl As ctlDisplay = CType(pnlPreview.Controls(i), ctlDisplay)
-                RemoveHandler ctl.MouseEnter, AddressOf PreviewItemMouseEnter
-                RemoveHandler ctl.MouseLeave, AddressOf PreviewItemMouseLeave
+                RemoveHandler ctl.DisplayMouseEnter, AddressOf PreviewItemMouseEnter
+                RemoveHandler ctl.DisplayMouseLeave, AddressOf PreviewItemMouseLeave
                 pnlPreview.Controls.RemoveAt(i)
+                ctl.Dispose()
             End If
         Next
         scrPreview.Value = 0
@@ -494,7 +500,7 @@ Public Class frmCustomMessages
         pnlPreview_Resize(Nothing, Nothing)
 
         If pblnKeepPosition Then
-            scrPreview.Value = dblPosition
+            If miPos > pnlPreview.Height Then scrPreview.Value = Math.Max(0, Math.Min(dblPosition, scrPreview.Maximum - scrPreview.LargeChange + 1))
             scrPreview_Scroll(Nothing, Nothing)
         End If
         pnlPreview.Visible = True
@@ -589,6 +595,10 @@ Public Class frmCustomMessages
             cmdDelete.Enabled = True
             mnuExportCurrent.Enabled = True
             cmdEmail.Enabled = True
+        Else
+            cmdSave.Enabled = False
+            cmdDelete.Enabled = False
+            cmdEmail.Enabled = False
         End If
     End Sub
 
