@@ -36,13 +36,17 @@ Public Class frmDataConflictMulti
    Dim DBCMD As New SQLite.SQLiteConnection(DBConnectionString)
    Dim DBDA As SQLite.SQLiteDataAdapter
 
-   DBCMD.Open()
+   Try
+    DBCMD.Open()
 
-   DBDA = New SQLite.SQLiteDataAdapter(msQuery, DBCMD)
-   DBDA.Fill(oData)
-   ' The DataSet keeps the rows after the connection closes, so the grid does not need an open
-   ' connection.
-   DBCMD.Close()
+    DBDA = New SQLite.SQLiteDataAdapter(msQuery, DBCMD)
+    DBDA.Fill(oData)
+   Finally
+    If DBDA IsNot Nothing Then DBDA.Dispose()
+    ' The DataSet keeps the rows after the connection closes, so the grid does not need an open
+    ' connection.
+    DBCMD.Close()
+   End Try
 
    ' Column 0 must hold the record ID. It is hidden here and read back in
    ' grdData_SelectionChanged, so every query must return the ID first.
