@@ -61,13 +61,14 @@ Public Class frmDocumentSetup
 
         e.Graphics.Clear(Color.White)
 
-        Dim strFormat As New StringFormat
-        strFormat.Alignment = StringAlignment.Center
-        strFormat.LineAlignment = StringAlignment.Center
+        Using strFormat As New StringFormat, captionFont As New Font("Arial", 8)
+            strFormat.Alignment = StringAlignment.Center
+            strFormat.LineAlignment = StringAlignment.Center
 
-        ' Centred caption, e.g. "A4" above "210mm x 297mm".
-        e.Graphics.DrawString(cboPaper.Text & Environment.NewLine & PageWidth & "mm x " & PageHeight & "mm", New Font("Arial", 8), Brushes.DarkGray, _
-            New RectangleF(0, 0, pbPage.Width, pbPage.Height), strFormat)
+            ' Centred caption, e.g. "A4" above "210mm x 297mm".
+            e.Graphics.DrawString(cboPaper.Text & Environment.NewLine & PageWidth & "mm x " & PageHeight & "mm", captionFont, Brushes.DarkGray, _
+                New RectangleF(0, 0, pbPage.Width, pbPage.Height), strFormat)
+        End Using
 
         e.Graphics.DrawLine(Pens.Black, New Point(CInt(ValInt(txtLeft.Text) * xScale), 0), _
             New Point(CInt(ValInt(txtLeft.Text) * xScale), pbPage.Height))
@@ -90,12 +91,12 @@ Public Class frmDocumentSetup
     End Sub
 
     Private Sub cmdDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDefault.Click
-        ' CInt raises an exception for empty or non-numeric text and rounds fractions, so 12.5
-        ' becomes 12.
-        INIFile.DocumentSettings.DocumentMarginTop = CInt(txtTop.Text)
-        INIFile.DocumentSettings.DocumentMarginBottom = CInt(txtBottom.Text)
-        INIFile.DocumentSettings.DocumentMarginLeft = CInt(txtLeft.Text)
-        INIFile.DocumentSettings.DocumentMarginRight = CInt(txtRight.Text)
+        ' ValSng converts each box the same way as the DocumentSettings property, keeping
+        ' fractions such as 12.5.
+        INIFile.DocumentSettings.DocumentMarginTop = ValSng(txtTop.Text)
+        INIFile.DocumentSettings.DocumentMarginBottom = ValSng(txtBottom.Text)
+        INIFile.DocumentSettings.DocumentMarginLeft = ValSng(txtLeft.Text)
+        INIFile.DocumentSettings.DocumentMarginRight = ValSng(txtRight.Text)
         INIFile.DocumentSettings.DocumentPaperType = cboPaper.Text
 
 
