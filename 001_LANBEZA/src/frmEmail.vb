@@ -445,7 +445,8 @@ Public Class frmEmail
         Try
             pmlMessage.From = New MailAddress(INIFile.SMTP.Email)
             pmlMessage.Subject = txtSubject.Text
-            pmlMessage.BodyEncoding = System.Text.Encoding.ASCII
+            ' A body of plain ASCII text is sent as before; any other character needs UTF-8.
+            pmlMessage.BodyEncoding = If(System.Text.Encoding.UTF8.GetByteCount(txtBody.Text) = txtBody.Text.Length, System.Text.Encoding.ASCII, New System.Text.UTF8Encoding(False))
 
             ' The body is sent as HTML only when it contains a closing anchor tag. The same text
             ' with tags stripped is sent as the plain alternative.
@@ -643,7 +644,7 @@ Public Class frmEmail
                         pstrFullFile = Path.Combine(pstrFolder, pstrType & "_export_" & pintTypeID.ToString & ".xml")
                         ' The export is written only when the record loads. mblnIncludeAttachments
                         ' holds the answer given in cmdOK_Click.
-                        Dim XMLfile As New StreamWriter(pstrFullFile)
+                        Using XMLfile As New StreamWriter(pstrFullFile)
 
                         XMLfile.WriteLine("<?xml version=""1.0""?>")
                         XMLfile.WriteLine("<" & pstrType & "s>")
@@ -685,6 +686,7 @@ Public Class frmEmail
                                 pmlMessage.Attachments.Add(New Attachment(pstrFullFile))
                             End If
                         End If
+                        End Using
 
                     Else
 
@@ -696,20 +698,19 @@ Public Class frmEmail
                         If pclsFile.LoadRecord(pintFileID, True) = True Then
 
                             Dim pblnAdd As Boolean = False
+                            Dim pstrRecordFile As String = Path.Combine(pstrFolder, pintFileID.ToString, pclsFile.Filename)
 
-                            ' A file already present under this name in the temp folder is
-                            ' attached as it is, rather than saved again.
-                            If Not File.Exists(Path.Combine(pstrFolder, pclsFile.Filename)) Then
-                                pblnAdd = pclsFile.SaveFile(Path.Combine(pstrFolder, pclsFile.Filename))
-                            Else
-                                pblnAdd = True
-                            End If
+                            ' Each record's data is saved into its own folder under the temp
+                            ' folder, replacing any copy left there earlier.
+                            Directory.CreateDirectory(Path.GetDirectoryName(pstrRecordFile))
+                            If File.Exists(pstrRecordFile) Then File.Delete(pstrRecordFile)
+                            pblnAdd = pclsFile.SaveFile(pstrRecordFile)
 
                             If pblnAdd = True Then
                                 If chkZIP.Checked = True Then
-                                    pzipFiles.AddFile(Path.Combine(pstrFolder, pclsFile.Filename), "")
+                                    pzipFiles.AddFile(pstrRecordFile, "")
                                 Else
-                                    pmlMessage.Attachments.Add(New Attachment(Path.Combine(pstrFolder, pclsFile.Filename)))
+                                    pmlMessage.Attachments.Add(New Attachment(pstrRecordFile))
                                 End If
                             End If
 
@@ -889,7 +890,7 @@ Public Class frmEmail
             Next
 
             If pmlMessage.Attachments.Count <> 0 Then
-                pmlMessage.Attachments.Clear()
+                pmlMessage.Attachments.Dispose()
             End If
             pmlMessage = Nothing
             Cursor.Current = Cursors.Default
@@ -911,7 +912,7 @@ Public Class frmEmail
         Catch ex As Exception
             If Not pmlMessage Is Nothing Then
                 If pmlMessage.Attachments.Count <> 0 Then
-                    pmlMessage.Attachments.Clear()
+                    pmlMessage.Attachments.Dispose()
                 End If
                 pmlMessage.Dispose()
                 pmlMessage = Nothing
@@ -1334,7 +1335,7 @@ Public Class frmEmail
 
         If lstRecipients.SelectedIndex < 0 Then Exit Sub
         ' Choosing the type the entry already has leaves it unchanged.
-        If lstRecipients.SelectedItem.ToString.Contains(CType(sender, ToolStripMenuItem).Text) Then Exit Sub
+        If lstRecipients.SelectedItem.ToString.StartsWith(CType(sender, ToolStripMenuItem).Text) Then Exit Sub
 
         ' The menu item's text ("To:", "Cc:" or "Bcc:") replaces everything before the first tab.
         ' These texts must match the prefixes SendEmailMessage tests for. For example,
