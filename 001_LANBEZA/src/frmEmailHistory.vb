@@ -67,15 +67,19 @@ Public Class frmEmailHistory
         strSQL = strSQL & " order by DateSent DESC"
         objDS = New DataSet
         objConn = New SQLite.SQLiteConnection(DBConnectionString)
-        objConn.Open()
-        objDA = New SQLite.SQLiteDataAdapter(strSQL, objConn)
-        ' The values are bound as parameters wrapped in % so LIKE matches anywhere. @Text is bound
-        ' once but used in three places.
-        If pstrEmail <> "" Then objDA.SelectCommand.Parameters.AddWithValue("@Email", "%" & pstrEmail & "%")
-        If pstrText <> "" Then objDA.SelectCommand.Parameters.AddWithValue("@Text", "%" & pstrText & "%")
-        ' now load the dataset
-        objDA.Fill(objDS)
-        objConn.Close()
+        Try
+            objConn.Open()
+            objDA = New SQLite.SQLiteDataAdapter(strSQL, objConn)
+            ' The values are bound as parameters wrapped in % so LIKE matches anywhere. @Text is bound
+            ' once but used in three places.
+            If pstrEmail <> "" Then objDA.SelectCommand.Parameters.AddWithValue("@Email", "%" & pstrEmail & "%")
+            If pstrText <> "" Then objDA.SelectCommand.Parameters.AddWithValue("@Text", "%" & pstrText & "%")
+            ' now load the dataset
+            objDA.Fill(objDS)
+        Finally
+            objConn.Close()
+            objConn.Dispose()
+        End Try
         ' The selected email's ID must be read from the old rows before rebinding, because the
         ' same row index may hold a different email afterwards.
         If pintCurrentRow <> -1 Then
