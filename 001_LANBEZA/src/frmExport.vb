@@ -614,6 +614,7 @@ Public Class frmExport
             ' The moved item is rebuilt from its display text and ID rather than reinserted as the
             ' same object.
             lstSelected.Items.Insert(intIndex - 1, New clsListItem(strText, intID.ToString))
+            lstSelected.SelectedIndex = intIndex - 1
             lstSelected.Focus()
         End If
     End Sub
@@ -633,6 +634,7 @@ Public Class frmExport
 
             lstSelected.Items.RemoveAt(intIndex)
             lstSelected.Items.Insert(intIndex + 1, New clsListItem(strText, intID.ToString))
+            lstSelected.SelectedIndex = intIndex + 1
             lstSelected.Focus()
         End If
 
