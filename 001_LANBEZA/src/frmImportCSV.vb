@@ -145,6 +145,8 @@ Public Class frmImportCSV
 
         End Try
 
+        Try
+
         strSeparator = cboSeparator.SelectedItem.ToString
         strMultiLineSeparator = cboMultiSeparator.Text
 
@@ -227,7 +229,15 @@ Public Class frmImportCSV
         ' IIf returns Object, hence the ToString.
         lblRecordCount.Text = grdSample.Rows.Count & " row" & IIf(grdSample.Rows.Count = 1, "", "s").ToString
 
-        objReader.Close()
+        Catch ex As Exception
+
+            MessageBox.Show("An error occurred while reading from the file: " & ex.Message, "Error reading file", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+
+        Finally
+
+            objReader.Close()
+
+        End Try
 
     End Sub
 
@@ -337,6 +347,11 @@ Public Class frmImportCSV
 
         CheckRequiredFields = True
 
+        If mstrDest Is Nothing Then
+            MessageBox.Show("No import type has been selected.", "Errors in definitions", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
+
         For i = 0 To mstrDest.Length - 1
 
             If mstrLabel(i).Contains("*") Then
@@ -374,9 +389,9 @@ Public Class frmImportCSV
 
         CheckDuplicateDestinations = True
 
-        ' The last row has no later row to compare with. Blank cells are not checked.
+        ' The last row has no later row to compare with. Blank and skipped cells are not checked.
         For i = 0 To grdDefinition.Rows.Count - 2
-            If grdDefinition.Rows(i).Cells(1).Value.ToString <> "" Then
+            If grdDefinition.Rows(i).Cells(1).Value.ToString <> "" AndAlso grdDefinition.Rows(i).Cells(1).Value.ToString <> mstrLabel(0) Then
                 strCheck = grdDefinition.Rows(i).Cells(1).Value.ToString
 
                 For j = i + 1 To grdDefinition.Rows.Count - 1
