@@ -42,7 +42,7 @@ Public Class frmImportSelector
 			Exit Sub
 		End If
 		If chkGroup.Checked And cboGroup.Text <> "" Then
-			AddNewGroup(ChooseItem(mcImport.Section, New String() {"SONG", "MEETING", "CONTACT", "RESOURCE"}), cboGroup.Text)
+			AddNewGroup(ChooseItem(mcImport.Section, New String() {"SONG", "MEETING", "CONTACT", "RESOURCE", "ROSTER"}), cboGroup.Text)
 			mcImport.GroupsUpdated = True
 		End If
 		With CtlCustomPanel1
@@ -64,6 +64,7 @@ Public Class frmImportSelector
 		' Runs synchronously. The Stop button is only reached through the DoEvents calls in the
 		' progress handlers.
 		mcImport.ImportData(lstItems)
+		mblnRunning = False
 		pbrProgress.Visible = False
 		' Stop sets mcImport.Abort, so a stopped import returns Cancel instead of OK.
 		If mcImport.Abort Then
@@ -96,9 +97,11 @@ Public Class frmImportSelector
 	Private Sub frmImportSelector_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		If mblnRunning Then
 			mblnAbort = True
-			Application.DoEvents()
+			mcImport.Abort = True
+			e.Cancel = True
+			Exit Sub
 		End If
-		' Runs on every close, whether the import finished, was stopped or never started.
+		' Runs on every close that goes ahead, whether the import finished, was stopped or never started.
 		mcImport.Cleanup()
 	End Sub
 
@@ -199,6 +202,8 @@ Public Class frmImportSelector
 	End Sub
 
 	Private Sub mcImport_ImportComplete() Handles mcImport.ImportComplete
+		' The import has ended, so this close goes ahead rather than aborting it.
+		mblnRunning = False
 		Me.Close()
 	End Sub
 
