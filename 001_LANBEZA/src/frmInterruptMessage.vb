@@ -29,9 +29,10 @@ Public Class frmInterruptMessage
 
         If INIFile.OHD.Backgrounds.Item("Interrupt").ImageFile <> "" And System.IO.File.Exists(Path.Combine(INIFile.ImagePath, INIFile.OHD.Backgrounds.Item("Interrupt").ImageFile)) Then
             'Show the background image
-            Dim objImage As Image = Image.FromFile(Path.Combine(INIFile.ImagePath, INIFile.OHD.Backgrounds.Item("Interrupt").ImageFile))
-            ' The image is stretched to the banner size, so its aspect ratio is not kept.
-            curG.DrawImage(objImage, 0, 0, Me.Width, Me.Height)
+            Using objImage As Image = Image.FromFile(Path.Combine(INIFile.ImagePath, INIFile.OHD.Backgrounds.Item("Interrupt").ImageFile))
+                ' The image is stretched to the banner size, so its aspect ratio is not kept.
+                curG.DrawImage(objImage, 0, 0, Me.Width, Me.Height)
+            End Using
         Else
             'Plain Background Colour
             Dim lngColour As Integer
