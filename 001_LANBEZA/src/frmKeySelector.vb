@@ -90,7 +90,7 @@ Public Class frmKeySelector
 
         ' Either position takes any modifier, so "Fm#" also reads as F#m; characters past the
         ' third are ignored.
-        If mstrKey.Length = 3 Then
+        If mstrKey.Length >= 3 Then
             strKey = mstrKey.Substring(2, 1)
             Select Case strKey
                 Case "m"
