@@ -432,16 +432,19 @@ Partial Public Class frmMDIMain
 
             'Check the first lines of the file for a <bible> tag
             srBibleFile = New StreamReader(strBibleFile)
-            Do
-                strLine = srBibleFile.ReadLine
-                If strLine.Contains("<bible>") Or strLine.Contains("<bible ") Then
-                    blnIsBible = True
-                End If
-                intLineNumber = intLineNumber + 1
-            Loop Until srBibleFile.EndOfStream Or blnIsBible Or intLineNumber >= 10
+            Try
+                Do
+                    strLine = srBibleFile.ReadLine
+                    If strLine IsNot Nothing AndAlso (strLine.Contains("<bible>") Or strLine.Contains("<bible ")) Then
+                        blnIsBible = True
+                    End If
+                    intLineNumber = intLineNumber + 1
+                Loop Until srBibleFile.EndOfStream Or blnIsBible Or intLineNumber >= 10
 
-            srBibleFile.Close()
-            srBibleFile.Dispose()
+            Finally
+                srBibleFile.Close()
+                srBibleFile.Dispose()
+            End Try
 
             If blnIsBible Then
                 intBibleCount = modBible.Bibles.Count
@@ -469,7 +472,11 @@ Partial Public Class frmMDIMain
 
             If System.IO.File.Exists(System.IO.Path.Combine(System.IO.Path.GetTempPath, downloadedFile)) AndAlso downloadedFile.EndsWith(".zip") Then
                 zip1 = New ZipFile(System.IO.Path.Combine(System.IO.Path.GetTempPath, "lanbeza.zip"))
-                zip1.ExtractAll(System.IO.Path.GetTempPath, ExtractExistingFileAction.OverwriteSilently)
+                Try
+                    zip1.ExtractAll(System.IO.Path.GetTempPath, ExtractExistingFileAction.OverwriteSilently)
+                Finally
+                    zip1.Dispose()
+                End Try
                 downloadedFile = downloadedFile.Replace(".zip", ".exe")
             End If
 
