@@ -140,16 +140,16 @@ Partial Public Class frmMDIMain
         If ofdNewDB.ShowDialog() = DialogResult.OK Then
             If Not ofdNewDB.FileName = "" Then
                 strNewDBPath = ofdNewDB.FileName
+                ' The current path and name are kept so they can be restored if creation is
+                ' aborted or fails.
+                Dim strCurDBPath As String = gstrDBPath
+                Dim strCurFilename As String = gstrDBName
                 Try
                     gcBookmarks.SaveBookmarks()
                     ' Bookmarks are saved before the current connection is changed, so they are
                     ' stored against the database that is still open.
                     DBConnect(False)
                     AdjustRecentFiles()
-                    ' The current path and name are kept so they can be restored if creation is
-                    ' aborted.
-                    Dim strCurDBPath As String = gstrDBPath
-                    Dim strCurFilename As String = gstrDBName
                     gstrDBPath = Path.GetDirectoryName(strNewDBPath)
                     gstrDBName = Path.GetFileName(strNewDBPath)
                     frmCreateDBControl.Filename = Path.Combine(gstrDBPath, gstrDBName)
@@ -179,6 +179,15 @@ Partial Public Class frmMDIMain
                     InitialiseDatabaseConnection()
                 Catch ex As Exception
                     MessageBox.Show("An error occurred while creating the database." & Environment.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    gstrDBPath = strCurDBPath
+                    gstrDBName = strCurFilename
+                    Try
+                        DBConnect(False)
+                        AdjustRecentFiles()
+                        UpdateDBSettings()
+                        InitialiseDatabaseConnection()
+                    Catch
+                    End Try
                 End Try
 
 
@@ -400,10 +409,11 @@ Partial Public Class frmMDIMain
             sbrStatus.Refresh()
         End If
         Try
-            Dim WC As New System.Net.WebClient
             Dim s As String
 
-            s = WC.DownloadString("http://www.product-updates.example/updates/version.txt")
+            Using WC As New System.Net.WebClient
+                s = WC.DownloadString("http://www.product-updates.example/updates/version.txt")
+            End Using
             strWebVersion = s.Trim()
 
             ' The check date is stored only after the download succeeds, so a failed check leaves
