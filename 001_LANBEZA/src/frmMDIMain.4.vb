@@ -368,7 +368,11 @@ Partial Public Class frmMDIMain
         myStringFormat.Alignment = StringAlignment.Near
         myStringFormat.LineAlignment = StringAlignment.Center
 
-        e.Graphics.DrawString(lblLabel.Text, lblLabel.Font, New SolidBrush(lblLabel.ForeColor), New RectangleF(0, 0, lblLabel.Width, lblLabel.Height), myStringFormat)
+        Using myTextBrush As New SolidBrush(lblLabel.ForeColor)
+            e.Graphics.DrawString(lblLabel.Text, lblLabel.Font, myTextBrush, New RectangleF(0, 0, lblLabel.Width, lblLabel.Height), myStringFormat)
+        End Using
+        myStringFormat.Dispose()
+        myLinearGradientBrush.Dispose()
     End Sub
 
     Private Sub RecentFileClick(ByVal sender As Object, ByVal e As System.EventArgs)
