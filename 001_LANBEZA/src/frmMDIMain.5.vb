@@ -451,10 +451,12 @@ Partial Public Class frmMDIMain
             End Select
             ' The editor starts to the right of the time column: 62 px at 96 DPI, scaled by DPI,
             ' so 93 px at 144 DPI. In plain mode it starts at the list's left edge.
-            lngX = lstMeetingItems.Left + CInt(IIf(cmdEnhanced.Checked, CInt(62 * (Graphics.FromHwndInternal(Me.Handle).DpiX / 96)), 0)) + 2
-            lngY = lstMeetingItems.Location.Y + lstMeetingItems.GetItemRectangle(lstMeetingItems.SelectedIndex).Y
-            txtItemEdit.Location = New Point(lngX, lngY)
-            txtItemEdit.Width = lstMeetingItems.ClientSize.Width - CInt(IIf(cmdEnhanced.Checked, CInt(61 * (Graphics.FromHwndInternal(Me.Handle).DpiX / 96)), 0))
+            Using lobjGraphics As Graphics = Graphics.FromHwndInternal(Me.Handle)
+                lngX = lstMeetingItems.Left + CInt(IIf(cmdEnhanced.Checked, CInt(62 * (lobjGraphics.DpiX / 96)), 0)) + 2
+                lngY = lstMeetingItems.Location.Y + lstMeetingItems.GetItemRectangle(lstMeetingItems.SelectedIndex).Y
+                txtItemEdit.Location = New Point(lngX, lngY)
+                txtItemEdit.Width = lstMeetingItems.ClientSize.Width - CInt(IIf(cmdEnhanced.Checked, CInt(61 * (lobjGraphics.DpiX / 96)), 0))
+            End Using
             txtItemEdit.Visible = True
             strTemp = lobjText.DisplayText
             ' Rows of the unspecified type show plain text. Other rows show "Type: text", so
