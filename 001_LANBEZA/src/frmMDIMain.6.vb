@@ -300,11 +300,15 @@ Partial Public Class frmMDIMain
 
 #Region "In Place List Editing"
 
+    Private mblnItemEditCancelled As Boolean = False
+
     Private Sub txtItemEdit_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItemEdit.KeyUp
 
         ' Escape hides the editor without writing the text back.
         If e.KeyCode = Keys.Escape Then
+            mblnItemEditCancelled = True
             txtItemEdit.Visible = False
+            mblnItemEditCancelled = False
             e.Handled = True
             e.SuppressKeyPress = True
         End If
@@ -333,7 +337,9 @@ Partial Public Class frmMDIMain
 
     Private Sub txtItemEdit_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtItemEdit.LostFocus
         'simulate enter key
-        txtItemEdit_KeyUp(sender, New KeyEventArgs(Keys.Enter))
+        If Not mblnItemEditCancelled Then
+            txtItemEdit_KeyUp(sender, New KeyEventArgs(Keys.Enter))
+        End If
         txtItemEdit.Visible = False
     End Sub
 
