@@ -513,6 +513,7 @@ Partial Public Class frmMDIMain
 			If cboItemType.Text = "Custom Message" Then
 				' Needs an entry selected in cboCustomMessages. Its text, not txtItem, becomes the
 				' description.
+				If cboCustomMessages.SelectedItem Is Nothing Then Exit Sub
 				tcItem.ID = CType(cboCustomMessages.SelectedItem, clsListItem).IntegerValue
 				tstrDescription = cboCustomMessages.Text
 			End If
@@ -561,10 +562,10 @@ Partial Public Class frmMDIMain
 						txtItem.Text = tfrmSelectMedia.Filename
 
 						' Adjust the type if necessary to media or powerpoint
-						If txtItem.Text.Contains(".ppt") And cboItemType.Text <> "PowerPoint" Then
+						If txtItem.Text.ToLowerInvariant().Contains(".ppt") And cboItemType.Text <> "PowerPoint" Then
 							cboItemType.Text = "PowerPoint"
 						End If
-						If Not txtItem.Text.Contains(".ppt") And cboItemType.Text = "PowerPoint" Then
+						If Not txtItem.Text.ToLowerInvariant().Contains(".ppt") And cboItemType.Text = "PowerPoint" Then
 							cboItemType.Text = "Media"
 						End If
 
@@ -759,9 +760,9 @@ Partial Public Class frmMDIMain
 		' Now loop round each item, and add to the record
 		For tintLoop = 0 To lstMeetingItems.Items.Count - 1
 			tcItem = CType(lstMeetingItems.Items(tintLoop), clsListItemEnhanced)
-			' The item ID is kept only when IntegerValue is 1. Every other item is stored with ID
-			' 0.
-			tcMeeting.AddItem(tcItem.DisplayText, IIf(tcItem.IntegerValue = 1, tcItem.ID, 0), _
+			' Only songs and custom messages keep a record ID, as in the meeting's own save. Every
+			' other item is stored with ID 0.
+			tcMeeting.AddItem(tcItem.DisplayText, IIf(tcItem.IntegerValue = 1 OrElse GetItemType(tcItem.IntegerValue) = "Custom Message", tcItem.ID, 0), _
 				tcItem.IntegerValue, tcItem.Time, tcItem.Notes, Path.Combine(tcItem.Path, tcItem.File), _
 				tcItem.StartPoint, tcItem.EndPoint)
 		Next
