@@ -152,10 +152,9 @@ Partial Public Class frmMDIMain
         'Purpose : Kills the image generation thread if it is still running
 
         Try
-            ' The comparison is exact, so a thread whose state carries any other flag, such as
-            ' WaitSleepJoin, is not aborted; a thread never started, or Nothing, ends in the empty
-            ' Catch.
-            If gthrThumbnails.ThreadState = Threading.ThreadState.Background Then
+            ' Any live thread is aborted, whether running, sleeping, waiting or blocked; a thread
+            ' never started is skipped, and Nothing ends in the empty Catch.
+            If gthrThumbnails.IsAlive Then
                 gthrThumbnails.Abort()
             End If
         Catch ex As Exception
