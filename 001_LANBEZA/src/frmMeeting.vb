@@ -83,6 +83,7 @@ Public Class frmMeeting
 
         ' painting
         e.Graphics.FillRectangle(objBrush, Me.ClientRectangle)
+        objBrush.Dispose()
 
         ' drawing text
         Dim sf As New StringFormat
@@ -92,7 +93,10 @@ Public Class frmMeeting
         sf.LineAlignment = StringAlignment.Center
 
         ' display text
-        e.Graphics.DrawString(lblSender.Text, lblSender.Font, New SolidBrush(lblSender.ForeColor), New RectangleF(0, 0, lblSender.Width, lblSender.Height), sf)
+        Using objTextBrush As New SolidBrush(lblSender.ForeColor)
+            e.Graphics.DrawString(lblSender.Text, lblSender.Font, objTextBrush, New RectangleF(0, 0, lblSender.Width, lblSender.Height), sf)
+        End Using
+        sf.Dispose()
     End Sub
 #End Region
 
@@ -488,6 +492,7 @@ Public Class frmMeeting
             ' After a delete the list is refreshed, and the pane shows whichever meeting the list
             ' then selects, if any.
             If objMeeting.DeleteRecord(mintMeetingID, False) Then
+                mintMeetingID = 0
                 MyParent.ctlMeetingControl.List.RefreshList("", False)
                 MeetingControls.ClearControls()
                 MeetingControls.DisableControls()
@@ -786,6 +791,15 @@ Public Class frmMeeting
                             MyParent.lstMeetingItems.Items.Add(objTempItem)
                         End If
 
+                    Case "Custom Message"
+                        Dim objMessage As New clsCustomMessage
+                        If objMessage.LoadRecord(objMeetingItem.SongID) Then
+                            objTempItem.DisplayText = "Custom Message: " & objMessage.Name
+                            objTempItem.ID = objMeetingItem.SongID
+                            objTempItem.Value = objMeetingItem.TypeID.ToString
+                            MyParent.lstMeetingItems.Items.Add(objTempItem)
+                        End If
+
                     Case Else
                         strText = GetItemType(objMeetingItem.TypeID)
                         If strText.StartsWith("(") Then strText = ""
@@ -829,7 +843,9 @@ Public Class frmMeeting
         mcMeetingCopy = New clsMeeting
         ' Set property values
         mcMeetingCopy.Description = txtMeeting.Text
-        mcMeetingCopy.MeetingTypeID = CType(cboMeetingType.SelectedItem, clsListItem).IntegerValue
+        If cboMeetingType.SelectedItem IsNot Nothing Then
+            mcMeetingCopy.MeetingTypeID = CType(cboMeetingType.SelectedItem, clsListItem).IntegerValue
+        End If
         mcMeetingCopy.MeetingDate = dtpMeetingDate.Value
         mcMeetingCopy.Theme = txtTheme.Text
         mcMeetingCopy.BibleReference = txtBibleReference.Text
@@ -905,7 +921,7 @@ Public Class frmMeeting
                 Select Case MessageBox.Show("Pasting the meeting will overwrite whatever meeting details are currently being displayed." & Environment.NewLine & _
             Environment.NewLine & "To continue to paste and overwrite these details, click 'OK'" & Environment.NewLine & _
             "To cancel the pasting function, click 'Cancel'", _
-                "Paste Target", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button3)
+                "Paste Target", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                     Case Windows.Forms.DialogResult.OK
                     Case Else
                         Exit Sub
