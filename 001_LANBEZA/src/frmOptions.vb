@@ -140,8 +140,8 @@ Partial Public Class frmOptions
                 Next
             End If
 
-            Dim strFont As String = ""
-            Dim sngFontSize As Single = 0
+            Dim strFont As String = INIFile.FontName
+            Dim sngFontSize As Single = INIFile.FontSize
             Dim blnFontChanged As Boolean = False
             Select Case True
                 Case optClassic.Checked
