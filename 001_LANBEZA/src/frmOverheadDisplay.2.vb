@@ -143,13 +143,16 @@ Partial Public Class frmOverheadDisplay
     Public Sub ProcessSelectSong(pintIndex As Integer)
         ' An index on the last entry is ignored, and so are all higher indexes.
         If pintIndex < lstOverheads.Items.Count - 1 Then
-            mlngSelected = pintIndex - 1
+            Dim lngTarget As Integer = pintIndex - 1
             If chkBlack.CheckState = System.Windows.Forms.CheckState.Checked Then
                 ' With black pages, each item takes two entries, so item 3 maps to entry 5.
                 ' Without them, item 3 maps to entry 2.
-                mlngSelected = (pintIndex * 2) - 1
+                lngTarget = (pintIndex * 2) - 1
             End If
-            ProcessDisplay()
+            If lngTarget < lstOverheads.Items.Count Then
+                mlngSelected = lngTarget
+                ProcessDisplay()
+            End If
         End If
     End Sub
     Public Sub ProcessAbort()
