@@ -31,7 +31,7 @@ Partial Public Class frmOverheadDisplay
         For Each ctlItem As Object In Me.pbMonitorSelect.Controls
             If TypeOf ctlItem Is Panel Then
                 With CType(ctlItem, Panel)
-                    If .Name.StartsWith("pbMonitorSelect") Then
+                    If .Name.StartsWith("pbMonitorContainer") Then
                         ' Returns 0 when no panel matches. Tags of matching panels must convert to
                         ' an integer.
                         If CInt(.Tag) > lngHighest Then lngHighest = CInt(.Tag)
@@ -165,6 +165,7 @@ Partial Public Class frmOverheadDisplay
                 If ctlList.List.SelectedIndex = -1 And mlngSongID = 0 Then Exit Sub
                     ' - Get item and check whether it has a number at the end
                     litem = CType(ctlList.List.SelectedItem, clsListItem)
+                    If litem Is Nothing Then Exit Sub
                     ' Drops a trailing bracketed suffix, so "Abide With Me (12)" becomes "Abide
                     ' With Me". A "(" at position 0 does not count.
                     If INIFile.SongDisplayExtra <> "" And litem.DisplayText.IndexOf("(") > 0 And litem.DisplayText.EndsWith(")") Then
@@ -391,8 +392,8 @@ Partial Public Class frmOverheadDisplay
 
             ' - Using the mlngSelected value, look back through the list of items and find the counterpart
             If mlngSelected >= lngSelected Then
-                mlngSelected = lngSelected - 1
-                If chkBlack.Checked Then mlngSelected = lngSelected - 2
+                mlngSelected -= 1
+                If chkBlack.Checked Then mlngSelected -= 1
             End If
         End If
 
@@ -443,6 +444,7 @@ Partial Public Class frmOverheadDisplay
         Dim strExtra As String
 
         If lstOverheads.SelectedIndex = -1 Then Exit Sub
+        If lstOverheads.SelectedIndex = 0 Then Exit Sub
         ' In black page mode index 0 is a black page, so the first entry, at index 1, cannot move
         ' up.
         If lstOverheads.SelectedIndex = 1 And chkBlack.Checked Then Exit Sub
@@ -739,6 +741,7 @@ Partial Public Class frmOverheadDisplay
                     RemoveHandler .DisplayMouseEnter, AddressOf PreviewItemMouseEnter
                     RemoveHandler .DisplayMouseLeave, AddressOf PreviewItemMouseLeave
                     pnlPreview.Controls.RemoveAt(lngCounter)
+                    .Dispose()
                 End With
             End If
         Next
