@@ -783,8 +783,8 @@ Partial Public Class frmOverheadDisplay
 
         strMediaFile = txtMediaFile.Text
 
-        If txtStart.Text.Trim <> "" Then intStart = txtStart.Text
-        If txtEnd.Text.Trim <> "" Then intEnd = txtEnd.Text
+        If txtStart.Text.Trim <> "" AndAlso IsNumeric(txtStart.Text) Then intStart = txtStart.Text
+        If txtEnd.Text.Trim <> "" AndAlso IsNumeric(txtEnd.Text) Then intEnd = txtEnd.Text
 
         If strMediaFile <> "" Then
 
@@ -792,7 +792,7 @@ Partial Public Class frmOverheadDisplay
             If IO.File.Exists(strMediaFile) Then
 
                 ' A case-insensitive match on ".ppt" also covers ".pptx" files.
-                strItemTitle = IIf(strMediaFile.Contains(".ppt"), "PowerPoint", "Media").ToString
+                strItemTitle = IIf(strMediaFile.ToLowerInvariant().Contains(".ppt"), "PowerPoint", "Media").ToString
 
                 'Distinguish between media and powerpoint files
                 intDestination = IIf(strItemTitle = "PowerPoint", DisplayDestinations.PowerPoint, DisplayDestinations.Media)
@@ -846,6 +846,7 @@ Partial Public Class frmOverheadDisplay
         Dim lngStart As Integer
         Dim lngIndex As Integer
         Dim g As System.Drawing.Graphics
+        Dim bmpMeasure As Bitmap
         Dim objDisplay As frmDisplay
 
 
@@ -870,7 +871,8 @@ Partial Public Class frmOverheadDisplay
 
         ' This bitmap exists only to get a Graphics object for measuring the text. Nothing is
         ' drawn on it.
-        g = Drawing.Graphics.FromImage(New Bitmap(pbSequenceBox.Bounds.Width, pbSequenceBox.Bounds.Height))
+        bmpMeasure = New Bitmap(pbSequenceBox.Bounds.Width, pbSequenceBox.Bounds.Height)
+        g = Drawing.Graphics.FromImage(bmpMeasure)
 
         For intLoop = 0 To strCurrentSet.Length - 1
             'We calculate which verse/chorus the user has clicked on
@@ -903,6 +905,7 @@ Partial Public Class frmOverheadDisplay
         End If
 
         g.Dispose()
+        bmpMeasure.Dispose()
 
     End Sub
 
@@ -915,7 +918,7 @@ Partial Public Class frmOverheadDisplay
         objFileOpen.CheckPathExists = True
         objFileOpen.CheckFileExists = True
         objFileOpen.ShowReadOnly = False
-        objFileOpen.Filter = "All media/PowerPoint files|*.ppt;*.pptx;*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*,mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;|All Files (*.*)|*.*|PowerPoint Files (*.ppt;*.pptx)|*.ppt;*.pptx|Windows Media Files (*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*,mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;)|*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*,mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;"
+        objFileOpen.Filter = "All media/PowerPoint files|*.ppt;*.pptx;*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*.mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;|All Files (*.*)|*.*|PowerPoint Files (*.ppt;*.pptx)|*.ppt;*.pptx|Windows Media Files (*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*.mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;)|*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*.mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;"
         objFileOpen.FilterIndex = 1
 
         If objFileOpen.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -923,7 +926,7 @@ Partial Public Class frmOverheadDisplay
 
             ' PowerPoint items carry no start or end times, so those boxes are emptied and
             ' disabled.
-            If txtMediaFile.Text.Contains(".ppt") Then
+            If txtMediaFile.Text.ToLowerInvariant().Contains(".ppt") Then
 
                 lblStart.Enabled = False
                 lblEnd.Enabled = False
