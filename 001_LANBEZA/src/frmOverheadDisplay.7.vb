@@ -66,8 +66,8 @@ Partial Public Class frmOverheadDisplay
                     ' Only the match whose position equals intPrevNum is kept, because intCounter
                     ' moves past it. So the second copy in the list maps to the second copy in
                     ' maList.
-                    If (CStr(maList.Item(intScan)) = strCurrent) And (intCounter = intPrevNum) Then
-                        intNextIndex = intScan
+                    If CStr(maList.Item(intScan)) = strCurrent Then
+                        If intCounter = intPrevNum Then intNextIndex = intScan
                         intCounter += 1
                     End If
                 Next
