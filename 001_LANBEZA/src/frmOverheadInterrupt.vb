@@ -260,7 +260,9 @@ Public Class frmOverheadInterrupt
         ' Works on a copy of the sample's background, so the text drawn onto it leaves ctlSample's
         ' own image unchanged.
         Dim bmpScreenSample As New Bitmap(ctlSample.BackgroundImage)
+        Dim imgOldBack As Image = pnlSample.BackgroundImage
         pnlSample.BackgroundImage = bmpScreenSample
+        If imgOldBack IsNot Nothing Then imgOldBack.Dispose()
 
         'Set up graphics area for the overall image
         Graph = Graphics.FromImage(bmpScreenSample)
@@ -293,13 +295,14 @@ Public Class frmOverheadInterrupt
             System.IO.File.Exists(System.IO.Path.Combine(mtINI.ImagePath, mtINI.OHD.Backgrounds.Item("Interrupt").ImageFile)) Then
             'We have a background image to use, so draw that as the base
 
-            Dim imgData As Image = Image.FromFile(System.IO.Path.Combine(mtINI.ImagePath, mtINI.OHD.Backgrounds.Item("Interrupt").ImageFile))
+            Using imgData As Image = Image.FromFile(System.IO.Path.Combine(mtINI.ImagePath, mtINI.OHD.Backgrounds.Item("Interrupt").ImageFile))
 
-            gConstruct.DrawImage(imgData, _
-                                0, _
-                                0, _
-                                Me.lblSample.Bounds.Width, _
-                                Me.lblSample.Bounds.Height)
+                gConstruct.DrawImage(imgData, _
+                                    0, _
+                                    0, _
+                                    Me.lblSample.Bounds.Width, _
+                                    Me.lblSample.Bounds.Height)
+            End Using
 
         Else
             'No image, we are using a background colour, so check if there is a gradient fill, and then fill the background accordingly.
@@ -371,9 +374,11 @@ Public Class frmOverheadInterrupt
 
         lblSample.ForeColor = ColorTranslator.FromOle(mtINI.OHD.Colours.Item("Interrupt"))
 
-        ' The label keeps bmpImg as its image. Only the Graphics objects and the brush are
-        ' disposed here.
+        ' The label keeps bmpImg as its image. Its previous image, the Graphics objects and the
+        ' brush are disposed here.
+        Dim imgOldLabel As Image = lblSample.Image
         lblSample.Image = bmpImg
+        If imgOldLabel IsNot Nothing Then imgOldLabel.Dispose()
 
         gConstruct.Dispose()
         If LinearGB IsNot Nothing Then LinearGB.Dispose()
@@ -450,7 +455,7 @@ Public Class frmOverheadInterrupt
 
         ' Maximum equals miTime, so this comes out as the elapsed seconds rounded. For example,
         ' with 90 seconds and 30.4 elapsed, this gives 90 - CInt(59.6) = 30.
-        pbrInterrupt.Value = pbrInterrupt.Maximum - CInt(miTime - ts.TotalSeconds)
+        pbrInterrupt.Value = Math.Min(pbrInterrupt.Maximum, pbrInterrupt.Maximum - CInt(miTime - ts.TotalSeconds))
 
         ' Hides the bar and stops the timer once the elapsed time reaches the full duration.
         If pbrInterrupt.Value >= pbrInterrupt.Maximum Then Me.HideProgressBar()
