@@ -87,8 +87,8 @@ Partial Public Class frmOverheadOptions
             ' Index 1 is the "Only Title" mode. The visibility handler still runs, but its preview
             ' redraw is suppressed while loading.
             cboCopyrightDisplay.SelectedIndex = 1
-            cboCopyrightMaxFont.SelectedText = "30"
-            cboCopyrightMinFont.SelectedText = "5"
+            cboCopyrightMaxFont.Text = "30"
+            cboCopyrightMinFont.Text = "5"
             chkCopyrightIncludeCCLINumber.Checked = False
             chkCopyrightIncludeTitle.Checked = False
             chkBlackDefault.Checked = False
