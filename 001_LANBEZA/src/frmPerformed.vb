@@ -64,8 +64,10 @@ Public Class frmPerformed
 
             ' Tab stops are laid out for 96 DPI and scaled to the screen. At 144 DPI, 200 becomes
             ' CInt(200 * 1.5) = 300.
-            lstPerformed.AddTab(CInt(200 * (Me.CreateGraphics().DpiX / 96)))
-            lstPerformed.AddTab(CInt(300 * (Me.CreateGraphics().DpiX / 96)))
+            Using objGraphics As System.Drawing.Graphics = Me.CreateGraphics()
+                lstPerformed.AddTab(CInt(200 * (objGraphics.DpiX / 96)))
+                lstPerformed.AddTab(CInt(300 * (objGraphics.DpiX / 96)))
+            End Using
 
             'get all musicians who have performed this song
             objSong = New clsSong
@@ -107,8 +109,10 @@ Public Class frmPerformed
 
             lstPerformed.PopupType = 2
 
-            lstPerformed.AddTab(CInt(250 * (Me.CreateGraphics().DpiX / 96)))
-            lstPerformed.AddTab(CInt(350 * (Me.CreateGraphics().DpiX / 96)))
+            Using objGraphics As System.Drawing.Graphics = Me.CreateGraphics()
+                lstPerformed.AddTab(CInt(250 * (objGraphics.DpiX / 96)))
+                lstPerformed.AddTab(CInt(350 * (objGraphics.DpiX / 96)))
+            End Using
 
             Label1.Text = "Title"
             Label2.Visible = True
