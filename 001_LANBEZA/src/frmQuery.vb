@@ -74,7 +74,7 @@ Public Class frmQuery
     Private Sub frmQuery_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         ' KeyPreview is True, so F5 reaches here from any child control.
-        If e.KeyCode.ToString = "F5" Then ProcessStart()
+        If e.KeyCode.ToString = "F5" And Me.cmdProcess.Enabled Then ProcessStart()
 
     End Sub
 
@@ -264,10 +264,10 @@ Public Class frmQuery
                 cnSQL.Open()
                 iResult = cmSQL.ExecuteNonQuery
             Catch ex As Exception
-                ' Thread.Abort raises ThreadAbortException here. Matching its message keeps a user
+                ' Thread.Abort raises ThreadAbortException here. Testing its type keeps a user
                 ' abort out of the error count.
-                If ex.Message <> "Thread was being aborted." Then
-                    SetMessageText(Me.txtMessages.Text & Environment.NewLine & ex.Message & Environment.NewLine)
+                If Not TypeOf ex Is ThreadAbortException Then
+                    AppendMessageText(Environment.NewLine & ex.Message & Environment.NewLine)
                     Me.miErrors += 1
                     iFail = 1
                 End If
@@ -280,7 +280,7 @@ Public Class frmQuery
         cnSQL = Nothing
 
         ' This runs after a failure too, and then reports 0 records.
-        SetMessageText(Me.txtMessages.Text & Environment.NewLine & " " & iResult & " record(s) affected by the query." & Environment.NewLine)
+        AppendMessageText(Environment.NewLine & " " & iResult & " record(s) affected by the query." & Environment.NewLine)
         Return iFail
 
     End Function
@@ -305,11 +305,11 @@ Public Class frmQuery
             ' Fill adds no table when the statement returns no result set, so an unchanged count
             ' means a non-query ran.
             If mds.Tables.Count = iTables Then
-                SetMessageText(Me.txtMessages.Text & Environment.NewLine & " Non-SELECT query executed - unknown number of records changed." & Environment.NewLine)
+                AppendMessageText(Environment.NewLine & " Non-SELECT query executed - unknown number of records changed." & Environment.NewLine)
             End If
         Catch ex As Exception
-            If ex.Message <> "Thread was being aborted." Then
-                SetMessageText(Me.txtMessages.Text & Environment.NewLine & ex.Message & Environment.NewLine)
+            If Not TypeOf ex Is ThreadAbortException Then
+                AppendMessageText(Environment.NewLine & ex.Message & Environment.NewLine)
                 Me.miErrors += 1
                 iFail = 1
             End If
@@ -321,7 +321,7 @@ Public Class frmQuery
 
     Private Sub frmQuery_ThreadComplete(ByVal pintResult As Integer) Handles Me.ThreadComplete
 
-        Me.lblStatus.Text = ChooseItem(pintResult + 1, "Query completed successfully", "Errors were encountered while processing the query", "Query process aborted")
+        SetStatusText(ChooseItem(pintResult + 1, "Query completed successfully", "Errors were encountered while processing the query", "Query process aborted"))
         mblnComplete = True
 
     End Sub
@@ -351,7 +351,7 @@ Public Class frmQuery
                 Next
                 ' Only tables added since the last pass get a grid. For example, with 2 grids
                 ' shown and a third table filled, the loop starts at index 2.
-                If mds.Tables.Count <> iExisting Then
+                If mds IsNot Nothing AndAlso mds.Tables.Count <> iExisting Then
                     For iLoop = iExisting To mds.Tables.Count - 1
                         If Not mds.Tables(iLoop) Is Nothing Then
                             If blnSplitter Then
@@ -424,7 +424,7 @@ Public Class frmQuery
 
             ' Each result set is exported as tab-separated text, with strings and headers in
             ' double quotes, despite the ".csv" default.
-            If mintType = 0 And Me.cmdViewFile.Checked Then
+            If mintType = 0 And Me.cmdViewFile.Checked AndAlso mds IsNot Nothing Then
 
                 strSeparator = Convert.ToChar(9).ToString
                 strDelimiter = Convert.ToChar(34).ToString
@@ -482,6 +482,8 @@ Public Class frmQuery
                                         strString = strString.Replace(Environment.NewLine, " ")
                                         strString = strString.Replace(vbCr, " ")
                                         strString = strString.Replace(vbLf, " ")
+                                        strString = strString.Replace(vbTab, " ")
+                                        strString = strString.Replace(strDelimiter, strDelimiter & strDelimiter)
                                         strValue = strDelimiter & strString & strDelimiter
                                     ' DBNull falls here and is written as an empty field.
                                     Case Else
@@ -579,6 +581,22 @@ Public Class frmQuery
         Else
             Me.txtMessages.Text = [text]
             SetTextSelectionStart([text].Length)
+        End If
+    End Sub
+
+    Private Sub AppendMessageText(ByVal [text] As String)
+        If Me.txtMessages.InvokeRequired Then
+            Me.txtMessages.Invoke(New SetTextCallback(AddressOf AppendMessageText), New Object() {[text]})
+        Else
+            SetMessageText(Me.txtMessages.Text & [text])
+        End If
+    End Sub
+
+    Private Sub SetStatusText(ByVal [text] As String)
+        If Me.InvokeRequired Then
+            Me.Invoke(New SetTextCallback(AddressOf SetStatusText), New Object() {[text]})
+        Else
+            Me.lblStatus.Text = [text]
         End If
     End Sub
 
