@@ -54,7 +54,11 @@ Public Class frmResource
         drawFormat.LineAlignment = StringAlignment.Center
 
         ' Draw string to screen.
-        e.Graphics.DrawString(lblSender.Text, lblSender.Font, New SolidBrush(lblSender.ForeColor), New RectangleF(0, 0, lblSender.Width, lblSender.Height), drawFormat)
+        Using objTextBrush As New SolidBrush(lblSender.ForeColor)
+            e.Graphics.DrawString(lblSender.Text, lblSender.Font, objTextBrush, New RectangleF(0, 0, lblSender.Width, lblSender.Height), drawFormat)
+        End Using
+        drawFormat.Dispose()
+        objBrush.Dispose()
     End Sub
 
     Public Sub InitDefaults()
@@ -165,6 +169,7 @@ Public Class frmResource
                     dtpNextMaint.Value = Now
                     dtpNextMaint.Checked = False
                 Else
+                    dtpNextMaint.Checked = True
                     dtpNextMaint.Value = objResource.NextMaintenance
                 End If
 
@@ -328,6 +333,7 @@ Public Class frmResource
                 MyParent.ctlResourceControl.List.RefreshList("", False)
                 ResourceControls.ClearControls()
                 ResourceControls.DisableControls()
+                mintResourceID = 0
                 ' Show whatever the refreshed list left selected, if anything.
                 If MyParent.ctlResourceControl.List.SelectedIndex >= 0 Then
                     DisplayResourceDetails()
@@ -541,7 +547,7 @@ Public Class frmResource
                 If txtResourceDescription.Enabled Then
                     ' current, empty resource, asked to confirm overwrite of details
                     objReturn = MessageBox.Show("Pasting the resource will overwrite whatever resource details are currently being displayed." & System.Environment.NewLine & System.Environment.NewLine & "To continue to paste and overwrite these details, click 'OK'" & System.Environment.NewLine & _
-                        "To cancel the pasting function, click 'Cancel'", "Paste Target", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button3)
+                        "To cancel the pasting function, click 'Cancel'", "Paste Target", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                     Select Case objReturn
                         Case DialogResult.Cancel
                             ' abort
@@ -577,6 +583,7 @@ Public Class frmResource
                 dtpNextMaint.Value = Now
                 dtpNextMaint.Checked = False
             Else
+                dtpNextMaint.Checked = True
                 dtpNextMaint.Value = mcResourceCopy.NextMaintenance
             End If
 
