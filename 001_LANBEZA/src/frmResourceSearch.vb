@@ -120,7 +120,10 @@ Public Class frmResourceSearch
 	Private Sub SetField(ByVal ctl As Control, ByVal pstrOp As String, ByVal pvarValue As Object)
 		
 		If TypeOf ctl Is ctlComboPlus Then
-			ctl.Text = pvarValue.ToString.Trim
+			' The clause holds the selected item's ID, so the item with that Value is selected.
+			For Each objItem As clsListItem In CType(ctl, ctlComboPlus).Items
+				If objItem.Value = pvarValue.ToString.Trim Then CType(ctl, ctlComboPlus).SelectedItem = objItem
+			Next
 		End If
 		
 	End Sub
