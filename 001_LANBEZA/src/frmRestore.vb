@@ -114,7 +114,7 @@ Public Class frmRestore
 
         If mstrFilename <> "" Then
             Try
-                Dim zipZip As ZipFile = ZipFile.Read(mstrFilename)
+                Using zipZip As ZipFile = ZipFile.Read(mstrFilename)
                 For Each entry In zipZip
                     Dim strType As String = ""
                     ' IsPlainEntryName guarantees exactly two parts, so index 1 below always
@@ -145,6 +145,7 @@ Public Class frmRestore
                         End Select
                     End If
                 Next
+                End Using
 
                 ' An archive with no recognised entries cannot be restored, so OK is disabled.
                 If tvwInclude.Nodes.Count = 0 Then
@@ -394,10 +395,10 @@ Public Class frmRestore
                                 INIFile.SelectedOHDProfile = objSettings.SelectedOHDProfile
                                 ' Appends to the current profile list rather than replacing it.
                                 For Each strLoopOHDPL As String In objSettings.OHDProfileList
-                                    INIFile.OHDProfileList.Add(strLoopOHDPL)
+                                    If Not INIFile.OHDProfileList.Contains(strLoopOHDPL) Then INIFile.OHDProfileList.Add(strLoopOHDPL)
                                 Next
                                 For Each objLoopOHDP As DictionaryEntry In objSettings.OHDProfiles
-                                    INIFile.OHDProfiles.Add(objLoopOHDP.Key.ToString, CType(objLoopOHDP.Value, clsSettings.clsOHD))
+                                    INIFile.OHDProfiles.Item(objLoopOHDP.Key.ToString) = CType(objLoopOHDP.Value, clsSettings.clsOHD)
                                 Next
                                 INIFile.ResourceDisplayExtra = objSettings.ResourceDisplayExtra
                                 INIFile.ResourceListSort.Sort1Dir = objSettings.ResourceListSort.Sort1Dir
@@ -497,6 +498,8 @@ Public Class frmRestore
             ' An exception stops the rest of the loop. Files copied before it stay restored, and
             ' the cleanup below still runs.
             MessageBox.Show("An error has occurred while reading and extracting data from the backup file. " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            zip.Dispose()
         End Try
 
         ' Clean up
