@@ -292,6 +292,9 @@ Public Class frmRosters
             ' Example: deleting the roster at index 2 selects index 1 afterwards. Deleting index 0
             ' selects the new index 0, which is the roster that followed it.
             If intOldIndex = 0 Then intOldIndex = 1
+            mblnSaveRequired = False
+            mintRosterID = 0
+            SaveRequiredAlert()
             LoadRosterList()
             If cboRosters.Items.Count > 0 Then
                 ctlCombo.SelectedIndex = intOldIndex - 1
@@ -612,6 +615,11 @@ Public Class frmRosters
             Dim oContact As New clsContact
             oContact.LoadRecord(DirectCast(ctlList.List.SelectedItem, clsListItem).IntegerValue)
             strTitle = oContact.DisplayName
+        End If
+
+        If cboRoleType.SelectedIndex = -1 Then
+            MessageBox.Show("No role selected. Select a role before adding a contact.", "No role selected", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         End If
 
         ' Now check column
@@ -1196,9 +1204,9 @@ Public Class frmRosters
 
                     ' Example: if the earliest copied item is seven days before the chosen start
                     ' date, intDaysDiff is 7 and every copied date moves forward a week, keeping
-                    ' the gaps between them. Convert.ToInt32 rounds, so if the chosen date carries
-                    ' a time after noon, a span of 14.6 days becomes an offset of 15.
-                    intDaysDiff = Convert.ToInt32((dteDate - dteLow).TotalDays)
+                    ' the gaps between them. Both dates are taken at midnight, so a time of day
+                    ' on the chosen date does not change the offset.
+                    intDaysDiff = Convert.ToInt32((dteDate.Date - dteLow.Date).TotalDays)
 
                     ' Cycle through each date in the copy object, adding the number of days derived
                     ' above, and update the roster with the updated dates
@@ -1311,8 +1319,7 @@ Public Class frmRosters
                             ' first, this branch would then see its Tag and add the same contact
                             ' again.
                             If IfDBNull(grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Tag, "") <> "" AndAlso _
-                                         (Not grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Tag.ToString.Contains("|" & roCopy.ContactID.ToString) And _
-                                         grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Tag.ToString <> roCopy.ContactID.ToString) Then
+                                         Not ("|" & grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Tag.ToString & "|").Contains("|" & roCopy.ContactID.ToString & "|") Then
                                 grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Value = grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Value.ToString & Environment.NewLine & strValue
                                 grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Tag = grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Tag.ToString & "|" & roCopy.ContactID.ToString
                             End If
@@ -1344,7 +1351,7 @@ Public Class frmRosters
                             ' in Value.
                             If IfDBNull(grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Value, "").ToString <> "" Then
                                 ' Only add if not already added
-                                If Not grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Value.ToString.Contains(roCopy.GroupTitle) Then
+                                If Not (Environment.NewLine & grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Value.ToString & Environment.NewLine).Contains(Environment.NewLine & roCopy.GroupTitle & Environment.NewLine) Then
                                     grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Value = grdRoster.Rows.Item(intTargetRow).Cells(intExistingData).Value.ToString & Environment.NewLine & roCopy.GroupTitle
                                 End If
                             Else
