@@ -16,14 +16,27 @@ Public Class frmSMTPSettings
 
     Private Sub cmdOK_Click(sender As System.Object, e As System.EventArgs) Handles cmdOK.Click
 
+        ' CInt throws on empty or non-numeric text, so both numbers are converted before any
+        ' field is saved.
+        Dim port As Integer
+        Dim maxRecipients As Integer
+        Try
+            port = CInt(Me.txtPort.Text)
+            maxRecipients = CInt(Me.txtMaxRecipients.Text)
+        Catch ex As InvalidCastException
+            MessageBox.Show("Port and max recipients must be numbers.", "SMTP Settings", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        Catch ex As OverflowException
+            MessageBox.Show("Port and max recipients must be numbers.", "SMTP Settings", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End Try
+
         INIFile.SMTP.Server = Me.txtServer.Text
-        ' CInt throws on empty or non-numeric text, which leaves Server already saved and the
-        ' remaining fields unsaved.
-        INIFile.SMTP.Port = CInt(Me.txtPort.Text)
+        INIFile.SMTP.Port = port
         INIFile.SMTP.Email = Me.txtEmail.Text
         INIFile.SMTP.Password = Encrypt(Me.txtPassword.Text)
         ' 0 means unlimited recipients.
-        INIFile.SMTP.MaxRecipients = CInt(Me.txtMaxRecipients.Text)
+        INIFile.SMTP.MaxRecipients = maxRecipients
         INIFile.SMTP.UseSSL = Me.chkSSL.Checked
 
         Me.Close()
