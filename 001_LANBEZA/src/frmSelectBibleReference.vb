@@ -69,6 +69,8 @@ Public Class frmSelectBibleReference
 
         Me.lstVerses.Items.Clear()
 
+        If Me.lstChapters.SelectedItem Is Nothing OrElse Me.lstBooks.SelectedItem Is Nothing Then Exit Sub
+
         Dim i As Int32
         Dim maxVerses As Int32
 
@@ -180,14 +182,16 @@ Public Class frmSelectBibleReference
         Dim intLastPosition As Int32 = -1
         Dim blnAddBook As Boolean = False
 
+        If Me.mstrHoldReference = "" Then Exit Sub
+
         ' Finds where the last mention of the held book, under any of its name forms, ends in the
         ' reference line.
         For Each s As String In modBible.BibleStructure.BookNameVariations(Me.mstrHoldBook)
-            If txtReference.Text.Contains(s) Then
-                If Me.txtReference.Text.LastIndexOf(s) + s.Length > intLastPosition Then
-                    intLastPosition = Me.txtReference.Text.LastIndexOf(s) + s.Length
+            For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(Me.txtReference.Text, "(?<!\w\s*)" & System.Text.RegularExpressions.Regex.Escape(s))
+                If m.Index + m.Length > intLastPosition Then
+                    intLastPosition = m.Index + m.Length
                 End If
-            End If
+            Next
         Next
 
         If intLastPosition = -1 Then
