@@ -85,7 +85,7 @@ Public Class frmSelectMedia
         cmdSelectFile.Enabled = False
         ' Contains also matches ".pptx". Slide files never carry start or end times, so they are
         ' cleared.
-        If strArray(0).Contains(".ppt") Then
+        If strArray(0).ToLowerInvariant().Contains(".ppt") Then
             lblStartPoint.Visible = False
             lblEndPoint.Visible = False
             txtStartPoint.Visible = False
@@ -115,13 +115,13 @@ Public Class frmSelectMedia
         wmpDlg.CheckPathExists = True
         wmpDlg.CheckFileExists = True
         wmpDlg.ShowReadOnly = False
-        wmpDlg.Filter = "All Files (*.*)|*.*|All media/PowerPoint files|*.ppt;*.pptx;*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*,mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;|PowerPoint Files (*.ppt;*.pptx)|*.ppt;*.pptx|Windows Media Files (*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*,mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;)|*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*,mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;"
+        wmpDlg.Filter = "All Files (*.*)|*.*|All media/PowerPoint files|*.ppt;*.pptx;*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*.mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;|PowerPoint Files (*.ppt;*.pptx)|*.ppt;*.pptx|Windows Media Files (*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*.mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;)|*.asf;*.asx;*.wav;*.wax;*.wvx;*.wpl;*.wma;*.wm;*.dvr-ms;*.wmd;*.wmv;*.avi;*.mpg;*.mpeg;*.m1v;*.mp2;*.mp3;*.mp4;*.mpa;*.mpe;*.mpv2;*.m3u;*.mid;*.midi;*.rmi;*.aif;*.aifc;*.aiff;*.au;*.snd;*.cda;*.ivf;"
         ' FilterIndex is 1-based, so this preselects the filter that matches the dialog's mode.
         wmpDlg.FilterIndex = mintFilterIndex
 
         If wmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtFilename.Text = wmpDlg.FileName
-            If txtFilename.Text.Contains(".ppt") Then
+            If txtFilename.Text.ToLowerInvariant().Contains(".ppt") Then
                 lblStartPoint.Visible = False
                 lblEndPoint.Visible = False
                 txtStartPoint.Visible = False
