@@ -57,6 +57,7 @@ Public Class frmSetBackgrounds
                     RemoveHandler .MouseEnter, AddressOf PreviewItemMouseEnter
                     RemoveHandler .MouseLeave, AddressOf PreviewItemMouseLeave
                     pnlPreview.Controls.RemoveAt(i)
+                    .Dispose()
                 End With
             End If
         Next
