@@ -330,7 +330,7 @@ Partial Public Class frmSong
 
                 Select Case MessageBox.Show("Pasting the song will overwrite whatever song details are currently being displayed." & Environment.NewLine & _
                                             Environment.NewLine & "To continue to paste and overwrite these details, click 'OK'" & Environment.NewLine & _
-                                            "To cancel the pasting function, click 'Cancel'", "Paste Target", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button3)
+                                            "To cancel the pasting function, click 'Cancel'", "Paste Target", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
                     Case DialogResult.OK
                         ' carry on with the curent song
@@ -766,7 +766,7 @@ Partial Public Class frmSong
 
             ' With no chords yet, the editor starts from the lyrics, with CR and LF converted to
             ' full line breaks.
-            frmChords.SongChords = CStr(IIf(txtChords.Text.Length <> 0, txtChords.Text, rtfWords.Text.Replace(vbCr, Environment.NewLine).Replace(vbLf, Environment.NewLine)))
+            frmChords.SongChords = CStr(IIf(txtChords.Text.Length <> 0, txtChords.Text, rtfWords.Text.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).Replace(vbLf, Environment.NewLine)))
 
             frmChords.Transpose = CInt(txtTranspose.Text)
 
@@ -873,7 +873,7 @@ Partial Public Class frmSong
         lyricstring = lyricstring.Replace(Environment.NewLine, "~~~")
 
         ' A lone LF, as in "a" LF "b", becomes "a" CR LF "b". A lone CR is handled the same way.
-        lyricstring = lyricstring.Replace(vbCr, Environment.NewLine)
+        lyricstring = lyricstring.Replace(vbCr, vbLf)
         lyricstring = lyricstring.Replace(vbLf, Environment.NewLine)
 
         lyricstring = lyricstring.Replace("~~~", Environment.NewLine)
