@@ -116,6 +116,8 @@ Partial Public Class frmSong
 
     End Sub
 
+    Private mfntHighlight As Font
+
     Private Sub Highlight()
         ' Highlight all the search words.
 
@@ -139,7 +141,9 @@ Partial Public Class frmSong
                         ' An OLE colour is laid out as 0xBBGGRR, so &HFF0000 gives pure blue, not
                         ' red.
                         rtfWords.SelectionColor = ColorTranslator.FromOle(&HFF0000)
-                        rtfWords.SelectionFont = New Font(rtfWords.Font, FontStyle.Bold)
+                        ' One bold font serves every match; the box keeps using it, so it is not disposed.
+                        If mfntHighlight Is Nothing Then mfntHighlight = New Font(rtfWords.Font, FontStyle.Bold)
+                        rtfWords.SelectionFont = mfntHighlight
                     End If
                 Loop Until startIndex = -1
             End If
@@ -269,9 +273,13 @@ Partial Public Class frmSong
         Dim sf As New StringFormat
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Center
-        e.Graphics.DrawString(lblSender.Text, _
-        lblSender.Font, New SolidBrush(lblSender.ForeColor), _
-        New RectangleF(0.0F, 0.0F, lblSender.Width, lblSender.Height), sf)
+        Using brText As New SolidBrush(lblSender.ForeColor)
+            e.Graphics.DrawString(lblSender.Text, _
+            lblSender.Font, brText, _
+            New RectangleF(0.0F, 0.0F, lblSender.Width, lblSender.Height), sf)
+        End Using
+        sf.Dispose()
+        linGrBrush.Dispose()
     End Sub
     Private Sub frmSong_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If SongControls Is Nothing Then
@@ -282,7 +290,9 @@ Partial Public Class frmSong
         End If
         lstDatesUsed.ListType = ListTypes.MeetingList
         ' The tab stop is 30 pixels at 96 DPI, scaled to the screen. At 144 DPI it is 45.
-        lstDatesUsed.AddTab(CInt(30 * (Graphics.FromHwnd(Me.Handle).DpiX / 96)))
+        Using g As Graphics = Graphics.FromHwnd(Me.Handle)
+            lstDatesUsed.AddTab(CInt(30 * (g.DpiX / 96)))
+        End Using
     End Sub
 
     Public Sub InitDefaults()
