@@ -101,6 +101,7 @@ Public Class frmSongChords
         ' Alt+S shows Source, only when that tab isn't already selected.
         If e.KeyCode = Keys.P And e.Shift = False And e.Control = False And e.Alt = True And tabChords.SelectedIndex <> 1 Then
             tabChords.SelectedIndex = 1
+            tabChords_Click(tabChords, EventArgs.Empty)
             e.Handled = True
             e.SuppressKeyPress = True
         ElseIf e.KeyCode = Keys.S And e.Shift = False And e.Control = False And e.Alt = True And tabChords.SelectedIndex <> 0 Then
