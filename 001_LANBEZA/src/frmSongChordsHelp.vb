@@ -65,7 +65,7 @@ Public Class frmSongChordsHelp
         ' step with lblBaseResult.
         Me.lblBaseKey.Text = "Ctrl+A+M+C" & Environment.NewLine & _
                             "Ctrl+G+D" & Environment.NewLine & _
-                            "Ctrl+D+Alt+F" & Environment.NewLine & _
+                            "Ctrl+D+Shift+F" & Environment.NewLine & _
                             "Ctrl+Alt+B+Shift+F" & Environment.NewLine & _
                             "Ctrl+A+7+4+Shift+F" & Environment.NewLine
         ' Five rows end near y=113 of the 126 px panel.
