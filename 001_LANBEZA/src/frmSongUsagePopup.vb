@@ -23,6 +23,7 @@ Public Class frmSongUsagePopup
 		Me.lstDatesUsed.ListType = ListTypes.MeetingList
 		' Tab stop is 30 pixels at 96 DPI, scaled to the screen: at 144 DPI it becomes 45.
 		Me.lstDatesUsed.AddTab(CInt(30 * (objGraphics.DpiX / 96)))
+		objGraphics.Dispose()
 
 		Me.lstDatesUsed.Items.Clear()
 		oSong.SongID = mintSongID
