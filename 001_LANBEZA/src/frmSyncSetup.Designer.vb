@@ -813,7 +813,7 @@ Partial Class frmSyncSetup
         '
         'frmSyncSetup
         '
-        Me.AcceptButton = Me.cmdPrevious
+        Me.AcceptButton = Me.cmdNext
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.cmdCancel
