@@ -2,6 +2,8 @@ Public Class frmSyncSetup
     Inherits LANBEZA.frmBaseForm
 
     Private mintPage As Integer = 1
+    Private mBodyFont As Font
+    Private mHeaderFont As Font
     ''' <summary>
     ''' WithEvents is needed so ProcessMessage raised during UpgradeDatabase reaches
     ''' mcSyncDB_ProcessMessage and shows up in lstProgress.
@@ -74,6 +76,10 @@ Public Class frmSyncSetup
         lblPage4Text.Font = bodyFont
         lblPage5Text.Font = bodyFont
         lblPage6Text.Font = bodyFont
+        If mBodyFont IsNot Nothing Then mBodyFont.Dispose()
+        If mHeaderFont IsNot Nothing Then mHeaderFont.Dispose()
+        mBodyFont = bodyFont
+        mHeaderFont = headerFont
 
         'completed items first
         If mintPage > 1 Then lblPage1Icon.ImageKey = "complete"
@@ -166,9 +172,11 @@ Public Class frmSyncSetup
         CenterToParent()
         Dim dlgOpen As New FolderBrowserDialog
         dlgOpen.Description = "Select folder where sync files will be saved"
-        dlgOpen.ShowDialog(Me)
+        Dim result As DialogResult = dlgOpen.ShowDialog(Me)
         dlgOpen.Dispose()
-        txtReplicationFolder.Text = dlgOpen.SelectedPath
+        If result = Windows.Forms.DialogResult.OK Then
+            txtReplicationFolder.Text = dlgOpen.SelectedPath
+        End If
     End Sub
 
     Private Sub frmSyncSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -208,6 +216,8 @@ Public Class frmSyncSetup
         If mcSyncDB.UpgradeDatabase(chkAllowUpdates.Checked, chkOfflineSync.Checked, txtReplicationFolder.Text, txtBaselineDB.Text) = False Then
             MessageBox.Show("The synchronisation setup wizard encountered an error. No changes have been made.", _
                       "Errors encountered", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            cmdPrevious.Enabled = True
+            cmdFinish.Enabled = True
         Else
             If chkSendEmail.Checked Then
                 frmEmail.Subject = txtEmailSubject.Text
