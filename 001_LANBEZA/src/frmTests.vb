@@ -11,7 +11,9 @@ Public Class frmTests
 
     Private Sub mcTests_Paused() Handles mcTests.Paused
         Me.Text = "Functional Tests" & IIf(mcTests.PauseTests, " - Paused", "").ToString
+        Dim oldImage As Image = cmdPause.Image
         cmdPause.Image = Image.FromFile(IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "help", "images", "play.png"))
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub TestProgress(ByVal pintPercentage As Integer, ByVal pintSuccessCount As Integer, ByVal pintFailCount As Integer) Handles mcTests.Progress
@@ -46,10 +48,12 @@ Public Class frmTests
         mcTests.PauseTests = Not mcTests.PauseTests
         Me.Text = "Functional Tests" & IIf(mcTests.PauseTests, " - Paused", "").ToString
         ' The button shows what the next click does; a missing image beside the executable throws.
+        Dim oldImage As Image = cmdPause.Image
         If mcTests.PauseTests Then
             cmdPause.Image = Image.FromFile(IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "help", "images", "play.png"))
         Else
             cmdPause.Image = Image.FromFile(IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "help", "images", "PauseHS.png"))
         End If
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 End Class
