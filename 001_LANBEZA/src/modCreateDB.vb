@@ -125,6 +125,9 @@ Module modCreateDB
                 If PopulateBibleTable() = False Then Throw New Exception("Errors occured during the database creation process.")
 
                 Application.DoEvents()
+                cmd.Dispose()
+                conn.Close()
+                conn.Dispose()
                 blnReturn = True
 
             Catch ex As Exception
@@ -589,10 +592,11 @@ Module modCreateDB
             CheckForRosterItemsTable()
 
         Catch ex As Exception
+            MessageBox.Show("An error occurred while upgrading the database: " & Environment.NewLine & ex.Message & Environment.NewLine & strPoint, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
-        ' This is reached after success and after any failure. The Catch above discards the error,
-        ' so a failure skips the remaining steps and shows no message.
+        ' This is reached after success and after any failure. The Catch above shows the error,
+        ' and a failure skips the remaining steps.
         frmMDIMain.lblStatus.Text = ""
         System.Windows.Forms.Cursor.Current = Cursors.Default
 
@@ -806,7 +810,7 @@ Module modCreateDB
             strTemp.Append(Environment.NewLine)
             strTemp.Append("BIBLE FILES PRESENT" & Environment.NewLine)
             For Each Bible As modBible.BibleDefinition In Bibles
-                strTemp.Append(Bible.Filename & " - " & Bible.Description)
+                strTemp.Append(Bible.Filename & " - " & Bible.Description & Environment.NewLine)
             Next
         End If
 
@@ -935,7 +939,7 @@ Module modCreateDB
 
         'Get the schema information for the index columns
         dtI = New DataTable
-        dtI = cn.GetSchema("IndexColumns")
+        dtI = cn.GetSchema("IndexColumns", New String() {Nothing, Nothing, pstrTable})
 
         ExtractFieldData(pstrTarget, pstrTable, dt, dtI)
 
@@ -1031,8 +1035,7 @@ Module modCreateDB
 
         'Step through the keys
         For Each dr In dtI.Select("COLUMN_NAME = '" & pstrColumn & "'")
-            ' The match is by column name only, across the index columns of every table. A column
-            ' therefore counts as a key whenever any index uses that name.
+            ' The match is by column name, within the index columns of the table being read.
             If dr(intColumnName).ToString = pstrColumn Then
                 IsKeyColumn = True
                 Exit For
