@@ -341,8 +341,9 @@ Public Class frmHelp
             If objKeyword.Keyword = pstrKeyword Then
                 mstrSearchDest = ""
                 WebBrowser1.Navigate("file:///" & mstrHelpNav & "/" & objKeyword.File)
-                ' Relies on the target having a tree node.
-                tvwContents.SelectedNode = tvwContents.Nodes.Find(objKeyword.File, True)(0)
+                ' Selects the target's tree node when it has one.
+                Dim aNodes As TreeNode() = tvwContents.Nodes.Find(objKeyword.File, True)
+                If aNodes.Length > 0 Then tvwContents.SelectedNode = aNodes(0)
                 ' Restores the last non-minimized state recorded in frmHelp_SizeChanged.
                 If Me.WindowState = FormWindowState.Minimized Then
                     If miDisplayState = FormWindowState.Maximized Then
