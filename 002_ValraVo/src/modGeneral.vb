@@ -5,11 +5,11 @@ Module modGeneral
         ' Skips one character after the key (the opening quote) and returns up to the next quote,
         ' searched from one past that. With key "href=", "href=\"abc\"" gives "abc". The closing
         ' quote must be present or Substring throws.
-        Return pstrLine.Substring(pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1, pstrLine.IndexOf(Chr(34), pstrLine.IndexOf(pstrElement) + pstrElement.Length + 2) - (pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1))
+        Return pstrLine.Substring(pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1, pstrLine.IndexOf(Chr(34), pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1) - (pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1))
     End Function
 
     Public Function GetSubElement(ByVal pstrLine As String, ByVal pstrElement As String, pstrEnd As String) As String
-        Return pstrLine.Substring(pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1, pstrLine.IndexOf(pstrEnd, pstrLine.IndexOf(pstrElement) + pstrElement.Length + 2) - (pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1))
+        Return pstrLine.Substring(pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1, pstrLine.IndexOf(pstrEnd, pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1) - (pstrLine.IndexOf(pstrElement) + pstrElement.Length + 1))
     End Function
 
     Public Function ValInt(ByVal pstrText As String) As Integer
