@@ -144,6 +144,30 @@ Public Class RecordsTests
     End Sub
 
     <Fact>
+    Public Sub ContactSearchWithOrAndAGroupFindsOnlyTheGroupsMatches()
+        StartProgram()
+        Try
+            AddNewGroup("CONTACT", "Choir")
+            For Each strName As String In {"Ann", "Bob"}
+                Dim objContact As New clsContact With {.Surname = "Smith", .FirstName = strName, .Active = True}
+                If strName = "Bob" Then objContact.Grouping.AddGroup("Choir")
+                Assert.True(objContact.SaveRecord())
+            Next
+            ' Ann or Bob, in the group Choir: Ann is in no group
+            Dim objList As New clsContactList
+            objList.ClearSearch(True)
+            objList.AddSearchClause("FirstName", "=", "Ann")
+            objList.AddSearchClause("FirstName", "=", "Bob", True)
+            objList.Operator = "OR"
+            objList.Grouping.AddGroup("Choir")
+            objList.GetList()
+            Assert.Equal({"Smith, Bob"}, objList.Records.Select(Function(r) r.RecordText))
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SongListQuickSearchExtraColumnBookmarksAndReset()
         StartProgram()
         Try
