@@ -185,6 +185,24 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub OpenSongSecondChorusIsLabelledAsAChorusOnItsFirstLine()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("os")
+        Try
+            File.WriteAllText(Path.Combine(strFolder, "Two Choruses"), "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf & "<song>" & vbLf &
+                "  <title>Two Choruses</title>" & vbLf & "  <lyrics>[C1]" & vbLf & ".D" & vbLf & " First chorus" & vbLf & "[C2]" & vbLf & ".G" & vbLf &
+                " Second chorus</lyrics>" & vbLf & "</song>" & vbLf)
+            With New clsImportOpenSong : .AutoRun = True : .PassControl(strFolder) : End With
+            Assert.Equal(String.Join(Environment.NewLine, {"[C]{D}First chorus", "", "[C2]{G}Second chorus", ""}), ReturnKeyValue("select Chords from Songs where Title = 'Two Choruses'"))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FailedImportRollsBackAndSendsTheFileToSupport()
         StartProgram()
         Dim strFolder As String = NewFolder("broken")
