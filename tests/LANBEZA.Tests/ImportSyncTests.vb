@@ -254,6 +254,39 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub CsvWithoutTheOptionalFirstNameOrMeetingTypeColumnIsImported()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("csv")
+        Try
+            ' the listing takes both files; each lacks a column that only the listing checks for
+            Dim strFile As String = Path.Combine(strFolder, "contacts.csv")
+            File.WriteAllText(strFile, "Surname" & vbCrLf & "Onlysurname" & vbCrLf)
+            Dim objDef As New clsCSVDef With {.ImportType = "Contacts", .Separator = ",", .FirstLineColumns = True, .Filename = strFile}
+            objDef.Definitions.Add(New clsCSVDef.ColumnDef With {.SourceColumn = "Surname", .DestinationColumn = "Surname", .DestinationColumnLabel = "Surname", .DestinationColumnType = "VARCHAR,150"})
+            objDef.ImportData()
+            With New clsImportContactCSV : .AutoRun = True : .PassControl(objDef, strFile) : End With
+            Assert.Equal("1", ReturnKeyValue("select count(*) from Contacts where Surname = 'Onlysurname'"))
+
+            strFile = Path.Combine(strFolder, "meetings.csv")
+            File.WriteAllText(strFile, "MeetingDate,Description" & vbCrLf & "2026-05-03,Typeless meeting" & vbCrLf)
+            objDef = New clsCSVDef With {.ImportType = "Meetings", .Separator = ",", .FirstLineColumns = True, .Filename = strFile}
+            For Each astrCol In {({"MeetingDate", "DATE"}), ({"Description", "VARCHAR,150"})}
+                objDef.Definitions.Add(New clsCSVDef.ColumnDef With {.SourceColumn = astrCol(0), .DestinationColumn = astrCol(0), .DestinationColumnLabel = astrCol(0), .DestinationColumnType = astrCol(1)})
+            Next
+            objDef.ImportData()
+            With New clsImportMeetingCSV : .AutoRun = True : .PassControl(objDef, strFile) : End With
+            Assert.Equal("1", ReturnKeyValue("select count(*) from Meetings where Description = 'Typeless meeting'"))
+        Finally
+            ' an import that throws leaves its transaction open
+            If TransactionActive Then TerminateTransaction()
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ExportedRecordsAreReadBackByTheLanbezaImportersIntoAnotherDatabase()
         StartProgram()
         gblnSuppressMessages = True
