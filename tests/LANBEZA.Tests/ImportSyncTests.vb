@@ -342,6 +342,35 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub CustomMessageExportIsWellFormedAndAPresetOverwriteReplacesTheSameNamedMessage()
+        StartProgram()
+        Try
+            Dim objMessage As New clsCustomMessage With {.Name = "Notices", .IncludeRule = "Songs < 3 & Notices"}
+            objMessage.Background.ImageFile = "Rock & Roll.jpg"
+            Assert.True(objMessage.SaveRecord())
+            Dim strXML As String
+            Using msOut As New MemoryStream, swOut As New StreamWriter(msOut)
+                objMessage.CustomMessageXML(swOut)
+                swOut.Flush()
+                strXML = System.Text.Encoding.UTF8.GetString(msOut.ToArray())
+            End Using
+            Dim xmlMessage As New System.Xml.XmlDocument
+            xmlMessage.LoadXml(strXML)
+            Assert.Equal({"Songs < 3 & Notices", "Rock & Roll.jpg"}, {xmlMessage.SelectSingleNode("/customMessage/includeRule").InnerText, xmlMessage.SelectSingleNode("/customMessage/imageFile").InnerText})
+
+            ' two messages share a name; a preset "overwrite" (2), as a meeting import passes it, replaces the first
+            gblnRememberChoice = False
+            For Each strTitle As String In {"First", "Second"}
+                Assert.True(New clsCustomMessage With {.Name = "Welcome", .Title = strTitle}.SaveRecord(3))
+            Next
+            Assert.True(New clsCustomMessage With {.Name = "Welcome", .Title = "Replaced"}.SaveRecord(2))
+            Assert.Equal("Replaced|Second", ReturnKeyValue("select group_concat(Title, '|') from (select Title from CustomMessages where Name = 'Welcome' order by ID)"))
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SongExportFormatIsChosenFromTheDropDownOfTheExportWindow()
         StartProgram()
         Try
