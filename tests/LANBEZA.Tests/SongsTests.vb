@@ -97,6 +97,36 @@ Public Class SongsTests
     End Sub
 
     <Fact>
+    Public Sub AdvancedSearchOnANumberAtMostZeroFindsTheSameSongsWhenReopenedAndOKed()
+        StartWithSongs()
+        Try
+            Dim intGrace As Integer = SaveSongFromForm("Amazing Grace", "Amazing grace")
+            MainForm.SongForm.cmdSongNew.PerformClick()
+            MainForm.SongForm.txtTitle.Text = "Be Thou My Vision"
+            MainForm.SongForm.txtSongNum.Text = "12"
+            MainForm.SongForm.cmdSongSave.PerformClick()
+            ' the second time the window opens with the first search's clauses, and OK keeps them
+            For Each blnFirst In {True, False}
+                Using Answering(Sub(frm)
+                                    If TypeOf frm IsNot frmSongSearch Then Exit Sub
+                                    Dim frmSearch As frmSongSearch = CType(frm, frmSongSearch)
+                                    If blnFirst Then
+                                        frmSearch.txtSongNum.Text = "0"
+                                        frmSearch.txtSongNum.Comparison = "<="
+                                    End If
+                                    frmSearch.cmdOK.PerformClick()
+                                End Sub)
+                    MainForm.ctlSongControl.cmdSearchAdv.PerformClick()
+                End Using
+                Application.DoEvents()
+                Assert.Equal({intGrace}, MainForm.ctlSongControl.List.Items.Cast(Of clsListItem)().Select(Function(i) i.IntegerValue).ToArray())
+            Next
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AdvancedSearchByThemeFindsItFirstMiddleLastOrAlone()
         StartWithSongs()
         Try
