@@ -180,6 +180,24 @@ Public Class SongsTests
     End Sub
 
     <Fact>
+    Public Sub SongTimingRaisedToTwentyFourHoursIsSavedWithoutMinutesOrSeconds()
+        Dim frmSongForm As frmSong = StartWithSongs()
+        Try
+            frmSongForm.cmdSongNew.PerformClick()
+            frmSongForm.txtTitle.Text = "Long Song"
+            frmSongForm.txtSongTiming.Text = "23:30:15"
+            CallPrivate(frmSongForm, "ShowHideSongTiming")
+            frmSongForm.tsSong.cmdHourUp.PerformClick()
+            frmSongForm.cmdSongSave.PerformClick()
+            Dim objSong As New clsSong
+            objSong.LoadRecord(frmSongForm.SongID)
+            Assert.Equal("24:00:00", objSong.Timing)
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SpellCheckOfSongTakesTheChosenSuggestionsInLyricsAndNotes()
         Dim frmSongForm As frmSong = StartWithSongs()
         Try
