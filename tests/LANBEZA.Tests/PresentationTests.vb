@@ -195,6 +195,21 @@ Public Class PresentationTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PageTooLongForThePreviewEvenAtOnePointIsStillPreviewedAndShown()
+        StartProgram()
+        Try
+            Dim intSong As Integer = AddSong("Long Song", String.Join(NL, Enumerable.Range(1, 400).Select(Function(i) "Line " & i)))
+            Dim frmOHD As frmOverheadDisplay = OpenOperator(intSong)
+            Assert.Equal(1, frmOHD.pnlPreview.Controls.OfType(Of ctlDisplay)().Count())
+            frmOHD.cmdDisplay.PerformClick()
+            Assert.Equal(intSong, Display(frmOHD).Destination)
+            frmOHD.cmdStop.PerformClick()
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
     <Theory>
     <InlineData("WMP", "frmDisplayMediaWMP")>
     <InlineData("VLC", "frmDisplayMediaVLC")>
