@@ -204,6 +204,29 @@ Public Class AdminTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BulkUpdateRemovesAThemeButLeavesAThemeThatEndsWithItsText()
+        StartProgram()
+        Try
+            DBExecute("insert into Themes (Description) values ('Grace')")
+            AddSongs(1, "Amazing Grace" & Environment.NewLine & "Grace" & Environment.NewLine & "Hope")
+            Using frmBulk As New frmBulkDBUpdates
+                frmBulk.Section = ListTypes.SongList
+                frmBulk.Show()
+                frmBulk.cmdAllItems.PerformClick()
+                CallPrivate(frmBulk, "AddAllItems", Nothing, EventArgs.Empty)
+                frmBulk.cboElement.SelectedItem = "Themes"
+                frmBulk.cboUpdateType.SelectedItem = "Remove theme from items"
+                frmBulk.chkFields.SetItemChecked(frmBulk.chkFields.FindStringExact("Grace"), True)
+                Answering(Sub() frmBulk.cmdProcess.PerformClick())
+            End Using
+            Assert.Equal("Theme update completed successfully", mlstMessages.Single())
+            Assert.Equal({"Amazing Grace", "Hope"}, ReturnKeyValue("select Themes from Songs").Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
     Private Shared ReadOnly Property MainForm As frmMDIMain
         Get
             Return Global.LANBEZA.My.MyProject.Forms.frmMDIMain
