@@ -234,6 +234,32 @@ Public Class AdminTests
     End Property
 
     <Fact>
+    Public Sub ClearingBookmarkedSongsKeepsTheGroupsOfTheSongsThatStay()
+        StartProgram()
+        Try
+            Dim lstSongs As New List(Of Integer)
+            For Each strTitle In {"Kept", "Cleared"}
+                Dim objSong As New clsSong With {.Title = strTitle}
+                objSong.Grouping.AddGroup("Choir")
+                Assert.True(objSong.SaveRecord())
+                lstSongs.Add(objSong.SongID)
+            Next
+            gcBookmarks.AddSong(lstSongs(1))
+            Answering(Sub() MainForm.mnuAdminClearSongs.PerformClick(), "",
+                      Function(f)
+                          If Not TypeOf f Is frmClearRecords Then Return False
+                          CType(f, frmClearRecords).optDeleteBookmarked.Checked = True
+                          f.BeginInvoke(Sub() CType(f, frmClearRecords).cmdOK.PerformClick())
+                          Return True
+                      End Function)
+            Assert.Equal("Kept", ReturnKeyValue("select group_concat(Title) from Songs"))
+            Assert.Equal(lstSongs(0).ToString, ReturnKeyValue("select group_concat(ItemID) from GroupItems where [Type] = 'SONG'"))
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ClearSongsCompactAndSystemReportRunFromTheAdminMenu()
         Dim strReport As String = Path.Combine(Path.GetTempPath(), "lanbeza-report-" & Guid.NewGuid.ToString("N") & ".txt")
         StartProgram()
