@@ -117,6 +117,29 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub SavingAfterAListEditWithoutRefreshHoldsTheSongsLeftInTheList()
+        StartProgram()
+        Dim strFolder As String = NewFolder("edited")
+        Try
+            Dim strFile As String = Path.Combine(strFolder, "edited.rtf")
+            Using frmCreate As New frmCreateDocument
+                frmCreate.LoadSong(AddSong("Dropped Song"), "Overhead")
+                frmCreate.LoadSong(AddSong("Staying Song"), "Overhead")
+                frmCreate.Show()
+                frmCreate.lstSelected.SelectedIndex = 0
+                CallPrivate(frmCreate, "cmdDeleteItem_Click", Nothing, EventArgs.Empty)
+                Dialogs.Answering(Sub() CallPrivate(frmCreate, "mnuSaveAsRTF_Click", Nothing, EventArgs.Empty), strFile, Nothing, New List(Of String))
+            End Using
+            Dim strRTF As String = File.ReadAllText(strFile)
+            Assert.Contains("Staying Song", strRTF)
+            Assert.DoesNotContain("Dropped Song", strRTF)
+        Finally
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EachSongImporterReadsOneMadeFile()
         StartProgram()
         gblnSuppressMessages = True
