@@ -140,6 +140,23 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub DocumentDefaultsKeepAFractionalMarginAndTakeABlankOneAsZero()
+        StartProgram()
+        Try
+            Using frmSetup As New frmDocumentSetup
+                frmSetup.DocumentSettings = New DocSettings With {.DocumentMarginTop = 25, .DocumentMarginBottom = 20, .DocumentMarginLeft = 25, .DocumentMarginRight = 25, .DocumentPaperType = "A4"}
+                frmSetup.Show()
+                frmSetup.txtTop.Text = "12.5"
+                frmSetup.txtBottom.Text = ""
+                Dialogs.Answering(Sub() frmSetup.cmdDefault.PerformClick(), "", Nothing, New List(Of String))
+            End Using
+            Assert.Equal({12.5F, 0F, 25F}, {INIFile.DocumentSettings.DocumentMarginTop, INIFile.DocumentSettings.DocumentMarginBottom, INIFile.DocumentSettings.DocumentMarginLeft})
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EachSongImporterReadsOneMadeFile()
         StartProgram()
         gblnSuppressMessages = True
