@@ -189,6 +189,20 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub ContactSearchClearedThenConfirmedListsInactiveContactsToo()
+        Dim intAnn As Integer = AddContact("Ann", "Smith", "")
+        Dim objBob As New clsContact With {.FirstName = "Bob", .Surname = "Jones", .Active = False}
+        Assert.True(objBob.SaveRecord())
+        MainForm.StackView1.SelectItem(2)
+        WithDialog(Of frmContactSearch)(Sub() CallPrivate(MainForm.ctlContactControl, "cmdSearchAdv_Click", Nothing, EventArgs.Empty),
+                                        Sub(f)
+                                            f.cmdClear.PerformClick()
+                                            f.cmdOK_Click(Nothing, EventArgs.Empty)
+                                        End Sub)
+        Assert.Equal({intAnn, objBob.ContactID}, MainForm.ctlContactControl.List.Items.Cast(Of clsListItem).Select(Function(i) i.IntegerValue).OrderBy(Function(i) i))
+    End Sub
+
+    <Fact>
     Public Sub MeetingEmailAddsTypedRecipientWithEnterAndItsXmlExportImportsBack()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example")
