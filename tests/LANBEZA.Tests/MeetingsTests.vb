@@ -121,6 +121,29 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub BibleReferenceWindowAddsJohnAfterFirstJohnAndClearsAChosenChapter()
+        MainForm.StackView1.SelectItem(1)
+        Application.DoEvents()
+        Dim frmPane As frmMeeting = MainForm.MeetingForm
+        frmPane.cmdMeetingNew.PerformClick()
+        frmPane.txtBibleReference.Text = "1 John 3:16"
+        WithDialog(Of frmSelectBibleReference)(Sub() CallPrivate(frmPane, "txtBibleReference_DoubleClick", Nothing, EventArgs.Empty),
+                                               Sub(f)
+                                                   f.lstBooks.SelectedIndex = f.lstBooks.FindStringExact("John")
+                                                   f.lstChapters.SelectedIndex = 0
+                                                   f.lstVerses.SetSelected(0, True)
+                                                   f.cmdAdd.PerformClick()
+                                                   ' a chosen chapter, then Clear; Add then holds nothing to add
+                                                   f.lstBooks.SelectedIndex = f.lstBooks.FindStringExact("John")
+                                                   f.lstChapters.SelectedIndex = 2
+                                                   f.cmdClear.PerformClick()
+                                                   f.cmdAdd.PerformClick()
+                                                   f.cmdOK.PerformClick()
+                                               End Sub)
+        Assert.Equal("1 John 3:16; John 1:1", frmPane.txtBibleReference.Text)
+    End Sub
+
+    <Fact>
     Public Sub RosterEmailSendsEachContactTheirOwnDatesWithThePdfRoster()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example"), intBob As Integer = AddContact("Bob", "Jones", "bob@church.example")
