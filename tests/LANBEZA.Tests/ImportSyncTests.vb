@@ -243,6 +243,25 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub OpenLyricsSongbookWithAnEmptyNameGivesNoSourceAndKeepsItsEntry()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("olbook")
+        Try
+            File.WriteAllText(Path.Combine(strFolder, "book.xml"), "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf &
+                "<song xmlns=""http://openlyrics.info/namespace/2009/song"" version=""0.8"">" & vbLf & "<properties>" & vbLf & "<titles>" & vbLf &
+                "<title>Book Song</title>" & vbLf & "</titles>" & vbLf & "<songbooks>" & vbLf & "<songbook name="""" entry=""48""/>" & vbLf & "</songbooks>" & vbLf &
+                "</properties>" & vbLf & "<lyrics>" & vbLf & "<verse name=""v1"">" & vbLf & "<lines>Book line</lines>" & vbLf & "</verse>" & vbLf & "</lyrics>" & vbLf & "</song>" & vbLf)
+            With New clsImportOpenLyrics : .AutoRun = True : .PassControl(strFolder) : End With
+            Assert.Equal("|48", ReturnKeyValue("select Source || '|' || SongNumber from Songs where Title = 'Book Song'"))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FailedImportRollsBackAndSendsTheFileToSupport()
         StartProgram()
         Dim strFolder As String = NewFolder("broken")
