@@ -226,6 +226,21 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub SmtpSettingsWithALetterInThePortSaveNothing()
+        With INIFile.SMTP : .Server = "mail.church.example" : .Port = 587 : End With
+        Dim lstMessages As New List(Of String)
+        Using frmSettings As New frmSMTPSettings
+            frmSettings.Show()
+            Application.DoEvents()
+            frmSettings.txtServer.Text = "smtp.church.example"
+            frmSettings.txtPort.Text = "58a"
+            Dialogs.Answering(Sub() frmSettings.cmdOK.PerformClick(), "", Nothing, lstMessages)
+        End Using
+        Assert.Equal("mail.church.example:587", INIFile.SMTP.Server & ":" & INIFile.SMTP.Port)
+        Assert.Single(lstMessages)
+    End Sub
+
+    <Fact>
     Public Sub MeetingEmailAddsTypedRecipientWithEnterAndItsXmlExportImportsBack()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example")
