@@ -144,6 +144,27 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub NewMeetingTakesTheCustomMessageOfItsTypesTemplateWithItsLink()
+        Dim objMessage As New clsCustomMessage With {.Name = "Welcome", .Title = "Welcome title"}
+        Assert.True(objMessage.SaveRecord())
+        Dim intType As Integer = FirstID("MeetingTypes")
+        ' a template is the type's meeting dated 0001-01-01; custom messages keep their ID in SongID
+        Dim objTemplate As New clsMeeting With {.Description = "Meeting Template", .MeetingTypeID = intType}
+        objTemplate.AddItem("Custom Message: Welcome", objMessage.MessageID, CInt(ReturnKeyValue("select ID from ItemTypes where Description = 'Custom Message'")), "", "", "", 0, 0)
+        Assert.True(objTemplate.SaveRecord())
+        MainForm.StackView1.SelectItem(1)
+        Application.DoEvents()
+        Dim frmPane As frmMeeting = MainForm.MeetingForm
+        frmPane.cmdMeetingNew.PerformClick()
+        frmPane.cboMeetingType.SelectedIndex = frmPane.cboMeetingType.Items.Cast(Of clsListItem).ToList.FindIndex(Function(i) i.IntegerValue = intType)
+        frmPane.dtpMeetingDate.Value = New Date(2030, 2, 3)
+        frmPane.cmdMeetingSave.PerformClick()
+        Dim objLoaded As New clsMeeting
+        Assert.True(objLoaded.LoadRecord(frmPane.MeetingID))
+        Assert.Equal({objMessage.MessageID}, objLoaded.MeetingItems.Select(Function(i) i.SongID))
+    End Sub
+
+    <Fact>
     Public Sub RosterEmailSendsEachContactTheirOwnDatesWithThePdfRoster()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example"), intBob As Integer = AddContact("Bob", "Jones", "bob@church.example")
