@@ -262,6 +262,33 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub ResourceSearchReopensWithTheChosenTypeAndContactAndKeepsThem()
+        Dim intAnn As Integer = AddContact("Ann", "Smith", "")
+        Dim intType As Integer = FirstID("ResourceTypes")
+        Dim objOther As New clsResource With {.Description = "Hymn books", .ResourceTypeID = intType, .Purchased = Today, .LastMaintenance = gdteNull, .NextMaintenance = gdteNull}
+        Assert.True(objOther.SaveRecord())
+        Dim objResource As New clsResource With {.Description = "Projector", .ResourceTypeID = intType, .Purchased = Today, .LastMaintenance = gdteNull, .NextMaintenance = gdteNull}
+        objResource.AddContact(intAnn)
+        Assert.True(objResource.SaveRecord())
+        MainForm.StackView1.SelectItem(3)
+        WithDialog(Of frmResourceSearch)(Sub() CallPrivate(MainForm.ctlResourceControl, "cmdSearchAdv_Click", Nothing, EventArgs.Empty),
+                                         Sub(f)
+                                            f.cboType.SelectedIndex = f.cboType.Items.Cast(Of clsListItem).ToList.FindIndex(Function(i) i.IntegerValue = intType)
+                                            f.cboContacts.SelectedIndex = f.cboContacts.Items.Cast(Of clsListItem).ToList.FindIndex(Function(i) i.IntegerValue = intAnn)
+                                            f.cmdOK_Click(Nothing, EventArgs.Empty)
+                                        End Sub)
+        ' reopened, the search shows the chosen type and contact, and OK keeps both
+        Dim aintShown() As Integer = Nothing
+        WithDialog(Of frmResourceSearch)(Sub() CallPrivate(MainForm.ctlResourceControl, "cmdSearchAdv_Click", Nothing, EventArgs.Empty),
+                                         Sub(f)
+                                            aintShown = {CType(f.cboType.SelectedItem, clsListItem).IntegerValue, CType(f.cboContacts.SelectedItem, clsListItem).IntegerValue}
+                                            f.cmdOK_Click(Nothing, EventArgs.Empty)
+                                        End Sub)
+        Assert.Equal({intType, intAnn}, aintShown)
+        Assert.Equal({objResource.ResourceID}, MainForm.ctlResourceControl.List.Items.Cast(Of clsListItem).Select(Function(i) i.IntegerValue))
+    End Sub
+
+    <Fact>
     Public Sub MeetingEmailAddsTypedRecipientWithEnterAndItsXmlExportImportsBack()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example")
