@@ -289,6 +289,22 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub ResourcePaneKeepsTheNextMaintenanceDateOfARecordShownAfterOneWithout()
+        Dim intType As Integer = FirstID("ResourceTypes")
+        Dim objNone As New clsResource With {.Description = "Hymn books", .ResourceTypeID = intType, .Purchased = Today, .LastMaintenance = gdteNull, .NextMaintenance = gdteNull}
+        Assert.True(objNone.SaveRecord())
+        Dim objDated As New clsResource With {.Description = "Projector", .ResourceTypeID = intType, .Purchased = Today, .LastMaintenance = gdteNull, .NextMaintenance = New Date(2031, 3, 4)}
+        Assert.True(objDated.SaveRecord())
+        MainForm.StackView1.SelectItem(3)
+        MainForm.ctlResourceControl.List.RefreshList(objNone.ResourceID.ToString, False)
+        MainForm.ctlResourceControl.List.RefreshList(objDated.ResourceID.ToString, False)
+        CallPrivate(MainForm.ResourceForm, "cmdResourceSave_Click", Nothing, EventArgs.Empty)
+        Dim objLoaded As New clsResource
+        Assert.True(objLoaded.LoadRecord(objDated.ResourceID))
+        Assert.Equal(New Date(2031, 3, 4), objLoaded.NextMaintenance.Date)
+    End Sub
+
+    <Fact>
     Public Sub MeetingEmailAddsTypedRecipientWithEnterAndItsXmlExportImportsBack()
         mobjMail = New MailCatcher
         Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example")
