@@ -108,6 +108,25 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub OptionsOKKeepsASavedFontWhoseSizeIsNoneOfTheChoices()
+        ' with the main window shown, as the options window centres itself on it for such a font
+        StartProgram()
+        Try
+            INIFile.FontName = "Verdana" : INIFile.FontSize = 11
+            Using frmOpt As New frmOptions
+                frmOpt.Show()
+                Application.DoEvents()
+                Answering(Sub() CallPrivate(frmOpt, "cmdOK_Click", Nothing, EventArgs.Empty))
+            End Using
+            Assert.Equal(New Object() {"Verdana", 11.0F}, New Object() {INIFile.FontName, INIFile.FontSize})
+            ' no restart is asked for, since nothing changed
+            Assert.Empty(mlstMessages)
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BackupToZipThenRestoreIntoAnotherFolderSwitchesToTheRestoredSongs()
         Dim strBackup As String = Path.Combine(Path.GetTempPath(), "lanbeza-backup-" & Guid.NewGuid.ToString("N") & ".bak")
         StartProgram()
