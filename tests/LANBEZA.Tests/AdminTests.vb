@@ -199,6 +199,31 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub SqlConsoleExportKeepsAStringWithQuotesAndATabInOneField()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "lanbeza-export-" & Guid.NewGuid.ToString("N") & ".csv")
+        StartProgram(pblnShowMain:=False)
+        Try
+            Answering(Sub()
+                          Using frmSQL As New frmQuery
+                              frmSQL.Show()
+                              frmSQL.cmdViewFile.PerformClick()
+                              frmSQL.txtSQL.Text = "select 'say ""hi""' || char(9) || 'now' as Words, 2 as Num"
+                              frmSQL.cmdProcess.PerformClick()
+                              Do Until frmSQL.cmdProcess.Enabled
+                                  Application.DoEvents()
+                              Loop
+                              SetPrivate(frmSQL, "mblnChanged", False)
+                          End Using
+                      End Sub, strFile)
+            ' tab separated, strings in quotes: a quote inside is doubled and the tab becomes a space
+            Assert.Equal({"""Words""" & vbTab & """Num""", """say """"hi"""" now""" & vbTab & "2"}, File.ReadAllLines(strFile))
+        Finally
+            CloseProgram()
+            File.Delete(strFile)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BulkUpdateRaisesTheChosenCCLICountersOfTheSelectedSongsByATypedAmount()
         StartProgram()
         Try
