@@ -89,9 +89,8 @@ Public Class clsImportRosterLANBEZA
                 ' Split drops the delimiter, so it is put back to make each entry a complete
                 ' roster element again.
                 strBuffer &= Environment.NewLine & "</roster>"
-                ' "<rosters>" is 9 characters, so the +11 also skips the 2 characters after the
-                ' tag (a CR LF when the tag ends its line).
-                If strBuffer.Contains("<rosters>") Then strBuffer = strBuffer.Substring(strBuffer.IndexOf("<rosters>", StringComparison.OrdinalIgnoreCase) + 11)
+                ' Skips the 9-character "<rosters>" tag from its start.
+                If strBuffer.Contains("<rosters>") Then strBuffer = strBuffer.Substring(strBuffer.IndexOf("<rosters>", StringComparison.OrdinalIgnoreCase) + 9)
                 strName = GetItemData(strBuffer, "<rosterName>")
                 If strName.Length <> 0 Then
                     lstItems.Items.Add(New clsListItem(strName, strBuffer), True)
