@@ -95,7 +95,7 @@ Public Class clsImportCustomMsgLANBEZA
             strReadLine = strReadLine & Environment.NewLine & "</customMessage>"
             If strReadLine.Contains("<customMessages>") Then
                 '5.4.36
-                strReadLine = strReadLine.Substring(strReadLine.IndexOf("<customMessages>", StringComparison.OrdinalIgnoreCase) + 18)
+                strReadLine = strReadLine.Substring(strReadLine.IndexOf("<customMessages>", StringComparison.OrdinalIgnoreCase) + 16)
             End If
 
             strText = GetItemData(strReadLine, "<name>")
