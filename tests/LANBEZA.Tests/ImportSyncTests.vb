@@ -346,6 +346,41 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub CsvSongsAndResourcesWithoutTheirNumberFieldsAreImported()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("csvnumbers")
+        Try
+            ' the second line of each file stops after its first field, so its number columns are empty
+            For Each objCase In {New With {.Type = "Songs", .Columns = {({"Title", "VARCHAR,50"}), ({"SongNumber", "INTEGER"}), ({"CCLI", "INTEGER"})}, .Lines = "Title,No,CCLI" & vbCrLf & "Full Song,12,4755" & vbCrLf & "Short Song" & vbCrLf},
+                                 New With {.Type = "Resources", .Columns = {({"Description", "VARCHAR,500"}), ({"Cost", "DECIMAL,15,2"}), ({"Copies", "INTEGER"})}, .Lines = "Description,Cost,Copies" & vbCrLf & "Full Projector,9.5,2" & vbCrLf & "Short Projector" & vbCrLf}}
+                Dim strFile As String = Path.Combine(strFolder, objCase.Type & ".csv")
+                File.WriteAllText(strFile, objCase.Lines)
+                Dim objDef As New clsCSVDef With {.ImportType = objCase.Type, .Separator = ",", .FirstLineColumns = True, .Filename = strFile}
+                For Each astrCol In objCase.Columns
+                    objDef.Definitions.Add(New clsCSVDef.ColumnDef With {.SourceColumn = astrCol(0), .DestinationColumn = astrCol(0), .DestinationColumnLabel = astrCol(0), .DestinationColumnType = astrCol(1)})
+                Next
+                objDef.ImportData()
+                If objCase.Type = "Songs" Then
+                    Dim objImport As New clsImportSongCSV With {.AutoRun = True}
+                    SetPrivate(objImport, "ImportDefinition", objDef)
+                    objImport.ImportControl()
+                Else
+                    With New clsImportResourceCSV : .AutoRun = True : .PassControl(objDef, strFile) : End With
+                End If
+            Next
+            Assert.Equal("Full Song|12|4755", ReturnKeyValue("select Title || '|' || SongNumber || '|' || CCLI from Songs where Title = 'Full Song'"))
+            Assert.Equal("0|0", ReturnKeyValue("select SongNumber || '|' || CCLI from Songs where Title = 'Short Song'"))
+            Assert.Equal("9.5|2", ReturnKeyValue("select Cost || '|' || Copies from Resources where Description = 'Full Projector'"))
+            Assert.Equal("0|0", ReturnKeyValue("select Cost || '|' || Copies from Resources where Description = 'Short Projector'"))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ExportedRecordsAreReadBackByTheLanbezaImportersIntoAnotherDatabase()
         StartProgram()
         gblnSuppressMessages = True
