@@ -262,6 +262,26 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub PresenterTagLinesWithoutAValueDoNotStopTheImport()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("presenter")
+        Try
+            File.WriteAllText(Path.Combine(strFolder, "Bare.txt"), "PR Bare Song" & vbCrLf & ".i" & vbCrLf & ".k" & vbCrLf & ".s" & vbCrLf & ".1" & vbCrLf & "PR bare line" & vbCrLf)
+            Dim objPresenter As New clsImportPresenter With {.AutoRun = True}
+            SetPrivate(objPresenter, "mstrPath", strFolder)
+            objPresenter.ImportControl()
+            Assert.Equal("PR Bare Song", SongTitles())
+            Assert.Equal("", ReturnKeyValue("select Copyright from Songs"))
+            Assert.Contains("PR bare line", ReturnKeyValue("select Words from Songs"))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FailedImportRollsBackAndSendsTheFileToSupport()
         StartProgram()
         Dim strFolder As String = NewFolder("broken")
