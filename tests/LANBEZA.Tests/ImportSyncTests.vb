@@ -485,6 +485,22 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub AnEmptyFileChosenForTheLanbezaImportIsRefusedAsNoExportFile()
+        StartProgram()
+        Dim strFolder As String = NewFolder("empty")
+        Try
+            Dim strFile As String = Path.Combine(strFolder, "empty.xml")
+            File.WriteAllText(strFile, "")
+            Dim lstMessages As New List(Of String)
+            Dialogs.Answering(Sub() Call New clsImportSongLANBEZA().SelectSource(Nothing, EventArgs.Empty), strFile, Nothing, lstMessages)
+            Assert.Equal("This is not a valid LANBEZA export file", lstMessages.Single())
+        Finally
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SongExportFormatIsChosenFromTheDropDownOfTheExportWindow()
         StartProgram()
         Try
