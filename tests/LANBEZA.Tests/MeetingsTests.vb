@@ -80,6 +80,20 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub MeetingSearchWithOrCriteriaLeavesOutUndatedMeetings()
+        For Each strDescription In {"Harvest Praise", "Harvest Supper"}
+            Assert.True(New clsMeeting With {.Description = strDescription, .MeetingTypeID = FirstID("MeetingTypes"), .MeetingDate = Today}.SaveRecord())
+        Next
+        ' no date: the meeting lists never show it
+        Assert.True(New clsMeeting With {.Description = "Undated Supper", .MeetingTypeID = FirstID("MeetingTypes")}.SaveRecord())
+        Dim objList As New clsMeetingList With {.[Operator] = "OR"}
+        objList.AddSearchClause("Meetings.Description", "LIKE", "Praise", True)
+        objList.AddSearchClause("Meetings.Description", "LIKE", "Supper", True)
+        objList.GetList()
+        Assert.Equal({"Harvest Praise", "Harvest Supper"}, objList.Records.Cast(Of clsMeetingList.MeetingRecord).Select(Function(r) r.Description).OrderBy(Function(d) d))
+    End Sub
+
+    <Fact>
     Public Sub MeetingPanelButtonsAreEnabledWhileItsListsHoldRows()
         MainForm.StackView1.SelectItem(1)
         Application.DoEvents()
