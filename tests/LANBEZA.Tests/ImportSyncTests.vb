@@ -282,6 +282,36 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub ImportThroughTheSelectorWindowEndsWithOkAndRefreshesTheList()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("selector")
+        Try
+            File.WriteAllText(Path.Combine(strFolder, "a.chopro"), "{title: Window Song}" & vbLf & "[G]Window [C]line" & vbLf)
+            Dim objImport As New clsImportChordPro
+            Dim lstUpdated As New List(Of ListTypes)
+            AddHandler objImport.PostLoadUpdate, Sub(t, g) lstUpdated.Add(t)
+            ' the user ticks the song once it is listed and clicks Import
+            Using tmrClick As New Timer With {.Interval = 200}
+                AddHandler tmrClick.Tick, Sub()
+                                              For Each frmSel In Application.OpenForms.OfType(Of frmImportSelector)().Where(Function(f) f.cmdOK.Enabled).ToList()
+                                                  frmSel.lstItems.SetItemChecked(0, True)
+                                                  frmSel.cmdOK.PerformClick()
+                                              Next
+                                          End Sub
+                tmrClick.Start()
+                objImport.PassControl(strFolder)
+            End Using
+            Assert.Equal("Window Song", SongTitles())
+            Assert.Equal(ListTypes.SongList, lstUpdated.Single())
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FailedImportRollsBackAndSendsTheFileToSupport()
         StartProgram()
         Dim strFolder As String = NewFolder("broken")
