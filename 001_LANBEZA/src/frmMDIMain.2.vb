@@ -51,7 +51,7 @@ Partial Public Class frmMDIMain
 
     Public ReadOnly Property IsThumbnailPreloadRunning() As Boolean
         Get
-            If gthrThumbnails.ThreadState = System.Threading.ThreadState.Background Then
+            If gthrThumbnails.IsAlive Then
                 Return True
             Else
                 Return False
