@@ -390,6 +390,51 @@ Public Class MeetingsTests
     End Sub
 
     <Fact>
+    Public Sub MeetingEmailKeepsAccentedWordsAndSendsEachSameNamedFileWithItsOwnContent()
+        mobjMail = New MailCatcher
+        Dim intAnn As Integer = AddContact("Ann", "Smith", "ann@church.example")
+        Dim objMeeting As New clsMeeting With {.Description = "Morning", .MeetingTypeID = FirstID("MeetingTypes"), .MeetingDate = Today.AddDays(2)}
+        objMeeting.AddTeamMember("Smith, Ann", intAnn, "Piano", LookForRoleType("Piano"))
+        Assert.True(objMeeting.SaveRecord())
+        Dim strFolder As String = Path.Combine(Path.GetTempPath, "lanbeza-mailfiles-" & Guid.NewGuid.ToString("N"))
+        For Each strSub In {"first", "second"}
+            Directory.CreateDirectory(Path.Combine(strFolder, strSub))
+            File.WriteAllText(Path.Combine(strFolder, strSub, "notes.txt"), strSub & " copy of the notes")
+            Assert.True(objMeeting.AddFile(Path.Combine(strFolder, strSub, "notes.txt")))
+        Next
+        Using frmMail As New frmEmail With {.MeetingID = objMeeting.MeetingID}
+            frmMail.Show()
+            Application.DoEvents()
+            frmMail.txtSubject.Text = "Notes"
+            frmMail.txtBody.Text = "Grâce à vous, café après"
+            frmMail.cboAddAttachments.SelectedIndex = 1
+            CallPrivate(frmMail, "cmdAddAttachment_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(2, frmMail.lstAttachments.Items.Count)
+            frmMail.chkZIP.Checked = False
+            Using tmrAnswer As New Windows.Forms.Timer With {.Interval = 200}
+                AddHandler tmrAnswer.Tick, Sub()
+                                               For Each frmBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.FullName.Contains("MessageBox")).ToList
+                                                   frmBox.DialogResult = DialogResult.Yes
+                                               Next
+                                           End Sub
+                tmrAnswer.Start()
+                frmMail.cmdOK.PerformClick()
+                Dim strMessage As String = mobjMail.ReceivedMessages(1).Single()
+                Assert.Equal("Grâce à vous, café après", MailCatcher.MimePart(strMessage, "text/plain").Trim)
+                For Each strSub In {"first", "second"}
+                    Assert.Contains(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(strSub & " copy of the notes")), strMessage)
+                Next
+                Dim dteEnd As Date = Now.AddSeconds(20)
+                Do Until frmMail.DialogResult = DialogResult.OK OrElse Now > dteEnd
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(100)
+                Loop
+            End Using
+        End Using
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    <Fact>
     Public Sub ClearAllFormDataDropsTheMainWindowsMeetingCopy()
         Dim frmMeetingPane As frmMeeting = MainForm.MeetingForm
         SetPrivate(frmMeetingPane, "mcMeetingCopy", New clsMeeting)
