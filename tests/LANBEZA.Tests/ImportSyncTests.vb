@@ -431,6 +431,36 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub CsvWindowAcceptsTwoSkippedColumnsAndImportsTheRest()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("csvskip")
+        Try
+            Dim strFile As String = Path.Combine(strFolder, "contacts.csv")
+            File.WriteAllText(strFile, "Surname,Phone,FirstName,Fax" & vbCrLf & "Skipper,111,Ann,222" & vbCrLf)
+            Dim objDef As New clsCSVDef
+            Dim lstMessages As New List(Of String)
+            Using frmCSV As New frmImportCSV With {.ImportDefinition = objDef, .Filename = strFile}
+                frmCSV.ListType = ListTypes.ContactList
+                frmCSV.Show() : Application.DoEvents()
+                Dim astrDest() As String = {"Surname*", "{Skip}", "FirstName*", "{Skip}"}
+                For i As Integer = 0 To astrDest.Length - 1
+                    frmCSV.grdDefinition.Rows(i).Cells(1).Value = astrDest(i)
+                Next
+                Dialogs.Answering(Sub() frmCSV.cmdOK.PerformClick(), "", Nothing, lstMessages)
+                Assert.Empty(lstMessages)
+                Assert.Equal(DialogResult.OK, frmCSV.DialogResult)
+            End Using
+            With New clsImportContactCSV : .AutoRun = True : .PassControl(objDef, strFile) : End With
+            Assert.Equal("Ann", ReturnKeyValue("select FirstName from Contacts where Surname = 'Skipper'"))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ExportedRecordsAreReadBackByTheLanbezaImportersIntoAnotherDatabase()
         StartProgram()
         gblnSuppressMessages = True
