@@ -367,6 +367,20 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub BibleImportOfAnEmptyFileSaysItIsNotABible()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "lanbeza-bible-" & Guid.NewGuid.ToString("N") & ".xml")
+        File.WriteAllText(strFile, "")
+        StartProgram()
+        Try
+            Answering(Sub() MainForm.mnuAdminBibleImportXML.PerformClick(), strFile)
+            Assert.Contains("doesn't appear to be in the correct format", mlstMessages.Single())
+        Finally
+            CloseProgram()
+            File.Delete(strFile)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UpdateCheckUpdateWindowAndSampleSongsReportThatTheSiteCannotBeReached()
         StartProgram()
         Try
