@@ -260,8 +260,8 @@ Public Class clsPowerpoint
         Dim intCopyrightPos As Integer
         Dim intImageIndex As Integer
         Dim blnItalic As Boolean
-        Dim intOutline As Boolean
-        Dim intShadow As Boolean
+        Dim blnOutline As Boolean
+        Dim blnShadow As Boolean
         Dim sngCopyrightFontSize As Single
 
         mblnWidescreen = pblnWidescreen
@@ -361,8 +361,8 @@ Public Class clsPowerpoint
                             intSlideNumber += 1
 
                         Else
-                            Dim srsrcText As clsSong
-                            Dim srsrcCustom As clsCustomMessage = Nothing
+                            Dim objSong As clsSong
+                            Dim objMessage As clsCustomMessage = Nothing
                             Dim strTitle As String
                             Dim strCopyright As String
                             Dim intTitlePosY2 As Integer
@@ -388,7 +388,7 @@ Public Class clsPowerpoint
                             ' This is the factor applied to fitted font sizes before they are
                             ' written: 307.2 / (1280 / 3.3) is about 0.792 for 4:3, and 307.2 /
                             ' (1536 / 3.3) is about 0.66 for widescreen.
-                            Dim intTextMargin As Single = (307.2 / ((intPresWidth * IIf(mblnWidescreen, 1.2, 1)) / 3.3))
+                            Dim sngTextScale As Single = (307.2 / ((intPresWidth * IIf(mblnWidescreen, 1.2, 1)) / 3.3))
                             ' Pixel heights are divided by this before they are passed as point
                             ' positions to PPTXTextBox and PPTXLine.
                             Dim sngLineHeight As Single = 1.543235
@@ -403,46 +403,46 @@ Public Class clsPowerpoint
                             intPresWidth = intPresWidth * IIf(mblnWidescreen, 1.6, 1)
 
                             'Get the objects in this song (or dummy song for non-song items)
-                            srsrcText = New clsSong
+                            objSong = New clsSong
 
                             bisImageType = BackgroundImageType.Song
                             'Check whether a quick song or bible chapter
                             If pintSongs(intSongIndex) < -1 Then
                                 'Bible quick selection
-                                srsrcText.SongID = pintSongs(intSongIndex)
+                                objSong.SongID = pintSongs(intSongIndex)
                             Else
-                                srsrcText.LoadRecord(pintSongs(intSongIndex))
+                                objSong.LoadRecord(pintSongs(intSongIndex))
                             End If
 
 
-                            srsrcText.PopulateVerseHoldingArea()
-                            strVerses = srsrcText.Sequence
+                            objSong.PopulateVerseHoldingArea()
+                            strVerses = objSong.Sequence
                             ' With no display order, each unique verse appears once in its stored
                             ' order instead of following Sequence.
-                            If srsrcText.DisplayOrder = "" Then
-                                strVerses = srsrcText.UniqueVerses.Split(","c)
+                            If objSong.DisplayOrder = "" Then
+                                strVerses = objSong.UniqueVerses.Split(","c)
                             End If
 
                             intBackColour = INIFile.OHD.Backgrounds("Default").BackColor
                             intGradientColour = INIFile.OHD.Backgrounds("Default").GradientColor
                             intGradientDirection = INIFile.OHD.Backgrounds("Default").GradientDirection
-                            If srsrcText.DisplayingBible Then
+                            If objSong.DisplayingBible Then
                                 bisImageType = BackgroundImageType.Bible
-                                srsrcText.AuthorWords = CurrentBibleDescription
+                                objSong.AuthorWords = CurrentBibleDescription
                                 If INIFile.OHD.Backgrounds("Bible").UseDefault = False Then
                                     intBackColour = INIFile.OHD.Backgrounds("Bible").BackColor
                                     intGradientColour = INIFile.OHD.Backgrounds("Bible").GradientColor
                                     intGradientDirection = INIFile.OHD.Backgrounds("Bible").GradientDirection
                                 End If
-                            ElseIf srsrcText.DisplayingCustom Then
-                                srsrcCustom = New clsCustomMessage
-                                srsrcCustom.LoadRecord(srsrcText.CustomMessageID)
-                                srsrcCustom.FontContent.SetDefaults = INIFile.OHD.Fonts("Default")
+                            ElseIf objSong.DisplayingCustom Then
+                                objMessage = New clsCustomMessage
+                                objMessage.LoadRecord(objSong.CustomMessageID)
+                                objMessage.FontContent.SetDefaults = INIFile.OHD.Fonts("Default")
                                 bisImageType = BackgroundImageType.Custom
-                                If srsrcCustom.Background.UseDefault = False Then
-                                    intBackColour = srsrcCustom.Background.BackColor
-                                    intGradientColour = srsrcCustom.Background.GradientColor
-                                    intGradientDirection = srsrcCustom.Background.GradientDirection
+                                If objMessage.Background.UseDefault = False Then
+                                    intBackColour = objMessage.Background.BackColor
+                                    intGradientColour = objMessage.Background.GradientColor
+                                    intGradientDirection = objMessage.Background.GradientDirection
                                 End If
                             Else
                                 If INIFile.OHD.Backgrounds("Song").UseDefault = False Then
@@ -452,40 +452,40 @@ Public Class clsPowerpoint
                                 End If
                                 ' Only real song records are added to the CCLI usage list. Bible
                                 ' and custom items and the special negative IDs are not.
-                                If srsrcText.SongID > 0 Then gcUpdateCCLI.Add(srsrcText.SongID, False, False, True, False, False)
+                                If objSong.SongID > 0 Then gcUpdateCCLI.Add(objSong.SongID, False, False, True, False, False)
                             End If
 
                             'Calculate copyright size (used for song borders)
                             strCopyright = ""
                             intTitlePosY2 = 0
-                            If srsrcText.SongID > 0 Then
+                            If objSong.SongID > 0 Then
                                 Dim intCopyrightLines As Integer = 0
-                                If Not srsrcText.DisplayingBible Then
-                                    If Not srsrcText.DisplayingCustom Then
+                                If Not objSong.DisplayingBible Then
+                                    If Not objSong.DisplayingCustom Then
                                         If INIFile.OHD.CopyrightOptions.IncludeSongTitle Then
-                                            strCopyright &= srsrcText.Title.Trim & Environment.NewLine & srsrcText.DisplayAuthor
+                                            strCopyright &= objSong.Title.Trim & Environment.NewLine & objSong.DisplayAuthor
                                             intCopyrightLines += 2
                                         End If
                                     End If
                                 End If
-                                If srsrcText.DisplayCopyright <> "" Then
-                                    strCopyright &= IIf(strCopyright.Trim = "", "", Environment.NewLine).ToString & srsrcText.DisplayCopyright
+                                If objSong.DisplayCopyright <> "" Then
+                                    strCopyright &= IIf(strCopyright.Trim = "", "", Environment.NewLine).ToString & objSong.DisplayCopyright
                                     intCopyrightLines += 1
                                 End If
-                                If Not srsrcText.DisplayingBible Then
-                                    If Not srsrcText.DisplayingCustom Then
+                                If Not objSong.DisplayingBible Then
+                                    If Not objSong.DisplayingCustom Then
                                         ' Formatting with "#" turns a CCLI number of 0 into an
                                         ' empty string, so songs without a number get no
                                         ' song-number line.
-                                        If INIFile.OHD.CopyrightOptions.IncludeCCLISongNumber And srsrcText.CCLINumber.ToString("#").Trim <> "" Then
-                                            strCopyright &= IIf(strCopyright.Trim = "", "", Environment.NewLine) & "CCLI Song number " & srsrcText.CCLINumber.ToString("#")
+                                        If INIFile.OHD.CopyrightOptions.IncludeCCLISongNumber And objSong.CCLINumber.ToString("#").Trim <> "" Then
+                                            strCopyright &= IIf(strCopyright.Trim = "", "", Environment.NewLine) & "CCLI Song number " & objSong.CCLINumber.ToString("#")
                                             intCopyrightLines += 1
                                         End If
                                     End If
                                 End If
 
-                                If Not srsrcText.Copyright.ToUpper.Contains("PUBLIC DOMAIN") Then
-                                    If Not srsrcText.DisplayingBible And Not srsrcText.DisplayingCustom Then
+                                If Not objSong.Copyright.ToUpper.Contains("PUBLIC DOMAIN") Then
+                                    If Not objSong.DisplayingBible And Not objSong.DisplayingCustom Then
                                         If INIFile.CCLI.OutputFormat = "" Then
                                             strCopyright &= IIf(strCopyright.Trim = "", "", Environment.NewLine) & "CCLI Licence # " & INIFile.CCLI.Number
                                         Else
@@ -520,7 +520,7 @@ Public Class clsPowerpoint
 
                                 ' strVerses holds verse keys, and the text for the slide is
                                 ' fetched by key.
-                                strContentVerse = srsrcText.GetVerse(strVerses(intVerseNumber))
+                                strContentVerse = objSong.GetVerse(strVerses(intVerseNumber))
 
                                 'Split so can get longest line of text
                                 strVerseLines = System.Text.RegularExpressions.Regex.Split(strContentVerse, Environment.NewLine)
@@ -529,11 +529,11 @@ Public Class clsPowerpoint
                                     blnFirstVerse = True
                                 End If
 
-                                strTitle = srsrcText.Title.Trim
-                                If srsrcText.DisplayingBible Then
+                                strTitle = objSong.Title.Trim
+                                If objSong.DisplayingBible Then
                                     ' Bible passages use a title per verse instead of the record
                                     ' title.
-                                    strTitle = srsrcText.VerseTitle(intVerseNumber)
+                                    strTitle = objSong.VerseTitle(intVerseNumber)
                                 End If
 
                                 'Longest line calculations (for font size)
@@ -542,26 +542,26 @@ Public Class clsPowerpoint
                                 ' The 10 pt font is used only to find the widest line. Widths are
                                 ' measured in pixels, not by counting characters.
                                 For Each objLyricSection As clsLyricSection In gcLyric.Sections
-                                    If srsrcText.VerseLyricName(srsrcText.SelectPage(strVerses(intVerseNumber))) = objLyricSection.Name.ToString Then
+                                    If objSong.VerseLyricName(objSong.SelectPage(strVerses(intVerseNumber))) = objLyricSection.Name.ToString Then
                                         blnItalic = INIFile.OHD.Fonts(objLyricSection.Name).GetItalic
                                         fntMain = New Font(INIFile.OHD.Fonts(objLyricSection.Name).GetFontName, 10, If(blnItalic, FontStyle.Italic, CType(Nothing, System.Drawing.FontStyle)))
-                                        intOutline = INIFile.OHD.Fonts(objLyricSection.Name).GetOutline
-                                        intShadow = INIFile.OHD.Fonts(objLyricSection.Name).GetShadow
+                                        blnOutline = INIFile.OHD.Fonts(objLyricSection.Name).GetOutline
+                                        blnShadow = INIFile.OHD.Fonts(objLyricSection.Name).GetShadow
                                     End If
                                 Next
                                 ' The Bible and custom-message fonts override the lyric-section
                                 ' font chosen above.
-                                If srsrcText.DisplayingBible Then
+                                If objSong.DisplayingBible Then
                                     blnItalic = INIFile.OHD.Fonts("Bible").GetItalic
                                     fntMain = New Font(INIFile.OHD.Fonts("Bible").GetFontName, 10, If(blnItalic, FontStyle.Italic, CType(Nothing, System.Drawing.FontStyle)))
-                                    intOutline = INIFile.OHD.Fonts("Bible").GetOutline
-                                    intShadow = INIFile.OHD.Fonts("Bible").GetShadow
+                                    blnOutline = INIFile.OHD.Fonts("Bible").GetOutline
+                                    blnShadow = INIFile.OHD.Fonts("Bible").GetShadow
                                 End If
-                                If srsrcText.DisplayingCustom Then
-                                    blnItalic = srsrcCustom.FontContent.GetItalic
-                                    fntMain = New Font(srsrcCustom.FontContent.GetFontName, 10, If(blnItalic, FontStyle.Italic, CType(Nothing, System.Drawing.FontStyle)))
-                                    intOutline = srsrcCustom.FontContent.GetOutline
-                                    intShadow = srsrcCustom.FontContent.GetShadow
+                                If objSong.DisplayingCustom Then
+                                    blnItalic = objMessage.FontContent.GetItalic
+                                    fntMain = New Font(objMessage.FontContent.GetFontName, 10, If(blnItalic, FontStyle.Italic, CType(Nothing, System.Drawing.FontStyle)))
+                                    blnOutline = objMessage.FontContent.GetOutline
+                                    blnShadow = objMessage.FontContent.GetShadow
                                 End If
                                 For intLoop1 = 0 To strVerseLines.Length - 1
                                     If objGraphics.MeasureString(strVerseLines(intLoop1), fntMain).Width > intMaxWidth Then
@@ -580,8 +580,8 @@ Public Class clsPowerpoint
                                 ' to the one chosen without the extra value is dropped. The
                                 ' message's own colour fill is used instead.
                                 strImage = GetImageName(bisImageType, strVerses(intVerseNumber), pstrExtra(intSongIndex)).Trim
-                                If srsrcText.DisplayingCustom Then
-                                    If Not srsrcCustom.Background.UseDefault Then
+                                If objSong.DisplayingCustom Then
+                                    If Not objMessage.Background.UseDefault Then
                                         If strImage = GetImageName(bisImageType, strVerses(intVerseNumber), "") Then strImage = ""
                                     End If
                                 End If
@@ -648,46 +648,46 @@ Public Class clsPowerpoint
                                 intAuthorTextBoxHeight = 0
                                 ' The title, author and separator line are drawn only for positive
                                 ' song IDs.
-                                If srsrcText.SongID > 0 Then
+                                If objSong.SongID > 0 Then
                                     'TITLE SLIDE
                                     'Get details
-                                    Dim srsrcFontTitle As clsSettings.clsFontInfo = INIFile.OHD.Fonts("Title")
-                                    Dim srsrcFontAuthor As clsSettings.clsFontInfo = INIFile.OHD.Fonts("Author")
+                                    Dim fntTitle As clsSettings.clsFontInfo = INIFile.OHD.Fonts("Title")
+                                    Dim fntAuthor As clsSettings.clsFontInfo = INIFile.OHD.Fonts("Author")
                                     Dim sintTitleColour As Integer = INIFile.OHD.Colours("Title")
                                     Dim sintAuthorColour As Integer = INIFile.OHD.Colours("Author")
                                     Dim phorizTitleAlign As AlignmentOptions = INIFile.OHD.Alignment("Song.Title").Horizontal
-                                    If srsrcText.DisplayingBible Then
-                                        srsrcFontTitle = INIFile.OHD.Fonts("Bible.Title")
-                                        srsrcFontAuthor = INIFile.OHD.Fonts("Bible.Version")
+                                    If objSong.DisplayingBible Then
+                                        fntTitle = INIFile.OHD.Fonts("Bible.Title")
+                                        fntAuthor = INIFile.OHD.Fonts("Bible.Version")
                                         sintTitleColour = INIFile.OHD.Colours("Bible.Title")
                                         sintAuthorColour = INIFile.OHD.Colours("Bible.Version")
                                         phorizTitleAlign = INIFile.OHD.Alignment("Bible.Title").Horizontal
                                     End If
-                                    If srsrcText.DisplayingCustom Then
-                                        srsrcFontTitle = srsrcCustom.FontTitle
-                                        srsrcFontAuthor = srsrcCustom.FontSubtitle
-                                        sintTitleColour = srsrcCustom.ColorTitle
-                                        sintAuthorColour = srsrcCustom.ColorSubtitle
+                                    If objSong.DisplayingCustom Then
+                                        fntTitle = objMessage.FontTitle
+                                        fntAuthor = objMessage.FontSubtitle
+                                        sintTitleColour = objMessage.ColorTitle
+                                        sintAuthorColour = objMessage.ColorSubtitle
                                         phorizTitleAlign = INIFile.OHD.Alignment("CustomMessage.Title").Horizontal
                                     End If
 
                                     ' Songs follow the TitleDisplay setting, where "First" means
                                     ' the first verse only. Bible passages always get a title.
                                     ' Custom messages get one only when the title is not empty.
-                                    If (Not srsrcText.DisplayingBible And Not srsrcText.DisplayingCustom And (INIFile.OHD.TitleDisplay = "On" Or (INIFile.OHD.TitleDisplay = "First" And blnFirstVerse))) Or srsrcText.DisplayingBible Or (srsrcText.DisplayingCustom And srsrcText.Title <> "") Then
+                                    If (Not objSong.DisplayingBible And Not objSong.DisplayingCustom And (INIFile.OHD.TitleDisplay = "On" Or (INIFile.OHD.TitleDisplay = "First" And blnFirstVerse))) Or objSong.DisplayingBible Or (objSong.DisplayingCustom And objSong.Title <> "") Then
                                         'Title
-                                        fntMain = New Font(srsrcFontTitle.GetFontName, INIFile.OHD.TitleMinFontSize)
-                                        Dim sngScaling As Single = intTextMargin
+                                        fntMain = New Font(fntTitle.GetFontName, INIFile.OHD.TitleMinFontSize)
+                                        Dim sngScaling As Single = sngTextScale
                                         If INIFile.OHD.TitleMinFontSize <> INIFile.OHD.TitleMaxFontSize Then
                                             ' The size grows in 2-point steps until the title plus
                                             ' 66 pixels is wider than the slide or the maximum is
                                             ' reached. It then steps back 2. With equal minimum
                                             ' and maximum, the size is written unscaled.
-                                            Do Until objGraphics.MeasureString(srsrcText.Title, fntMain).Width + 66 > intPresWidth
-                                                fntMain = New Font(srsrcFontTitle.GetFontName, fntMain.SizeInPoints + 2)
+                                            Do Until objGraphics.MeasureString(objSong.Title, fntMain).Width + 66 > intPresWidth
+                                                fntMain = New Font(fntTitle.GetFontName, fntMain.SizeInPoints + 2)
                                                 If fntMain.SizeInPoints >= INIFile.OHD.TitleMaxFontSize Then Exit Do
                                             Loop
-                                            fntMain = New Font(srsrcFontTitle.GetFontName, fntMain.SizeInPoints - 2)
+                                            fntMain = New Font(fntTitle.GetFontName, fntMain.SizeInPoints - 2)
                                         Else
                                             sngScaling = 1
                                         End If
@@ -699,7 +699,7 @@ Public Class clsPowerpoint
                                         ' value of 0 places the author box at the top of the
                                         ' slide.
                                         intCopyrightPos = 1
-                                        strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, 0, 696, intTitleBottom / sngLineHeight, srsrcFontTitle.GetFontName, fntMain.SizeInPoints * sngScaling, True, srsrcFontTitle.GetItalic, srsrcFontTitle.GetShadow, srsrcFontTitle.GetOutline, sintTitleColour, phorizTitleAlign, AlignmentOptions.VerticalAlignTop, strTitle)
+                                        strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, 0, 696, intTitleBottom / sngLineHeight, fntTitle.GetFontName, fntMain.SizeInPoints * sngScaling, True, fntTitle.GetItalic, fntTitle.GetShadow, fntTitle.GetOutline, sintTitleColour, phorizTitleAlign, AlignmentOptions.VerticalAlignTop, strTitle)
                                         intObjectID += 1
                                         intTextBoxID += 1
                                     End If
@@ -707,20 +707,20 @@ Public Class clsPowerpoint
                                     ' The author follows the same rules as the title, with
                                     ' AuthorDisplay for songs and a non-empty AuthorWords for
                                     ' custom messages.
-                                    If (Not srsrcText.DisplayingBible And Not srsrcText.DisplayingCustom And (INIFile.OHD.AuthorDisplay = "On" Or (INIFile.OHD.AuthorDisplay = "First" And blnFirstVerse))) Or srsrcText.DisplayingBible Or (srsrcText.DisplayingCustom And srsrcText.AuthorWords <> "") Then
+                                    If (Not objSong.DisplayingBible And Not objSong.DisplayingCustom And (INIFile.OHD.AuthorDisplay = "On" Or (INIFile.OHD.AuthorDisplay = "First" And blnFirstVerse))) Or objSong.DisplayingBible Or (objSong.DisplayingCustom And objSong.AuthorWords <> "") Then
                                         'Author
-                                        fntMain = New Font(srsrcFontAuthor.GetFontName, 14)
-                                        intAuthorTextBoxHeight = Convert.ToInt32(objGraphics.MeasureString(srsrcText.DisplayAuthor, fntMain).Height)
+                                        fntMain = New Font(fntAuthor.GetFontName, 14)
+                                        intAuthorTextBoxHeight = Convert.ToInt32(objGraphics.MeasureString(objSong.DisplayAuthor, fntMain).Height)
                                         ' The author is always drawn at 14 pt, scaled by the text
                                         ' margin factor.
-                                        strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, IIf(intCopyrightPos = 0, 0.0, (intTitleBottom / sngLineHeight) - 1), 696, ((intTitleBottom + intAuthorTextBoxHeight) / sngLineHeight) - 1, srsrcFontAuthor.GetFontName, 14 * intTextMargin, True, srsrcFontAuthor.GetItalic, srsrcFontAuthor.GetShadow, srsrcFontAuthor.GetOutline, sintAuthorColour, phorizTitleAlign, AlignmentOptions.VerticalAlignTop, srsrcText.DisplayAuthor)
+                                        strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, IIf(intCopyrightPos = 0, 0.0, (intTitleBottom / sngLineHeight) - 1), 696, ((intTitleBottom + intAuthorTextBoxHeight) / sngLineHeight) - 1, fntAuthor.GetFontName, 14 * sngTextScale, True, fntAuthor.GetItalic, fntAuthor.GetShadow, fntAuthor.GetOutline, sintAuthorColour, phorizTitleAlign, AlignmentOptions.VerticalAlignTop, objSong.DisplayAuthor)
                                         intObjectID += 1
                                         intTextBoxID += 1
                                         intCopyrightPos = IIf(intCopyrightPos = 1, 3, 2)
                                     End If
 
                                     'Add separator line
-                                    If (Not srsrcText.DisplayingBible And Not srsrcText.DisplayingCustom And INIFile.OHD.TitleLine("Song") And (INIFile.OHD.TitleDisplay = "On" Or (INIFile.OHD.TitleDisplay = "First" And blnFirstVerse) Or (INIFile.OHD.AuthorDisplay = "On" Or (INIFile.OHD.AuthorDisplay = "First" And blnFirstVerse)))) Or (srsrcText.DisplayingBible And INIFile.OHD.TitleLine("Bible")) Or (srsrcText.DisplayingCustom And INIFile.OHD.TitleLine("CustomMessage") And strTitle.Trim & srsrcText.DisplayAuthor.Trim <> "") Then
+                                    If (Not objSong.DisplayingBible And Not objSong.DisplayingCustom And INIFile.OHD.TitleLine("Song") And (INIFile.OHD.TitleDisplay = "On" Or (INIFile.OHD.TitleDisplay = "First" And blnFirstVerse) Or (INIFile.OHD.AuthorDisplay = "On" Or (INIFile.OHD.AuthorDisplay = "First" And blnFirstVerse)))) Or (objSong.DisplayingBible And INIFile.OHD.TitleLine("Bible")) Or (objSong.DisplayingCustom And INIFile.OHD.TitleLine("CustomMessage") And strTitle.Trim & objSong.DisplayAuthor.Trim <> "") Then
                                         ' The line sits 2 pixels below the combined title and
                                         ' author height and uses the author colour.
                                         strSlideContent &= PPTXLine(intObjectID, intLineID, 18.29, (intTitleBottom + intAuthorTextBoxHeight + 2) / sngLineHeight, 708, (intTitleBottom + intAuthorTextBoxHeight + 2) / sngLineHeight, INIFile.OHD.Colours("Author"))
@@ -733,27 +733,27 @@ Public Class clsPowerpoint
                                 Dim phorizAlign As AlignmentOptions = INIFile.OHD.Alignment("Song").Horizontal
                                 Dim pvertAlign As AlignmentOptions = INIFile.OHD.Alignment("Song").Vertical
                                 For Each objLyricSection As clsLyricSection In gcLyric.Sections
-                                    If srsrcText.VerseLyricName(srsrcText.SelectPage(strVerses(intVerseNumber))) = objLyricSection.Name.ToString Then
+                                    If objSong.VerseLyricName(objSong.SelectPage(strVerses(intVerseNumber))) = objLyricSection.Name.ToString Then
                                         strFont = INIFile.OHD.Fonts(objLyricSection.Name).GetFontName
                                         intTextColour = INIFile.OHD.Colours(objLyricSection.Name)
                                     End If
                                 Next
-                                If srsrcText.DisplayingBible Then
+                                If objSong.DisplayingBible Then
                                     strFont = INIFile.OHD.Fonts("Bible").GetFontName
                                     intTextColour = INIFile.OHD.Colours("Bible")
                                     phorizAlign = INIFile.OHD.Alignment("Bible").Horizontal
                                     pvertAlign = INIFile.OHD.Alignment("Bible").Vertical
                                 End If
-                                If srsrcText.DisplayingCustom Then
-                                    strFont = srsrcCustom.FontContent.GetFontName
-                                    intTextColour = srsrcCustom.ColorContent
+                                If objSong.DisplayingCustom Then
+                                    strFont = objMessage.FontContent.GetFontName
+                                    intTextColour = objMessage.ColorContent
                                     phorizAlign = INIFile.OHD.Alignment("CustomMessage").Horizontal
                                     pvertAlign = INIFile.OHD.Alignment("CustomMessage").Vertical
                                 End If
 
                                 'Locate the largest font size that will fit
                                 intFontSize = INIFile.OHD.MinFontSize
-                                sngContentScaling = intTextMargin
+                                sngContentScaling = sngTextScale
                                 If INIFile.OHD.MaxFontSize <> INIFile.OHD.MinFontSize Then
                                     If INIFile.OHD.MinFontSize = 0 Then intFontSize = 1
                                     fntMain = New Font(strFont, intFontSize, If(blnItalic, FontStyle.Italic, FontStyle.Regular))
@@ -777,7 +777,7 @@ Public Class clsPowerpoint
                                 intContentPosY2 = objGraphics.MeasureString(strContentVerse, fntMain, intPresWidth).Height
 
                                 'SONG COPYRIGHT
-                                If srsrcText.SongID > 0 And Not srsrcText.DisplayingBible Then
+                                If objSong.SongID > 0 And Not objSong.DisplayingBible Then
                                     'Fit the copyright in the space below the lyrics
                                     Select Case INIFile.OHD.CopyrightOptions.DisplayType
                                         Case CopyrightDisplay.BottomAllSlides, CopyrightDisplay.BottomLastSlide
@@ -800,21 +800,21 @@ Public Class clsPowerpoint
                                     End Select
                                 End If
 
-                                strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, (intTitleBottom + intAuthorTextBoxHeight + 2) / sngLineHeight, 696, (intPresHeight - (intTitlePosY2 + intTitleBottom + intAuthorTextBoxHeight)) / sngLineHeight, strFont, intFontSize * sngContentScaling, True, blnItalic, intShadow, intOutline, intTextColour, phorizAlign, pvertAlign, strContentVerse)
+                                strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, (intTitleBottom + intAuthorTextBoxHeight + 2) / sngLineHeight, 696, (intPresHeight - (intTitlePosY2 + intTitleBottom + intAuthorTextBoxHeight)) / sngLineHeight, strFont, intFontSize * sngContentScaling, True, blnItalic, blnShadow, blnOutline, intTextColour, phorizAlign, pvertAlign, strContentVerse)
                                 intObjectID += 1
                                 intTextBoxID += 1
 
-                                If srsrcText.SongID > 0 And Not srsrcText.DisplayingBible And Not srsrcText.DisplayingCustom Then
+                                If objSong.SongID > 0 And Not objSong.DisplayingBible And Not objSong.DisplayingCustom Then
                                     'SONG COPYRIGHT DISPLAY
                                     If INIFile.OHD.CopyrightOptions.DisplayType = CopyrightDisplay.BottomAllSlides Or (INIFile.OHD.CopyrightOptions.DisplayType = CopyrightDisplay.BottomLastSlide And intVerseNumber = strVerses.Length - 1) Then
                                         intFontSize = sngCopyrightFontSize
                                         Select Case INIFile.OHD.Alignment("Song.Copyright").Horizontal
                                             Case AlignmentOptions.HorizontalAlignLeft
-                                                strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, (intPresHeight - intTitlePosY2) / sngLineHeight - 2, 696, intTitlePosY2 / sngLineHeight, INIFile.OHD.Fonts("Copyright").GetFontName, intFontSize * intTextMargin, True, INIFile.OHD.Fonts("Copyright").GetItalic, INIFile.OHD.Fonts("Copyright").GetShadow, INIFile.OHD.Fonts("Copyright").GetOutline, INIFile.OHD.Colours("Copyright"), AlignmentOptions.HorizontalAlignLeft, AlignmentOptions.VerticalAlignTop, strCopyright)
+                                                strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, (intPresHeight - intTitlePosY2) / sngLineHeight - 2, 696, intTitlePosY2 / sngLineHeight, INIFile.OHD.Fonts("Copyright").GetFontName, intFontSize * sngTextScale, True, INIFile.OHD.Fonts("Copyright").GetItalic, INIFile.OHD.Fonts("Copyright").GetShadow, INIFile.OHD.Fonts("Copyright").GetOutline, INIFile.OHD.Colours("Copyright"), AlignmentOptions.HorizontalAlignLeft, AlignmentOptions.VerticalAlignTop, strCopyright)
                                             Case AlignmentOptions.HorizontalAlignCentre
-                                                strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, (intPresHeight - intTitlePosY2) / sngLineHeight - 2, 696, intTitlePosY2 / sngLineHeight, INIFile.OHD.Fonts("Copyright").GetFontName, intFontSize * intTextMargin, True, INIFile.OHD.Fonts("Copyright").GetItalic, INIFile.OHD.Fonts("Copyright").GetShadow, INIFile.OHD.Fonts("Copyright").GetOutline, INIFile.OHD.Colours("Copyright"), AlignmentOptions.HorizontalAlignCentre, AlignmentOptions.VerticalAlignTop, strCopyright)
+                                                strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, (intPresHeight - intTitlePosY2) / sngLineHeight - 2, 696, intTitlePosY2 / sngLineHeight, INIFile.OHD.Fonts("Copyright").GetFontName, intFontSize * sngTextScale, True, INIFile.OHD.Fonts("Copyright").GetItalic, INIFile.OHD.Fonts("Copyright").GetShadow, INIFile.OHD.Fonts("Copyright").GetOutline, INIFile.OHD.Colours("Copyright"), AlignmentOptions.HorizontalAlignCentre, AlignmentOptions.VerticalAlignTop, strCopyright)
                                             Case AlignmentOptions.HorizontalAlignRight
-                                                strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, (intPresHeight - intTitlePosY2) / sngLineHeight - 2, 696, intTitlePosY2 / sngLineHeight, INIFile.OHD.Fonts("Copyright").GetFontName, intFontSize * intTextMargin, True, INIFile.OHD.Fonts("Copyright").GetItalic, INIFile.OHD.Fonts("Copyright").GetShadow, INIFile.OHD.Fonts("Copyright").GetOutline, INIFile.OHD.Colours("Copyright"), AlignmentOptions.HorizontalAlignRight, AlignmentOptions.VerticalAlignTop, strCopyright)
+                                                strSlideContent &= PPTXTextBox(intObjectID, intTextBoxID, 12, (intPresHeight - intTitlePosY2) / sngLineHeight - 2, 696, intTitlePosY2 / sngLineHeight, INIFile.OHD.Fonts("Copyright").GetFontName, intFontSize * sngTextScale, True, INIFile.OHD.Fonts("Copyright").GetItalic, INIFile.OHD.Fonts("Copyright").GetShadow, INIFile.OHD.Fonts("Copyright").GetOutline, INIFile.OHD.Colours("Copyright"), AlignmentOptions.HorizontalAlignRight, AlignmentOptions.VerticalAlignTop, strCopyright)
                                         End Select
                                         intObjectID += 1
                                         intTextBoxID += 1
@@ -851,11 +851,11 @@ Public Class clsPowerpoint
                 Next
 
                 'Build presentation here (also replaces the widescreen option)
-                Dim strSRD As String = "cx=""9144000"" cy=""6858000"" type=""screen4x3"""
+                Dim strSlideSize As String = "cx=""9144000"" cy=""6858000"" type=""screen4x3"""
                 If mblnWidescreen Then
-                    strSRD = "cx=""12192000"" cy=""6858000"""
+                    strSlideSize = "cx=""12192000"" cy=""6858000"""
                 End If
-                System.IO.File.WriteAllText(System.IO.Path.Combine(strTempFolder, "pptxfile", "presentation.xml"), strPresContent.Replace("***", "").Replace("!SCREENSIZE!", strSRD))
+                System.IO.File.WriteAllText(System.IO.Path.Combine(strTempFolder, "pptxfile", "presentation.xml"), strPresContent.Replace("***", "").Replace("!SCREENSIZE!", strSlideSize))
                 mzipPPTX.AddFile(System.IO.Path.Combine(strTempFolder, "pptxfile", "presentation.xml"), "ppt")
 
                 'Save rels
@@ -883,11 +883,11 @@ Public Class clsPowerpoint
                 strAppContent = strAppContent.Replace("%paracount%", mintParaCount.ToString)
 
                 'Write the app.xml file
-                Dim strSRSR As String = "On-screen Show (4:3)"
+                Dim strPresentationFormat As String = "On-screen Show (4:3)"
                 If mblnWidescreen Then
-                    strSRSR = "Widescreen"
+                    strPresentationFormat = "Widescreen"
                 End If
-                System.IO.File.WriteAllText(System.IO.Path.Combine(strTempFolder, "pptxfile", "app.xml"), strAppContent.Replace("***", "").Replace("!SCREENSIZE!", strSRSR))
+                System.IO.File.WriteAllText(System.IO.Path.Combine(strTempFolder, "pptxfile", "app.xml"), strAppContent.Replace("***", "").Replace("!SCREENSIZE!", strPresentationFormat))
                 mzipPPTX.AddFile(System.IO.Path.Combine(strTempFolder, "pptxfile", "app.xml"), "docProps")
 
 
