@@ -58,22 +58,22 @@ Public Class clsSpellChecker
             ' Keep the user's selection so it can be put back after the word is removed. If
             ' the text has become shorter than start plus length, only the caret is restored.
             ' Example: selection 10,5 and text now 12 long gives Select(10,0).
-            Dim int1 As Integer = rtfBox.SelectionStart
-            Dim int2 As Integer = rtfBox.SelectionLength
+            Dim intSelStart As Integer = rtfBox.SelectionStart
+            Dim intSelLength As Integer = rtfBox.SelectionLength
             ' e.TextIndex is the word's offset in the checked text, so the box text must match
             ' the checker's text.
             rtfBox.Select(e.TextIndex, e.Word.Length)
             rtfBox.SelectedText = ""
-            If int1 + int2 > rtfBox.Text.Length Then int2 = 0
-            rtfBox.Select(int1, int2)
+            If intSelStart + intSelLength > rtfBox.Text.Length Then intSelLength = 0
+            rtfBox.Select(intSelStart, intSelLength)
         End If
         If Not txtBox Is Nothing Then
-            Dim int1 As Integer = txtBox.SelectionStart
-            Dim int2 As Integer = txtBox.SelectionLength
+            Dim intSelStart As Integer = txtBox.SelectionStart
+            Dim intSelLength As Integer = txtBox.SelectionLength
             txtBox.Select(e.TextIndex, e.Word.Length)
             txtBox.SelectedText = ""
-            If int1 + int2 > txtBox.Text.Length Then int2 = 0
-            txtBox.Select(int1, int2)
+            If intSelStart + intSelLength > txtBox.Text.Length Then intSelLength = 0
+            txtBox.Select(intSelStart, intSelLength)
         End If
     End Sub
 
@@ -88,22 +88,22 @@ Public Class clsSpellChecker
 
     Private Sub SpellChecker_ReplacedWord(ByVal sender As Object, ByVal e As NetSpell.SpellChecker.ReplaceWordEventArgs) Handles SpellChecker.ReplacedWord
         If Not rtfBox Is Nothing Then
-            Dim int1 As Integer = rtfBox.SelectionStart
-            Dim int2 As Integer = rtfBox.SelectionLength
+            Dim intSelStart As Integer = rtfBox.SelectionStart
+            Dim intSelLength As Integer = rtfBox.SelectionLength
             ' Replace the word in place, then restore the selection in the same way as for a
             ' deleted word.
             rtfBox.Select(e.TextIndex, e.Word.Length)
             rtfBox.SelectedText = e.ReplacementWord
-            If int1 + int2 > rtfBox.Text.Length Then int2 = 0
-            rtfBox.Select(int1, int2)
+            If intSelStart + intSelLength > rtfBox.Text.Length Then intSelLength = 0
+            rtfBox.Select(intSelStart, intSelLength)
         End If
         If Not txtBox Is Nothing Then
-            Dim int1 As Integer = txtBox.SelectionStart
-            Dim int2 As Integer = txtBox.SelectionLength
+            Dim intSelStart As Integer = txtBox.SelectionStart
+            Dim intSelLength As Integer = txtBox.SelectionLength
             txtBox.Select(e.TextIndex, e.Word.Length)
             txtBox.SelectedText = e.ReplacementWord
-            If int1 + int2 > txtBox.Text.Length Then int2 = 0
-            txtBox.Select(int1, int2)
+            If intSelStart + intSelLength > txtBox.Text.Length Then intSelLength = 0
+            txtBox.Select(intSelStart, intSelLength)
         End If
     End Sub
 

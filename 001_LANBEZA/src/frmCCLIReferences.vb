@@ -441,7 +441,7 @@ Public Class frmCCLIReferences
 
         Dim strHTML As String
         Dim strTitle As String
-        Dim intID As String
+        Dim strID As String
         Dim strAuthors As String
         Dim strCatalog As String
         Dim intStart As Integer = 0
@@ -474,7 +474,7 @@ Public Class frmCCLIReferences
                 ' Each offset is the tag length plus one: this tag is 20 characters, so +21.
                 ' Authors uses 16+1 and Catalogues 19+1.
                 intStart = strHTML.IndexOf("<h4>Song Number</h4>", intStart, StringComparison.OrdinalIgnoreCase) + 21
-                intID = strHTML.Substring(strHTML.IndexOf("<div>", intStart, StringComparison.OrdinalIgnoreCase) + 5, _
+                strID = strHTML.Substring(strHTML.IndexOf("<div>", intStart, StringComparison.OrdinalIgnoreCase) + 5, _
                                           strHTML.IndexOf("</div>", intStart, StringComparison.OrdinalIgnoreCase) - (strHTML.IndexOf("<div>", intStart, StringComparison.OrdinalIgnoreCase) + 5))
 
                 intStart = strHTML.IndexOf("<h4>Authors</h4>", intStart, StringComparison.OrdinalIgnoreCase) + 17
@@ -490,7 +490,7 @@ Public Class frmCCLIReferences
 
                 mstrTitle(mintItems) = strTitle
                 ' CInt throws if the extracted text is not a number.
-                mintID(mintItems) = CInt(intID)
+                mintID(mintItems) = CInt(strID)
                 mstrAuthors(mintItems) = strAuthors
                 mstrCatalog(mintItems) = strCatalog
                 mintItems += 1
@@ -515,7 +515,7 @@ Public Class frmCCLIReferences
                         ' +7 skips "/songs/", so the ID is the path segment up to the next "/".
                         ' For example, ".../songs/1234/x" gives "1234".
                         intEnd = strHTML.IndexOf("/songs/", intStart, StringComparison.OrdinalIgnoreCase) + 7
-                        intID = strHTML.Substring(intEnd, strHTML.IndexOf("/", intEnd) - intEnd)
+                        strID = strHTML.Substring(intEnd, strHTML.IndexOf("/", intEnd) - intEnd)
 
                         intEnd = strHTML.IndexOf(">", intEnd) + 1
                         strTitle = strHTML.Substring(intEnd, strHTML.IndexOf("<", intEnd) - intEnd)
@@ -536,7 +536,7 @@ Public Class frmCCLIReferences
                         strCatalog = strCatalog.Replace("&nbsp;", " ").Trim
 
                         mstrTitle(mintItems) = strTitle
-                        mintID(mintItems) = CInt(intID)
+                        mintID(mintItems) = CInt(strID)
                         mstrAuthors(mintItems) = strAuthors
                         mstrCatalog(mintItems) = strCatalog
                         mintItems += 1

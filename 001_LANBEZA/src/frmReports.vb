@@ -29,7 +29,7 @@ Public Class frmReports
         Dim rptObject As New clsReport
         Dim alWidths(10) As Integer 'maximum reached so far is 10
         Dim Rowcounter As Integer
-        Dim iii As Integer
+        Dim intColumn As Integer
         Dim I As Integer
         Dim sortColumn As Integer = -1
         Dim sSongData As String
@@ -269,28 +269,28 @@ Public Class frmReports
             irow.CreateCells(grdResults)
             irow.Height = grdResults.RowTemplate.Height
 
-            For iii = 0 To irow.Cells.Count - 1
+            For intColumn = 0 To irow.Cells.Count - 1
                 blnCellSet = False
                 ' Numeric text is stored as Int32 so that these columns sort by number rather than
                 ' as text. Values that are not numeric are kept as they are.
-                If grdResults.Columns(iii).ValueType Is GetType(System.Int32) Then
-                    If IsNumeric(arrColumnList(iii)) Then
-                        irow.Cells(iii).Value = CInt(arrColumnList(iii))
+                If grdResults.Columns(intColumn).ValueType Is GetType(System.Int32) Then
+                    If IsNumeric(arrColumnList(intColumn)) Then
+                        irow.Cells(intColumn).Value = CInt(arrColumnList(intColumn))
                     Else
-                        irow.Cells(iii).Value = arrColumnList(iii)
+                        irow.Cells(intColumn).Value = arrColumnList(intColumn)
                     End If
                     blnCellSet = True
                 End If
-                If grdResults.Columns(iii).ValueType Is GetType(System.DateTime) Then
-                    If IsDateValid(arrColumnList(iii).ToString) Then
-                        irow.Cells(iii).Value = arrColumnList(iii)
+                If grdResults.Columns(intColumn).ValueType Is GetType(System.DateTime) Then
+                    If IsDateValid(arrColumnList(intColumn).ToString) Then
+                        irow.Cells(intColumn).Value = arrColumnList(intColumn)
                     Else
-                        irow.Cells(iii).Value = Nothing
+                        irow.Cells(intColumn).Value = Nothing
                     End If
                     blnCellSet = True
                 End If
                 If Not blnCellSet Then
-                    irow.Cells(iii).Value = arrColumnList(iii)
+                    irow.Cells(intColumn).Value = arrColumnList(intColumn)
                 End If
             Next
 
