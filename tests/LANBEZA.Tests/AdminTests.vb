@@ -2,7 +2,7 @@ Imports System.IO
 Imports LANBEZA
 
 ''' <summary>
-''' Issue 9, administration: list maintenance, options with "Apply to all songs", backup and
+''' Administration: list maintenance, options with "Apply to all songs", backup and
 ''' restore, clearing records, compacting, the system report, error reports and the self-test.
 ''' The jobs answer through message boxes and file dialogs, so a timer answers them as a user would.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports LANBEZA
 
 ''' <summary>
-''' Issue 4: LANBEZA's controls and every form's resources. The controls are driven inside the
+''' LANBEZA's controls and every form's resources. The controls are driven inside the
 ''' program's own forms, as those forms use them.
 ''' </summary>
 <Collection("LANBEZA")>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports LANBEZA
 
 ''' <summary>
-''' Issue 8, import, export, sync, reports and documents: the song documents (PDF and RTF), each
+''' Import, export, sync, reports and documents: the song documents (PDF and RTF), each
 ''' importer reading one small file through its own selector run, the LANBEZA export read back by
 ''' the LANBEZA importers, a sync from one database to its copy, the sync file conversion, and
 ''' the popularity and CCLI reports.

@@ -2,7 +2,7 @@ Imports System.IO
 Imports LANBEZA
 
 ''' <summary>
-''' Issue 6: meetings, contacts, resources, rosters, custom messages and e-mail. Records are made
+''' Meetings, contacts, resources, rosters, custom messages and e-mail. Records are made
 ''' through the program's own classes in the database StartProgram creates; e-mail goes to a local
 ''' aiosmtpd server that each e-mail test starts itself.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports System.IO
 Imports LANBEZA
 
 ''' <summary>
-''' Issue 7: the overhead display on the second screen, media and PowerPoint entries, the export
+''' The overhead display on the second screen, media and PowerPoint entries, the export
 ''' to .pptx, Bibles and the display options. Run.sh's Xvfb has two screens: screen 0 is the
 ''' control window, screen 1 the front of house.
 ''' </summary>

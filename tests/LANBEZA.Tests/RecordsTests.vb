@@ -2,7 +2,7 @@ Imports System.IO
 Imports LANBEZA
 
 ''' <summary>
-''' Issue 3, record pieces and database: the schema and default data of a new database, file
+''' Record pieces and database: the schema and default data of a new database, file
 ''' attachments (clsFile), groups (clsGrouping), the list controls of the main window, and
 ''' File &gt; New Database / Open with the recent files list.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports LANBEZA
 
 ''' <summary>
-''' Issue 5: the song jobs through the song form and the program's own song classes, on the
+''' The song jobs through the song form and the program's own song classes, on the
 ''' database StartProgram makes. Modal windows are answered from a timer, as a user would.
 ''' </summary>
 <Collection("LANBEZA")>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports LANBEZA
 
 ''' <summary>
-''' Issue: LANBEZA compiles and starts. The start on a clean machine and again on the same data.
+''' LANBEZA compiles and starts. The start on a clean machine and again on the same data.
 ''' </summary>
 <Collection("LANBEZA")>
 Public Class StartTests
