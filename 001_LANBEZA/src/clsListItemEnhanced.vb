@@ -132,7 +132,7 @@ Public Class clsListItemEnhanced
         ByVal pstrDisplay As String, _
             ByVal pstrValue As String, _
             ByVal pintID As Integer, _
-            ByVal pintIDType As String, _
+            ByVal pstrIDType As String, _
             ByVal pstrFile As String, _
             ByVal pstrPath As String, _
             ByVal pintStart As Integer, _
@@ -144,7 +144,7 @@ Public Class clsListItemEnhanced
         MyBase.New(pstrDisplay, pstrValue)
         mblnEnhanced = pblnEnhanced 'must come first or anomalies!
         mintID = pintID
-        mstrIDType = pintIDType
+        mstrIDType = pstrIDType
         mstrFile = pstrFile
         mstrPath = pstrPath
         mintStart = pintStart

@@ -472,7 +472,7 @@ Public Class clsSyncSong
       ' Returns: True if successful save
       ' **************************************************************
       Dim mblnOK As Boolean
-      Dim mstrField As String
+      Dim strField As String
       Dim mstrFiles As String
       Dim mstrGroups As String
       Dim marrTemp() As String
@@ -504,25 +504,25 @@ Public Class clsSyncSong
          Source = LeftStr(GetItemData(pstrData, "<source>"), 50)
          SourceNumber = ValInt(GetItemData(pstrData, "<songNumber>"))
 
-         mstrField = GetItemData(pstrData, "<themes>")
-         If mstrField.Contains("<theme>") Then
+         strField = GetItemData(pstrData, "<themes>")
+         If strField.Contains("<theme>") Then
             ' The item tags are removed and their contents run together. ExtraTrim then tidies the
             ' result.
-            mstrField = mstrField.Replace("<theme>", "")
-            mstrField = mstrField.Replace("</theme>", "")
+            strField = strField.Replace("<theme>", "")
+            strField = strField.Replace("</theme>", "")
          End If
-         If CheckArrayLength(mstrField, 50) Then
-            Themes = ExtraTrim(mstrField.ToString)
+         If CheckArrayLength(strField, 50) Then
+            Themes = ExtraTrim(strField.ToString)
          End If
 
          OverheadNumber = ValInt(GetItemData(pstrData, "<overheadNumber>"))
 
-         mstrField = GetItemData(pstrData, "<notes>").ToString
-         If mstrField.Contains("<line>") Then
-            mstrField = mstrField.Replace("<line>", "")
-            mstrField = mstrField.Replace("</line>", "")
+         strField = GetItemData(pstrData, "<notes>").ToString
+         If strField.Contains("<line>") Then
+            strField = strField.Replace("<line>", "")
+            strField = strField.Replace("</line>", "")
          End If
-         Notes = ExtraTrim(mstrField)
+         Notes = ExtraTrim(strField)
 
          Arranged = LeftStr(GetItemData(pstrData, "<arranged>"), 100)
          CCLINumber = ValInt(GetItemData(pstrData, "<CCLINumber>"))
@@ -536,21 +536,21 @@ Public Class clsSyncSong
          Timing = LeftStr(GetItemData(pstrData, "<timing>"), 8)
          If pstrData.Contains("<transpose>") Then Transpose = ValInt(GetItemData(pstrData, "<transpose>"))
          If pstrData.Contains("<chords>") Then
-            mstrField = GetItemData(pstrData, "<chords>")
+            strField = GetItemData(pstrData, "<chords>")
 
-            If mstrField.Contains("<line>") Then
-               mstrField = mstrField.Replace("<line>", "")
-               mstrField = mstrField.Replace("</line>", "")
+            If strField.Contains("<line>") Then
+               strField = strField.Replace("<line>", "")
+               strField = strField.Replace("</line>", "")
             End If
-            Chords = ExtraTrim(mstrField)
+            Chords = ExtraTrim(strField)
          End If
 
-         mstrField = GetItemData(pstrData, "<words>")
-         If mstrField.Contains("<line>") Then
-            mstrField = mstrField.Replace("<line>", "")
-            mstrField = mstrField.Replace("</line>", "")
+         strField = GetItemData(pstrData, "<words>")
+         If strField.Contains("<line>") Then
+            strField = strField.Replace("<line>", "")
+            strField = strField.Replace("</line>", "")
          End If
-         Words = ExtraTrim(mstrField)
+         Words = ExtraTrim(strField)
 
          BackgroundImages = GetItemData(pstrData, "<backgroundImages>")
 

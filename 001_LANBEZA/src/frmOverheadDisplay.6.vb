@@ -239,16 +239,16 @@ Partial Public Class frmOverheadDisplay
         ' Store the index in the tag and the media string
         If psMedia <> "" AndAlso psMedia.Contains("|") Then
             mnuMediaPopup.Tag = pintIndex.ToString & "," & psMedia
-            Dim pszItems() As String = psMedia.Split("|")
+            Dim astrItems() As String = psMedia.Split("|")
             ' Set the menu item details
-            Dim pstrStart As String = pszItems(1)
-            Dim pstrEnd As String = pszItems(2)
-            Dim pstrVolume As String = INIFile.OHD.MediaVolume.ToString
+            Dim strStart As String = astrItems(1)
+            Dim strEnd As String = astrItems(2)
+            Dim strVolume As String = INIFile.OHD.MediaVolume.ToString
             ' With only three fields the stored default volume is shown.
-            If pszItems.Length > 3 Then pstrVolume = pszItems(3)
-            mnuMediaPopupStart.Text = "Start point: " & IIf(pstrStart = "0", "From beginning", pstrStart & " secs").ToString
-            mnuMediaPopupEnd.Text = "End point: " & IIf(pstrEnd = "0", "End of file", pstrEnd & " secs").ToString
-            mnuMediaPopupVolume.Text = "Volume: " & pstrVolume
+            If astrItems.Length > 3 Then strVolume = astrItems(3)
+            mnuMediaPopupStart.Text = "Start point: " & IIf(strStart = "0", "From beginning", strStart & " secs").ToString
+            mnuMediaPopupEnd.Text = "End point: " & IIf(strEnd = "0", "End of file", strEnd & " secs").ToString
+            mnuMediaPopupVolume.Text = "Volume: " & strVolume
         End If
     End Sub
 
@@ -819,7 +819,7 @@ Partial Public Class frmOverheadDisplay
         Me.ShowMediaControls()
     End Sub
 
-    Private Sub cmdShowMediaThumbail_Click(sender As Object, e As EventArgs) Handles cmdShowMediaThumbnail.Click
+    Private Sub cmdShowMediaThumbnail_Click(sender As Object, e As EventArgs) Handles cmdShowMediaThumbnail.Click
         ' Toggle media thumbnail setting
         INIFile.MediaThumbnail = Not INIFile.MediaThumbnail
         CType(sender, ToolStripButton).Checked = INIFile.MediaThumbnail
