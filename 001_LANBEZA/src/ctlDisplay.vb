@@ -273,8 +273,8 @@ Public Class ctlDisplay
                 Exit Sub
             End If
         End If
-        Dim iChrPxlCal As Single
-        Dim pintFontSize As Single
+        Dim sngPixelScale As Single
+        Dim sngFontSize As Single
         Dim pintLyricPxlSize As Integer
         Dim pfonLyrics As Font = Nothing
         Dim intMinFromTop As Integer
@@ -317,10 +317,10 @@ Public Class ctlDisplay
             mtINI.OHD.BGImage = pstrBackgroundImage
         End If
 
-        iChrPxlCal = 1
+        sngPixelScale = 1
         If mintDisplayType = DisplayTypes.Sample Then
-            iChrPxlCal = 0.24
-            OutlineWidth = CInt(33 * iChrPxlCal)
+            sngPixelScale = 0.24
+            OutlineWidth = CInt(33 * sngPixelScale)
             pintAnimateLines = 1
         End If
         Dim sFontCp As String = mtINI.OHD.Fonts("Copyright").GetFontName
@@ -340,7 +340,7 @@ Public Class ctlDisplay
         Dim FntObjAuthor As clsSettings.clsFontInfo = mtINI.OHD.Fonts("Author")
         Dim iCopy As FontStyle = CheckFontCapabilities(sFontCp, CType(FontStyle.Bold Or 'Always bold!
                                     CInt(IIf(mtINI.OHD.Fonts("Copyright").GetItalic, FontStyle.Italic, 0)), FontStyle))
-        Dim iCWFS As FontStyle
+        Dim fsContent As FontStyle
 
         Dim pblnGetCWTitles As Boolean = False
         If mcSong.DisplayingBible Then
@@ -353,7 +353,7 @@ Public Class ctlDisplay
                                        CInt(IIf(mtINI.OHD.Fonts("Bible.Version").GetItalic, FontStyle.Italic, 0)), FontStyle))
             FntObjAuthor = mtINI.OHD.Fonts("Bible.Version")
             Dim sFontContent As String = mtINI.OHD.Fonts("Bible").GetFontName
-            iCWFS = CheckFontCapabilities(sFontContent, CType(FontStyle.Bold Or 'Always bold!
+            fsContent = CheckFontCapabilities(sFontContent, CType(FontStyle.Bold Or 'Always bold!
                                        CInt(IIf(mtINI.OHD.Fonts("Bible").GetItalic, FontStyle.Italic, 0)), FontStyle))
         End If
 
@@ -381,7 +381,7 @@ Public Class ctlDisplay
                 FntObjAuthor = mcMsg.FontSubtitle
             End If
             Dim sFontContent As String = mcMsg.FontContent.GetFontName
-            iCWFS = CheckFontCapabilities(sFontContent, CType(FontStyle.Bold Or 'Always bold!
+            fsContent = CheckFontCapabilities(sFontContent, CType(FontStyle.Bold Or 'Always bold!
                                        CInt(IIf(mcMsg.FontContent.GetItalic, FontStyle.Italic, 0)), FontStyle))
         End If
         Dim LngBackColour As Integer
@@ -601,23 +601,23 @@ Public Class ctlDisplay
                             GoTo SkipCopyright
                         Case CopyrightDisplay.BottomAllSlides
                             '  Set the font size and check that it is not too much
-                            pintFontSize = 14.0! * iChrPxlCal
+                            sngFontSize = 14.0! * sngPixelScale
                             ' The size starts at 14 pt (scaled) and drops 1 pt at a time until the
                             ' text plus both outline margins fits the width. It stops at 6 pt even
                             ' if the text still does not fit.
-                            pfonLyrics = New Font(sFontCp, pintFontSize, iCopy)
+                            pfonLyrics = New Font(sFontCp, sngFontSize, iCopy)
                             ' Measure the string that we're displaying
                             ' If it fits into the pixel width then exit
                             While Not (gCanvas.MeasureString(pstrCopyright, pfonLyrics).Width + (OutlineWidth * 2) <= DisplayWidth())
                                 '    not the end of operations? Decrease the size and see if it fits
-                                pintFontSize = (pintFontSize - 1)
-                                pfonLyrics = New Font(sFontCp, pintFontSize, iCopy)
+                                sngFontSize = (sngFontSize - 1)
+                                pfonLyrics = New Font(sFontCp, sngFontSize, iCopy)
                                 ' If font size is less than 6.0 then stop the operations.
-                                If (pintFontSize <= 6.0!) Then
+                                If (sngFontSize <= 6.0!) Then
                                     Exit While
                                 End If
                             End While
-                            Using pfonCopy As New Font(sFontCp, pintFontSize, iCopy)
+                            Using pfonCopy As New Font(sFontCp, sngFontSize, iCopy)
                                 pintCHt = CInt(gCanvas.MeasureString(pstrCopyright, pfonCopy, DisplayWidth - OutlineWidth).Height) + 3 'measurement was a bit out
                                 If mtINI.OHD.FooterLine("Song") Then
                                     Using GBrush As Pen = New Pen(ColorTranslator.FromOle(mtINI.OHD.Colours("Lyrics")))
@@ -630,20 +630,20 @@ Public Class ctlDisplay
                             'Only display on last slide
                             If (((miCurrentSequence) = (mcSong.Sequence.Length - 1)) And (mcSong.DisplayOrder <> "")) Or (((miPage) = (mcSong.Verses.Length - 1)) And (mcSong.DisplayOrder = "")) Then
                                 '  Set the font size and check that it is not too much
-                                pintFontSize = mtINI.OHD.CopyrightOptions.MaxFontSize * iChrPxlCal
-                                pfonLyrics = New Font(sFontCp, pintFontSize, iCopy)
+                                sngFontSize = mtINI.OHD.CopyrightOptions.MaxFontSize * sngPixelScale
+                                pfonLyrics = New Font(sFontCp, sngFontSize, iCopy)
                                 'Get the font's width for the string
                                 ' If it fits into the pixel width then exit
                                 While Not (gCanvas.MeasureString(pstrCopyright, pfonLyrics).Width + (OutlineWidth * 2) <= DisplayWidth())
-                                    pintFontSize = (pintFontSize - 1)
-                                    pfonLyrics = New Font(sFontCp, pintFontSize, iCopy)
+                                    sngFontSize = (sngFontSize - 1)
+                                    pfonLyrics = New Font(sFontCp, sngFontSize, iCopy)
                                     ' Stop at the minimum font size
-                                    If (pintFontSize <= mtINI.OHD.CopyrightOptions.MinFontSize) Then
+                                    If (sngFontSize <= mtINI.OHD.CopyrightOptions.MinFontSize) Then
                                         Exit While
                                     End If
                                 End While
-                                pintCHt = CInt(gCanvas.MeasureString(pstrCopyright, New Font(sFontCp, pintFontSize, iCopy), DisplayWidth - OutlineWidth).Height)
-                                DrawText(gCanvas, pstrCopyright, New Font(sFontCp, pintFontSize, iCopy), mtINI.OHD.Colours("Copyright"), OutlineWidth, Me.Bounds.Height - (pintCHt + 2), DisplayWidth - (OutlineWidth * 2), pintCHt, pTSF, IIf(blnOutline, True, mtINI.OHD.Fonts("Copyright").GetOutline), mtINI.OHD.Fonts("Copyright").GetShadow)
+                                pintCHt = CInt(gCanvas.MeasureString(pstrCopyright, New Font(sFontCp, sngFontSize, iCopy), DisplayWidth - OutlineWidth).Height)
+                                DrawText(gCanvas, pstrCopyright, New Font(sFontCp, sngFontSize, iCopy), mtINI.OHD.Colours("Copyright"), OutlineWidth, Me.Bounds.Height - (pintCHt + 2), DisplayWidth - (OutlineWidth * 2), pintCHt, pTSF, IIf(blnOutline, True, mtINI.OHD.Fonts("Copyright").GetOutline), mtINI.OHD.Fonts("Copyright").GetShadow)
                             End If
                     End Select
 SkipCopyright:
@@ -696,7 +696,7 @@ SkipCopyright:
                 ' only).
                 If (Not mcSong.DisplayingBible And Not mcSong.DisplayingCustom And (mtINI.OHD.TitleDisplay = "On" Or (mtINI.OHD.TitleDisplay = "First" And pblnGetCWTitles))) Or
                     (mcSong.DisplayingBible) Or (mcSong.DisplayingCustom And mcSong.Title.Trim <> "") Then
-                    '  What we do here is set the pintFontSize to the minimum setting, then see how large we can go.
+                    '  What we do here is set the sngFontSize to the minimum setting, then see how large we can go.
                     Dim strTitle As String = mcSong.Title.Trim
                     ' For Bible pages the title is the per-page verse title, not the song title.
                     If mcSong.DisplayingBible Then
@@ -704,17 +704,17 @@ SkipCopyright:
                     End If
                     ' The title grows in 2 pt steps from TitleMinFontSize until it overflows the
                     ' width or reaches TitleMaxFontSize. It then steps back 2 pt.
-                    pfonLyrics = New Font(sFontTitle, mtINI.OHD.TitleMinFontSize * iChrPxlCal, iTitle)
+                    pfonLyrics = New Font(sFontTitle, mtINI.OHD.TitleMinFontSize * sngPixelScale, iTitle)
                     'get the actual size of the string and see how big we can go - in 2 point increments.
                     While Not (gCanvas.MeasureString(strTitle, pfonLyrics).Width + (OutlineWidth * 2) > DisplayWidth())
-                        pfonLyrics = New Font(sFontTitle, pfonLyrics.SizeInPoints + (2 * iChrPxlCal), iTitle)
-                        If (pfonLyrics.SizeInPoints >= (mtINI.OHD.TitleMaxFontSize * iChrPxlCal)) Then
+                        pfonLyrics = New Font(sFontTitle, pfonLyrics.SizeInPoints + (2 * sngPixelScale), iTitle)
+                        If (pfonLyrics.SizeInPoints >= (mtINI.OHD.TitleMaxFontSize * sngPixelScale)) Then
                             Exit While
                         End If
                     End While
                     ' Then drop down by 2 points to make sure that we're not
                     ' too large for the display area.
-                    pfonLyrics = New Font(sFontTitle, (pfonLyrics.SizeInPoints - (2 * iChrPxlCal)), iTitle)
+                    pfonLyrics = New Font(sFontTitle, (pfonLyrics.SizeInPoints - (2 * sngPixelScale)), iTitle)
                     DrawText(gCanvas, strTitle, pfonLyrics, Titlecolour, OutlineWidth, intMinFromTop, DisplayWidth - (OutlineWidth * 2), pfonLyrics.Height, pTSF, IIf(blnOutline, True, FntObjTitle.GetOutline), FntObjTitle.GetShadow)
                     ' Each title or author row pushes intMinFromTop down by the height of one
                     ' line, so the lyrics start below them.
@@ -724,7 +724,7 @@ SkipCopyright:
                 If (Not mcSong.DisplayingBible And Not mcSong.DisplayingCustom And (mtINI.OHD.AuthorDisplay = "On" Or (mtINI.OHD.AuthorDisplay = "First" And pblnGetCWTitles))) Or
                     (mcSong.DisplayingBible) Or (mcSong.DisplayingCustom And mcSong.DisplayAuthor <> "") Then
                     'do the same for the author 
-                    Using pfonAuthor As New Font(sFontAuthor, 14.0! * iChrPxlCal, iAuthor)
+                    Using pfonAuthor As New Font(sFontAuthor, 14.0! * sngPixelScale, iAuthor)
                         DrawText(gCanvas, mcSong.DisplayAuthor, pfonAuthor, Authorcolour, OutlineWidth, intMinFromTop, DisplayWidth - (OutlineWidth * 2), pfonAuthor.Height, pTSF, IIf(blnOutline, True, FntObjAuthor.GetOutline), FntObjAuthor.GetShadow)
                         intMinFromTop = intMinFromTop + CInt(gCanvas.MeasureString("X", pfonAuthor).Height)
                     End Using
@@ -749,7 +749,7 @@ SkipCopyright:
                 If mcSong.VerseLyricName(miPage) = pcLyric.Name Then
                     sFontLyrics = mtINI.OHD.Fonts(pcLyric.Name).GetFontName
                     pintLyricColour = mtINI.OHD.Colours(pcLyric.Name)
-                    iCWFS = CheckFontCapabilities(sFontLyrics, CType(FontStyle.Bold Or 'Always bold!
+                    fsContent = CheckFontCapabilities(sFontLyrics, CType(FontStyle.Bold Or 'Always bold!
                                        CInt(IIf(mtINI.OHD.Fonts(pcLyric.Name).GetItalic, FontStyle.Italic, 0)), FontStyle))
                     pblnLyricOutline = mtINI.OHD.Fonts(pcLyric.Name).GetOutline
                     pblnShadow = mtINI.OHD.Fonts(pcLyric.Name).GetShadow
@@ -768,47 +768,47 @@ SkipCopyright:
                 pintLyricColour = mcMsg.ColorContent
                 If mcMsg.FontContent.AllDefaults Then
                     sFontLyrics = mtINI.OHD.Fonts("CustomMessage").GetFontName
-                    iCWFS = CheckFontCapabilities(sFontLyrics, CType(FontStyle.Bold Or 'Always bold!
+                    fsContent = CheckFontCapabilities(sFontLyrics, CType(FontStyle.Bold Or 'Always bold!
                                        CInt(IIf(mtINI.OHD.Fonts("CustomMessage").GetItalic, FontStyle.Italic, 0)), FontStyle))
                     pblnLyricOutline = mtINI.OHD.Fonts("CustomMessage").GetOutline
                     pblnShadow = mtINI.OHD.Fonts("CustomMessage").GetShadow
                 Else
                     sFontLyrics = mcMsg.FontContent.GetFontName
-                    iCWFS = CheckFontCapabilities(sFontLyrics, CType(FontStyle.Bold Or 'Always bold!
+                    fsContent = CheckFontCapabilities(sFontLyrics, CType(FontStyle.Bold Or 'Always bold!
                                        CInt(IIf(mcMsg.FontContent.GetItalic, FontStyle.Italic, 0)), FontStyle))
                     pblnLyricOutline = mcMsg.FontContent.GetOutline
                     pblnShadow = mcMsg.FontContent.GetShadow
                 End If
             End If
-            '  What we do here is set the pintFontSize to the minimum setting, then see how large we can go.
-            '  iChrPxlCal is an adjust for low pixel settings.
+            '  What we do here is set the sngFontSize to the minimum setting, then see how large we can go.
+            '  sngPixelScale is an adjust for low pixel settings.
             If mtINI.OHD.MaxFontSize = mtINI.OHD.MinFontSize Then
                 ' Equal min and max sizes fix the lyric size. Otherwise it grows 1 pt at a time
                 ' from the minimum until one line overflows the width, then drops back 1 pt. A
                 ' MinFontSize of 0 starts the search at 1 pt.
-                pintFontSize = mtINI.OHD.MaxFontSize * iChrPxlCal
+                sngFontSize = mtINI.OHD.MaxFontSize * sngPixelScale
             Else
                 If mtINI.OHD.MinFontSize = 0 Then
-                    pintFontSize = 1
+                    sngFontSize = 1
                 Else
-                    pintFontSize = mtINI.OHD.MinFontSize * iChrPxlCal
+                    sngFontSize = mtINI.OHD.MinFontSize * sngPixelScale
                 End If
                 'get the actual size of the string and see how big we can go - in 1 point increments.
-                While Not (MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, pintFontSize, iCWFS).Width + OutlineWidth * 2 > DisplayWidth)
-                    pintFontSize = (pintFontSize + 1)
-                    If (pintFontSize >= ((mtINI.OHD.MaxFontSize * iChrPxlCal) + 1)) Then
+                While Not (MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, sngFontSize, fsContent).Width + OutlineWidth * 2 > DisplayWidth)
+                    sngFontSize = (sngFontSize + 1)
+                    If (sngFontSize >= ((mtINI.OHD.MaxFontSize * sngPixelScale) + 1)) Then
                         Exit While
                     End If
                 End While
                 ' Then drop down by 1 point to make sure that we're not too large
                 ' for the display area.
-                pintFontSize = pintFontSize - 1
+                sngFontSize = sngFontSize - 1
             End If
-            If pintFontSize <= 0 Then pintFontSize = 1
-            If MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, pintFontSize, iCWFS, DisplayWidth - (OutlineWidth * 2)).Height >= Me.Bounds.Height - (pintCHt + intMinFromTop) Then
-                While Not (MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, pintFontSize, iCWFS, DisplayWidth - (OutlineWidth * 2)).Height < Me.Bounds.Height - (pintCHt + intMinFromTop))
-                    If pintFontSize <= 1 Then Exit While
-                    pintFontSize = pintFontSize - 1
+            If sngFontSize <= 0 Then sngFontSize = 1
+            If MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, sngFontSize, fsContent, DisplayWidth - (OutlineWidth * 2)).Height >= Me.Bounds.Height - (pintCHt + intMinFromTop) Then
+                While Not (MeasureWithFont(gCanvas, mcSong.Verses(miPage), sFontLyrics, sngFontSize, fsContent, DisplayWidth - (OutlineWidth * 2)).Height < Me.Bounds.Height - (pintCHt + intMinFromTop))
+                    If sngFontSize <= 1 Then Exit While
+                    sngFontSize = sngFontSize - 1
                 End While
             End If
             '  Now, draw lyrics.
@@ -864,7 +864,7 @@ SkipCopyright:
                 pTSFLyrics.LineAlignment = StringAlignment.Far
             End If
 
-            pfonLyrics = New Font(sFontLyrics, pintFontSize, iCWFS)
+            pfonLyrics = New Font(sFontLyrics, sngFontSize, fsContent)
 
             ' animate lyrics if blnAnimate is true
             If mblnAnimate Then
@@ -888,7 +888,7 @@ SkipCopyright:
 
             If mtINI.OHD.CopyrightOptions.DisplayType = CopyrightDisplay.BottomLastSlide Then
                 If (((miCurrentSequence) = (mcSong.Sequence.Length - 1)) And (mcSong.DisplayOrder <> "")) Or (((miPage) = (mcSong.Verses.Length - 1)) And (mcSong.DisplayOrder = "")) Then
-                    Dim sngCopyFontSize As Single = mtINI.OHD.CopyrightOptions.MaxFontSize * iChrPxlCal
+                    Dim sngCopyFontSize As Single = mtINI.OHD.CopyrightOptions.MaxFontSize * sngPixelScale
                     Dim pfonLyrics1 As New Font(sFontCp, sngCopyFontSize, iCopy)
                     Dim SizeCorrect As Boolean = False
                     ' Measure the string that we're displaying
@@ -918,12 +918,12 @@ SkipCopyright:
                     Case Is = CopyrightDisplay.BottomLastSlide 'This is because the cth is already done above
                     Case Else
                         Dim sWidthCCLI As Single
-                        Using pfonCCLI As New Font(sFontLyrics, 12.0! * iChrPxlCal, iCWFS)
+                        Using pfonCCLI As New Font(sFontLyrics, 12.0! * sngPixelScale, fsContent)
                             sWidthCCLI = gCanvas.MeasureString("E", pfonCCLI, DisplayWidth).Height
                         End Using
                         'Draw 'E' so they don't forget to renew ccli!!
                         If ((((miCurrentSequence) = (mcSong.Sequence.Length - 1)) And (mcSong.DisplayOrder <> "")) Or (((miPage) = (mcSong.Verses.Length - 1)) And (mcSong.DisplayOrder = ""))) Then
-                            pfonLyrics = New Font(sFontLyrics, 12.0! * iChrPxlCal, iCopy)
+                            pfonLyrics = New Font(sFontLyrics, 12.0! * sngPixelScale, iCopy)
                             DrawText(gCanvas, "E", pfonLyrics, mtINI.OHD.Colours("Lyrics"), (DisplayWidth() - OutlineWidth) - CInt(gCanvas.MeasureString("E", pfonLyrics).Width), (Me.Bounds.Height - pintCHt) - CInt(sWidthCCLI) - 2, CInt(gCanvas.MeasureString("E", pfonLyrics).Width), pfonLyrics.Height, Nothing, IIf(blnOutline, True, mtINI.OHD.Fonts("Copyright").GetOutline), mtINI.OHD.Fonts("Copyright").GetShadow)
                         End If
                 End Select
