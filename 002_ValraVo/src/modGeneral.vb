@@ -13,30 +13,30 @@ Module modGeneral
     End Function
 
     Public Function ValInt(ByVal pstrText As String) As Integer
-        Dim val As Integer
+        Dim intValue As Integer
         ' The leading run kept by TrimCharacters may hold a decimal separator, so "12.5" fails to
         ' parse and gives 0, while "12px" gives 12.
-        If Integer.TryParse(TrimCharacters(pstrText), val) = False Then val = 0
-        Return val
+        If Integer.TryParse(TrimCharacters(pstrText), intValue) = False Then intValue = 0
+        Return intValue
     End Function
 
     Public Function TrimCharacters(ByVal pstrText As String) As String
 
-        Dim myText As String = pstrText
+        Dim strText As String = pstrText
 
-        Dim loacT As Integer
+        Dim intPos As Integer
         Dim breakAt As Integer = -1
-        For loacT = 0 To myText.Length - 1
-            If ("-0123456789" & Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator).Contains(myText(loacT).ToString) = False Then
-                breakAt = loacT
+        For intPos = 0 To strText.Length - 1
+            If ("-0123456789" & Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator).Contains(strText(intPos).ToString) = False Then
+                breakAt = intPos
                 Exit For
             End If
-        Next loacT
+        Next intPos
         If breakAt <> -1 Then
-            myText = pstrText.Substring(0, breakAt)
+            strText = pstrText.Substring(0, breakAt)
         End If
 
-        Return myText
+        Return strText
     End Function
 
 
