@@ -62,7 +62,7 @@ Public Class clsImportContactCSV
                     cImport.Phone = ImportDefinition.RawTable.Rows(lngIndex)("Phone").ToString.Trim
                 End If
 
-                'Issue 9674 Grab the mobile number
+                'Grab the mobile number
                 If Not ImportDefinition.RawTable.Columns.Item("Mobile") Is Nothing Then
                     cImport.Mobile = ImportDefinition.RawTable.Rows(lngIndex)("Mobile").ToString.Trim
                 End If

@@ -189,7 +189,7 @@ Partial Public Class frmOverheadOptions
         End If
     End Sub
 
-    Private Sub frmOverheadOptionsAlt_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub frmOverheadOptions_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         ' Ctrl+1 to Ctrl+7 pick the preview type in the order of the option buttons. Checking one
         ' raises DisplayType_CheckedChanged, which redraws the preview.
         If e.Control Then
