@@ -11,7 +11,7 @@ Imports System.Data.SQLite
 Public Class frmListMaintenance
 
     ''' <summary>
-    ''' Grouping lists are opened with 5 + the section's ListTypes value (frmMDIMain.2.vb), so 6 is
+    ''' Grouping lists are opened with 5 + the section's ListTypes value (frmMDIMain.FileAdminHelpMenus.vb), so 6 is
     ''' song groups and 9 resource groups.
     ''' </summary>
     Private Const GROUP_OFFSET As Integer = 5
