@@ -125,11 +125,12 @@ Friend Module Dialogs
     ''' <summary>
     ''' Runs a job while a timer answers what it opens: a message box (its text added to
     ''' plstMessages) with Yes or OK, a file dialog with pstrFile, any other dialog through pfnForm
-    ''' (True once handled). After 60 seconds every dialog is cancelled, so that a test never hangs.
+    ''' (True once handled). After 180 seconds every dialog is cancelled, so that a test never hangs (a whole-Bible import
+    ''' alone takes close to a minute on a loaded machine).
     ''' </summary>
     Friend Sub Answering(ByVal pAction As Action, ByVal pstrFile As String, ByVal pfnForm As Func(Of Form, Boolean), ByVal plstMessages As List(Of String))
         Dim lstDone As New List(Of Form)
-        Dim datGiveUp As Date = Now.AddSeconds(60)
+        Dim datGiveUp As Date = Now.AddSeconds(180)
         Dim tmrAnswer As New Timer With {.Interval = 150}
         AddHandler tmrAnswer.Tick,
             Sub()
