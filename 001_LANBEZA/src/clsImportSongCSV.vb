@@ -201,9 +201,7 @@ Public Class clsImportSongCSV
     Private Function CellToInteger(pstrValue As String, pintCurrent As Integer) As Integer
         Try
             Return CType(pstrValue, Integer)
-        Catch ex As InvalidCastException
-            Return pintCurrent
-        Catch ex As OverflowException
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
             Return pintCurrent
         End Try
     End Function

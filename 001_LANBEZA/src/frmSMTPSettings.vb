@@ -23,10 +23,7 @@ Public Class frmSMTPSettings
         Try
             port = CInt(Me.txtPort.Text)
             maxRecipients = CInt(Me.txtMaxRecipients.Text)
-        Catch ex As InvalidCastException
-            MessageBox.Show("Port and max recipients must be numbers.", "SMTP Settings", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
-        Catch ex As OverflowException
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
             MessageBox.Show("Port and max recipients must be numbers.", "SMTP Settings", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End Try
