@@ -51,11 +51,7 @@ Partial Public Class frmMDIMain
 
     Public ReadOnly Property IsThumbnailPreloadRunning() As Boolean
         Get
-            If gthrThumbnails.IsAlive Then
-                Return True
-            Else
-                Return False
-            End If
+            Return gthrThumbnails.IsAlive
         End Get
     End Property
 
