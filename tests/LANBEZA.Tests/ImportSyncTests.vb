@@ -371,19 +371,13 @@ Public Class ImportSyncTests
             ' the listing takes both files; each lacks a column that only the listing checks for
             Dim strFile As String = Path.Combine(strFolder, "contacts.csv")
             File.WriteAllText(strFile, "Surname" & vbCrLf & "Onlysurname" & vbCrLf)
-            Dim objDef As New clsCSVDef With {.ImportType = "Contacts", .Separator = ",", .FirstLineColumns = True, .Filename = strFile}
-            objDef.Definitions.Add(New clsCSVDef.ColumnDef With {.SourceColumn = "Surname", .DestinationColumn = "Surname", .DestinationColumnLabel = "Surname", .DestinationColumnType = "VARCHAR,150"})
-            objDef.ImportData()
+            Dim objDef As clsCSVDef = ReadCsv("Contacts", strFile, {({"Surname", "VARCHAR,150"})})
             With New clsImportContactCSV : .AutoRun = True : .PassControl(objDef, strFile) : End With
             Assert.Equal("1", ReturnKeyValue("select count(*) from Contacts where Surname = 'Onlysurname'"))
 
             strFile = Path.Combine(strFolder, "meetings.csv")
             File.WriteAllText(strFile, "MeetingDate,Description" & vbCrLf & "2026-05-03,Typeless meeting" & vbCrLf)
-            objDef = New clsCSVDef With {.ImportType = "Meetings", .Separator = ",", .FirstLineColumns = True, .Filename = strFile}
-            For Each astrCol In {({"MeetingDate", "DATE"}), ({"Description", "VARCHAR,150"})}
-                objDef.Definitions.Add(New clsCSVDef.ColumnDef With {.SourceColumn = astrCol(0), .DestinationColumn = astrCol(0), .DestinationColumnLabel = astrCol(0), .DestinationColumnType = astrCol(1)})
-            Next
-            objDef.ImportData()
+            objDef = ReadCsv("Meetings", strFile, {({"MeetingDate", "DATE"}), ({"Description", "VARCHAR,150"})})
             With New clsImportMeetingCSV : .AutoRun = True : .PassControl(objDef, strFile) : End With
             Assert.Equal("1", ReturnKeyValue("select count(*) from Meetings where Description = 'Typeless meeting'"))
         Finally
@@ -406,11 +400,7 @@ Public Class ImportSyncTests
                                  New With {.Type = "Resources", .Columns = {({"Description", "VARCHAR,500"}), ({"Cost", "DECIMAL,15,2"}), ({"Copies", "INTEGER"})}, .Lines = "Description,Cost,Copies" & vbCrLf & "Full Projector,9.5,2" & vbCrLf & "Short Projector" & vbCrLf}}
                 Dim strFile As String = Path.Combine(strFolder, objCase.Type & ".csv")
                 File.WriteAllText(strFile, objCase.Lines)
-                Dim objDef As New clsCSVDef With {.ImportType = objCase.Type, .Separator = ",", .FirstLineColumns = True, .Filename = strFile}
-                For Each astrCol In objCase.Columns
-                    objDef.Definitions.Add(New clsCSVDef.ColumnDef With {.SourceColumn = astrCol(0), .DestinationColumn = astrCol(0), .DestinationColumnLabel = astrCol(0), .DestinationColumnType = astrCol(1)})
-                Next
-                objDef.ImportData()
+                Dim objDef As clsCSVDef = ReadCsv(objCase.Type, strFile, objCase.Columns)
                 If objCase.Type = "Songs" Then
                     Dim objImport As New clsImportSongCSV With {.AutoRun = True}
                     SetPrivate(objImport, "ImportDefinition", objDef)
@@ -685,4 +675,15 @@ Public Class ImportSyncTests
             CloseProgram()
         End Try
     End Sub
+
+    ''' <summary>Reads a comma-separated file with a header line through the program's own definition,
+    ''' each column (name, type) imported under its own name.</summary>
+    Private Function ReadCsv(ByVal pstrType As String, ByVal pstrFile As String, ByVal paColumns As String()()) As clsCSVDef
+        Dim objDef As New clsCSVDef With {.ImportType = pstrType, .Separator = ",", .FirstLineColumns = True, .Filename = pstrFile}
+        For Each astrCol In paColumns
+            objDef.Definitions.Add(New clsCSVDef.ColumnDef With {.SourceColumn = astrCol(0), .DestinationColumn = astrCol(0), .DestinationColumnLabel = astrCol(0), .DestinationColumnType = astrCol(1)})
+        Next
+        objDef.ImportData()
+        Return objDef
+    End Function
 End Class
