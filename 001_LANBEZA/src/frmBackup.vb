@@ -125,6 +125,7 @@ Public Class frmBackup
                     MessageBox.Show("Backup completed successfully.", "Success", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Catch ex As Exception
                     MessageBox.Show("An error occurred while creating the backup." & Environment.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    DBConnect(True)
                 End Try
 
                 ' Runs after success and failure alike.

@@ -169,6 +169,27 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub BackupThatFailsStillLeavesTheDatabaseOpen()
+        StartProgram()
+        Try
+            Dim strImage As String = Path.Combine(INIFile.ImagePath, "gone.png")
+            File.WriteAllText(strImage, "")
+            ' The image leaves its folder while the window lists it, so the backup fails.
+            Answering(Sub() MainForm.mnuFileDataBackup.PerformClick(), Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".bak"),
+                      Function(f)
+                          If Not TypeOf f Is frmBackup Then Return False
+                          File.Delete(strImage)
+                          f.BeginInvoke(Sub() CType(f, frmBackup).cmdOK.PerformClick())
+                          Return True
+                      End Function)
+            Assert.StartsWith("An error occurred while creating the backup.", mlstMessages.Single())
+            Assert.NotNull(modDB.ConnectionObject)
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SqlConsoleAsksToSaveOnCloseAndRunsTheStatementsOpenedFromTheFile()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), "lanbeza-query-" & Guid.NewGuid.ToString("N") & ".sql")
         StartProgram(pblnShowMain:=False)
