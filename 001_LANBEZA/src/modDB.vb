@@ -147,8 +147,8 @@ Module modDB
         Select Case pblnConnect
             Case True
                 DBConnect = True
-                gblnDBReadOnly = False
                 If mconDB Is Nothing Then
+                    gblnDBReadOnly = False
                     If File.Exists(Path.Combine(gstrDBPath, gstrDBName)) Then
                         If (File.GetAttributes(Path.Combine(gstrDBPath, gstrDBName)) And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
                             Try
