@@ -16,14 +16,14 @@ Public Class frmLANBEZAUpdate
 
       'start download
       Try
-         mstrVersion = WC.DownloadString("http://www.updates-host.example/updates/version.txt").Trim
+         mstrVersion = WC.DownloadString("https://www.updates-host.example/updates/version.txt").Trim
       Catch
          DownloadFailed()
          Exit Sub
       End Try
       lblTitle.Text = "Downloading version " & mstrVersion & "..."
 
-      WC.DownloadFileAsync(New Uri("http://www.updates-host.example/" & mstrFile), Path.Combine(Path.GetTempPath(), mstrFile))
+      WC.DownloadFileAsync(New Uri("https://www.updates-host.example/" & mstrFile), Path.Combine(Path.GetTempPath(), mstrFile))
 
    End Sub
 
