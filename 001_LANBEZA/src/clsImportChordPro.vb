@@ -189,8 +189,9 @@ Public Class clsImportChordPro
 										' No chord end marker is naughty, but let's accommodate it
 										intEnd = strLine.Length - 1
 									End If
-									If intStart = -1 Then
-										' No chord start marker is naughty, but let's accommodate it
+									If intStart = -1 Or intStart > intEnd Then
+										' No chord start marker (or only one after the end marker) is
+										' naughty, but let's accommodate it
 										intStart = 0
 									End If
 
@@ -363,7 +364,7 @@ Public Class clsImportChordPro
 					' For each file found, check whether it contains a song...
 
 					' Open file
-					srStream = New StreamReader(strFileName)
+					srStream = New StreamReader(strFileName, TextEncoding)
 					strLine = ""
 
 					strTitle = ""
@@ -541,7 +542,7 @@ Public Class clsImportChordPro
 
 		' CRLF is replaced first so it becomes one marker rather than two. Lone CR and LF then get
 		' the same marker, so every line ending splits alike.
-		Dim strLines() As String = Regex.Split(File.ReadAllText(pstrFile).Replace(Environment.NewLine, "~~~").Replace(vbCr, "~~~").Replace(vbLf, "~~~").Replace("~~~", Environment.NewLine), Environment.NewLine)
+		Dim strLines() As String = Regex.Split(File.ReadAllText(pstrFile, TextEncoding).Replace(Environment.NewLine, "~~~").Replace(vbCr, "~~~").Replace(vbLf, "~~~").Replace("~~~", Environment.NewLine), Environment.NewLine)
 		Dim longLine As Integer
 
 		Dim blnIsMetadata As Boolean

@@ -262,6 +262,29 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub ChordProFileInTheChosenEncodingWithACloseBraceBeforeAnOpenOneIsImported()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("cpbrace")
+        Try
+            ' UTF-16 without a byte order mark: only the encoding chosen in the options reads it
+            INIFile.TextEncoding = "Unicode"
+            File.WriteAllText(Path.Combine(strFolder, "a.chopro"), "{title: Café Song}" & vbLf & "Café [G]grace" & vbLf & "a}b[C]c" & vbLf, New Text.UnicodeEncoding(False, False))
+            Dim objList As New clsImportChordPro
+            SetPrivate(objList, "mstrPath", strFolder)
+            Dim lstItems As New CheckedListBox
+            objList.ListEntries(lstItems)
+            Assert.Equal("Café Song", CType(lstItems.Items(0), clsListItem).DisplayText)
+            With New clsImportChordPro : .AutoRun = True : .PassControl(strFolder) : End With
+            Assert.Equal("Café grace" & Environment.NewLine & "bc", ReturnKeyValue("select Words from Songs where Title = 'Café Song'").Trim)
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PresenterTagLinesWithoutAValueDoNotStopTheImport()
         StartProgram()
         gblnSuppressMessages = True
