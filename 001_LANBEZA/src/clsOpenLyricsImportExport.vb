@@ -73,7 +73,7 @@ Public Class clsOpenLyricsImportExport
             If strXMLLine.ToLower.Contains("<tempo") Then m_objSong.Tempo = GetItemContent(strXMLLine, "tempo")
 
             'KeySignature
-            If strXMLLine.ToLower.Contains("<key") Then m_objSong.KeySignature = GetItemData(strXMLLine, "<key>")
+            If strXMLLine.ToLower.Contains("<key>") Then m_objSong.KeySignature = GetItemData(strXMLLine, "<key>")
 
             'Notes - Any unknown data incorporated into notes
             'released
@@ -357,7 +357,7 @@ Public Class clsOpenLyricsImportExport
             m_strTemp = m_strTemp.Replace("  ", " ")
 
             'Add v before verse number
-            strVersePrefixs = m_strTemp.Split(" "c)
+            strVersePrefixs = m_strTemp.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
             For Progress = 0 To strVersePrefixs.Length - 1
                 ' Items not starting with c, p, e or b get back the "v" that import strips from
                 ' the order.

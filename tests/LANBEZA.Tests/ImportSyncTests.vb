@@ -285,6 +285,27 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub OpenLyricsExportOfAnOrderWithEmptyItemsIsReadBackWithItsKeyBeforeKeywords()
+        StartProgram()
+        gblnSuppressMessages = True
+        Dim strFolder As String = NewFolder("olorder")
+        Try
+            Dim objSong As New clsSong With {.Title = "Order Song", .Words = "Order line", .KeySignature = "G", .OHDOrder = "1,,,,,c,2,"}
+            Assert.True(objSong.SaveRecord())
+            Dim strXML As String = New clsOpenLyricsImportExport().XML(objSong.SongID, "")
+            Assert.Contains("<verseOrder>v1 c v2</verseOrder>", strXML)
+            ' keywords follow the key in the properties
+            File.WriteAllText(Path.Combine(strFolder, "order.xml"), strXML.Replace("<key>G</key>", "<key>G</key>" & vbLf & "<keywords>grace, order</keywords>").Replace("Order Song", "Order Song Again"))
+            With New clsImportOpenLyrics : .AutoRun = True : .PassControl(strFolder) : End With
+            Assert.Equal("G|1 c 2", ReturnKeyValue("select Signature || '|' || OHDOrder from Songs where Title = 'Order Song Again'"))
+        Finally
+            gblnSuppressMessages = False
+            CloseProgram()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PresenterTagLinesWithoutAValueDoNotStopTheImport()
         StartProgram()
         gblnSuppressMessages = True
