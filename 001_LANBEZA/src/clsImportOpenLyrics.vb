@@ -92,7 +92,7 @@ Public Class clsImportOpenLyrics
         For Each sFile In System.IO.Directory.GetFiles(mstrPath, "*.xml", SearchOption.TopDirectoryOnly)
             blnVersionCheck = False
             sTitle = ""
-            srReader = New StreamReader(sFile)
+            srReader = New StreamReader(sFile, TextEncoding)
             Do While Not srReader.EndOfStream
                 sText = srReader.ReadLine
                 If sText.Contains("version=") Then

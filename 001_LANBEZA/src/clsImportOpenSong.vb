@@ -376,7 +376,7 @@ Public Class clsImportOpenSong
 
         ' Only files with no extension in the chosen folder are read; subfolders are not searched.
         For Each strFile In Directory.GetFiles(mstrPath, "*", SearchOption.TopDirectoryOnly).Where(Function(strName) Path.GetExtension(strName) = "")
-            reader = New StreamReader(strFile)
+            reader = New StreamReader(strFile, TextEncoding)
             blnIsSongFile = False
 
             strLine = ""

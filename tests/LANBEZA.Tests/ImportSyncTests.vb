@@ -262,7 +262,7 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
-    Public Sub ChordProFileInTheChosenEncodingWithACloseBraceBeforeAnOpenOneIsImported()
+    Public Sub SongFilesInTheChosenEncodingAreListedAndAChordProCloseBraceBeforeAnOpenOneIsImported()
         StartProgram()
         gblnSuppressMessages = True
         Dim strFolder As String = NewFolder("cpbrace")
@@ -275,6 +275,14 @@ Public Class ImportSyncTests
             Dim lstItems As New CheckedListBox
             objList.ListEntries(lstItems)
             Assert.Equal("Café Song", CType(lstItems.Items(0), clsListItem).DisplayText)
+            File.WriteAllText(Path.Combine(strFolder, "b"), "<song>" & vbLf & "<title>Café OpenSong</title>" & vbLf & "</song>", New Text.UnicodeEncoding(False, False))
+            File.WriteAllText(Path.Combine(strFolder, "c.xml"), "<song version=""0.8"">" & vbLf & "<title>Café OpenLyrics</title>" & vbLf & "</song>", New Text.UnicodeEncoding(False, False))
+            For Each objImport As clsImportDefinition In {New clsImportOpenSong, New clsImportOpenLyrics}
+                SetPrivate(objImport, "mstrPath", strFolder)
+                lstItems.Items.Clear()
+                objImport.ListEntries(lstItems)
+                Assert.StartsWith("Café Open", CType(lstItems.Items(0), clsListItem).DisplayText)
+            Next
             With New clsImportChordPro : .AutoRun = True : .PassControl(strFolder) : End With
             Assert.Equal("Café grace" & Environment.NewLine & "bc", ReturnKeyValue("select Words from Songs where Title = 'Café Song'").Trim)
         Finally
