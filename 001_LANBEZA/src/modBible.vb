@@ -695,7 +695,13 @@ Module modBible
             'now know total possibilities, so run through entire array
             'and if the current value is "", swap with the neighbour and re-run
             'until all '"' are at the end
-            iEmpty = arVerseSelect.Length - 1
+            iEmpty = arVerseSelect.Length
+            ' The loop below stops before the last slot, so that slot's verse lookup is done here. A
+            ' last part left blank by a closing semicolon is not looked up, so it is no error.
+            If Not String.IsNullOrWhiteSpace(arVerseSelect(arVerseSelect.Length - 1)) AndAlso ProcessReference(arVerseSelect(arVerseSelect.Length - 1), True, False, "", False, True).Trim().Length = 0 Then
+                arVerseSelect(arVerseSelect.Length - 1) = ""
+                mblnErrors = True
+            End If
             Dim blnRepeat As Boolean
             Do
                 blnRepeat = False
@@ -727,9 +733,9 @@ Module modBible
                 End If
             Next i
 
-            ' The array is cut just before the first blank. When the first blank is the last slot,
-            ' or there is none, the length stays, so A,"",B ends as A,B,"".
-            If Not iEmpty = arVerseSelect.Length - 1 And Not iEmpty = 0 Then
+            ' The array is cut just before the first blank, so A,"",B ends as A,B. When there is
+            ' none, the length stays.
+            If Not iEmpty = arVerseSelect.Length And Not iEmpty = 0 Then
                 ReDim Preserve arVerseSelect(iEmpty - 1)
             End If
 

@@ -326,6 +326,16 @@ Public Class PresentationTests
             Assert.True(BiblesPresent)
             Assert.Equal("For God so loved the world, that he gave his one and only Son," & NL & "that whoever believes in him should not perish.",
                          ProcessReference("John 3:16", True, False, "WEB", False, True).Trim())
+            ' a missing verse in the last part of a reading is refused and left out
+            CurrentBible = "WEB"
+            Dim frmOHD As frmOverheadDisplay = OpenOperator()
+            frmOHD.txtBibleReference.Text = "John 3:16; John 3:99"
+            Using objAnswers As New DialogAnswerer("OK")
+                CallPrivate(frmOHD, "cmdBibleReference_Click", Nothing, Nothing)
+                Assert.Equal({"Reference Error"}, objAnswers.Titles)
+            End Using
+            Assert.Empty(frmOHD.lstOverheads.Items)
+            Assert.Equal({"John 3:16"}, ExtractReferences(frmOHD.txtBibleReference.Text))
         Finally
             CloseProgram()
         End Try
