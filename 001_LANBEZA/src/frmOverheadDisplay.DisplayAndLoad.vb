@@ -469,7 +469,7 @@ Partial Public Class frmOverheadDisplay
         If DisplayOne Is Nothing And Not DisplayTwo Is Nothing Then DisplayOne = DisplayTwo
         'Add the background image
         If frmMedia Is Nothing OrElse Not frmMedia.Visible Then
-            If DisplayOne.CtlDisplay1.BackgroundImage IsNot Nothing Then
+            If DisplayOne IsNot Nothing AndAlso DisplayOne.CtlDisplay1.BackgroundImage IsNot Nothing Then
                 bmBackgroundImage = New System.Drawing.Bitmap(DisplayOne.Bounds.Width, DisplayOne.Bounds.Height)
                 grpDrawing = Graphics.FromImage(bmBackgroundImage)
                 ' Letterbox or pillarbox to keep the display's aspect ratio. For example, a
@@ -507,7 +507,7 @@ Partial Public Class frmOverheadDisplay
         ' With no selected item (-1), the preview keeps only the cleared lyrics and the previous
         ' images.
         If Not mlngSelected = -1 Then
-            If lstOverheads.Items(mlngSelected).ToString <> mstrBlackPage And DisplayOne.rtfLyrics <> "" Then
+            If lstOverheads.Items(mlngSelected).ToString <> mstrBlackPage And DisplayOne IsNot Nothing AndAlso DisplayOne.rtfLyrics <> "" Then
                 rtfLyrics.Hide()
                 rtfLyrics.Clear()
                 rtfLyrics.Rtf = DisplayOne.rtfLyrics

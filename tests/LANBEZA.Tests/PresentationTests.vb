@@ -241,6 +241,31 @@ Public Class PresentationTests
     End Sub
 
     <Fact>
+    Public Sub MediaEntryWithNoDisplayScreenKeepsThePreviewDuringAndAfterTheClip()
+        StartProgram()
+        Try
+            Dim intSong As Integer = AddSong("After Clip", "After the clip")
+            Dim frmOHD As frmOverheadDisplay = OpenOperator()
+            ' screen 1 set to None: the clip plays, but no display window is made
+            CType(CallPrivate(frmOHD, "GetMonitorCombo", 1), ComboBox).SelectedIndex = 3
+            AddFileEntry(frmOHD, MakeWav(1))
+            frmOHD.ctlList.List.SelectedItem = frmOHD.ctlList.List.Items.Cast(Of clsListItem)().First(Function(i) i.IntegerValue = intSong)
+            CallPrivate(frmOHD, "cmdAddItem_Click", Nothing, Nothing)
+            frmOHD.lstOverheads.SelectedIndex = 0
+            frmOHD.cmdDisplay.PerformClick()
+            Dim frmPlayer As frmMedia = CType(GetPrivate(frmOHD, "_frmMedia"), frmMedia)
+            Assert.True(frmPlayer.Visible)
+            frmOHD.DisplayDouble()
+            Wait(4000, Function() Not frmPlayer.Visible)
+            Assert.False(frmPlayer.Visible)
+            frmOHD.DisplayDouble()
+            frmOHD.cmdStop.PerformClick()
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PowerPointEntryRunsItsSlideShowAndTheNextPageFollowsItsEnd()
         StartProgram()
         Try
