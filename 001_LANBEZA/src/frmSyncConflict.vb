@@ -564,6 +564,7 @@ Public Class frmSyncConflict
                         cRosterSync.LoadRecords(ResolutionInfo.SyncID)
 
                         grdData.Rows.Add("Roster name", cRoster.RosterName, cRosterSync.RosterName)
+                        grdData.Rows(grdData.Rows.Count - 1).Tag = AddUpdateSQL("RosterName")
 
                         'Now we have to merge the arrays so that they display the rosters in date and meeting type order
                         'The rosters are already in the correct sort order so just need to add to a secondary array
@@ -659,11 +660,12 @@ Public Class frmSyncConflict
                                 intIndexLoc += 1
                                 intIndexSync += 1
                             End If
-                            ' A local group dated before the current sync group has no partner, so
-                            ' it is shown against "(nothing)" and its Tag only deletes. Choosing
-                            ' the sync side removes that local group.
+                            ' A local group sorting before the current sync group (earlier date, or
+                            ' the same date and an earlier meeting type, as in the sort) has no
+                            ' partner, so it is shown against "(nothing)" and its Tag only deletes.
+                            ' Choosing the sync side removes that local group.
                             If (Not clsCompareLoc Is Nothing And clsCompareSync Is Nothing) _
-                                    OrElse (Not clsCompareLoc Is Nothing And Not clsCompareSync Is Nothing AndAlso clsCompareLoc.MeetingDate < clsCompareSync.MeetingDate) Then
+                                    OrElse (Not clsCompareLoc Is Nothing And Not clsCompareSync Is Nothing AndAlso (clsCompareLoc.MeetingDate < clsCompareSync.MeetingDate Or (clsCompareLoc.MeetingDate = clsCompareSync.MeetingDate And clsCompareLoc.MeetingType.CompareTo(clsCompareSync.MeetingType) < 0))) Then
                                 grdData.Rows.Add(clsCompareLoc.Title, clsCompareLoc.Content, "(nothing)")
                                 grdData.Rows(grdData.Rows.Count - 1).Tag = "delete from RosterItems where RosterID = " & ResolutionInfo.RecordID & " and MeetingDate = date('" & clsCompareLoc.MeetingDate.ToString("yyyy-MM-dd") & "') and MeetingTypeID = " & LookForMeetingType(clsCompareLoc.MeetingType).ToString & ";"
                                 'If the primary sync item doesn't have as many content items as the data store, move on
@@ -675,7 +677,7 @@ Public Class frmSyncConflict
                             ' sync groups 1 Mar and 8 Mar, give rows 1 Mar (both), 8 Mar (sync
                             ' only), 15 Mar (local only).
                             If (Not clsCompareSync Is Nothing And clsCompareLoc Is Nothing) _
-                                    OrElse (Not clsCompareSync Is Nothing And Not clsCompareLoc Is Nothing AndAlso clsCompareSync.MeetingDate < clsCompareLoc.MeetingDate) Then
+                                    OrElse (Not clsCompareSync Is Nothing And Not clsCompareLoc Is Nothing AndAlso (clsCompareSync.MeetingDate < clsCompareLoc.MeetingDate Or (clsCompareSync.MeetingDate = clsCompareLoc.MeetingDate And clsCompareSync.MeetingType.CompareTo(clsCompareLoc.MeetingType) < 0))) Then
                                 grdData.Rows.Add(clsCompareSync.Title, "(nothing)", clsCompareSync.Content)
                                 ' The local delete resolves the type name with LookForMeetingType.
                                 ' The sync filter uses LookForMeetingType_Sync, because

@@ -691,6 +691,72 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub RosterSyncConflictMergesTheSyncNameAndASameDayGroupUnderAnotherMeetingType()
+        StartProgram()
+        Dim strFolder As String = NewFolder("rostersync")
+        Dim strShared As String = Path.Combine(strFolder, "shared")
+        Directory.CreateDirectory(strShared)
+        Try
+            Dim intEvening As Integer = LookForMeetingType("Evening")
+            Dim intMorning As Integer = LookForMeetingType("Morning")
+            Dim objRoster As New clsRoster With {.RosterName = "Team"}
+            Assert.True(objRoster.SaveRecords())
+            Dim strA As String = Path.Combine(gstrDBPath, gstrDBName)
+            Assert.True(New modCreateDB.clsUpdateSyncDB().UpgradeDatabase(True, True, strShared, "baseline.db"))
+            UseDatabase(strA)
+            Dim strB As String = Path.Combine(strFolder, "b.db")
+            File.Copy(Path.Combine(strShared, "baseline.db"), strB)
+            Threading.Thread.Sleep(1100)
+
+            ' A renames the roster and gives it a morning group; B, on the same day, an evening group
+            Dim dteDay As New Date(2026, 3, 1)
+            Dim intRoster As Integer = objRoster.RosterID
+            objRoster = New clsRoster
+            objRoster.LoadRecords(intRoster)
+            objRoster.RosterName = "Team (A)"
+            objRoster.AddItem(dteDay, intMorning, "A group")
+            Assert.True(objRoster.SaveRecords())
+            Assert.True(Synchronise())
+            modDB.OverrideSyncFolder = strShared
+            UseDatabase(strB)
+            objRoster = New clsRoster
+            objRoster.LoadRecords(intRoster)
+            objRoster.RosterName = "Team (B)"
+            objRoster.AddItem(dteDay, intEvening, "B group")
+            Assert.True(objRoster.SaveRecords())
+
+            ' the user takes the sync side of every row that differs, then merges
+            Dim blnShown As Boolean = False
+            Dialogs.Answering(Sub() Assert.True(Synchronise()), "",
+                Function(frm)
+                    If Not TypeOf frm Is frmSyncConflict Then Return False
+                    Dim frmConflict As frmSyncConflict = CType(frm, frmSyncConflict)
+                    For Each drRow As DataGridViewRow In frmConflict.grdData.Rows
+                        CallPrivate(frmConflict, "grdData_CellClick", frmConflict.grdData, New DataGridViewCellEventArgs(2, drRow.Index))
+                    Next
+                    blnShown = True
+                    ' closed in any case, so that a failing merge fails the test rather than leaving it waiting
+                    frm.BeginInvoke(Sub()
+                                        Try
+                                            frmConflict.cmdChangeMerge.PerformClick()
+                                        Finally
+                                            frmConflict.Close()
+                                        End Try
+                                    End Sub)
+                    Return True
+                End Function, New List(Of String))
+            Assert.True(blnShown)
+            Assert.Equal("Team (A)", ReturnKeyValue("select RosterName from Rosters"))
+            Assert.Equal("Morning|A group", ReturnKeyValue("select group_concat(T.Description || '|' || I.GroupTitle) from RosterItems I join MeetingTypes T on T.ID = I.MeetingTypeID"))
+        Finally
+            modDB.OverrideSyncFolder = ""
+            CloseProgram()
+            System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PopularityReportCountsMeetingUseAndCcliResetZeroesTheCounters()
         StartProgram()
         Try
