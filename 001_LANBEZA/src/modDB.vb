@@ -1610,8 +1610,9 @@ Module modDB
             LookForItemType = CInt(rsType("ID"))
         Else
             Dim syn As New clsSync
-            DBExecute("insert into ItemTypes (Description" & syn.SaveNewRecordHeader & ") Values ('" & pstrType.Replace("'", "''") & "'" & syn.SaveNewRecordData(IDTypes.ItemType) & ")")
-            LookForItemType = LookForItemType(pstrType)
+            If DBExecute("insert into ItemTypes (Description" & syn.SaveNewRecordHeader & ") Values ('" & pstrType.Replace("'", "''") & "'" & syn.SaveNewRecordData(IDTypes.ItemType) & ")") <> 0 Then
+                LookForItemType = LookForItemType(pstrType)
+            End If
         End If
         rsType.Close()
 
@@ -1634,8 +1635,9 @@ Module modDB
         If rsType.Read Then
             LookForItemType_Sync = CInt(rsType("ID"))
         Else
-            DBExecute("insert into _sync_ItemTypes (Description) Values ('" & pstrType.Replace("'", "''") & "')")
-            LookForItemType_Sync = LookForItemType_Sync(pstrType)
+            If DBExecute("insert into _sync_ItemTypes (Description) Values ('" & pstrType.Replace("'", "''") & "')") <> 0 Then
+                LookForItemType_Sync = LookForItemType_Sync(pstrType)
+            End If
         End If
         rsType.Close()
 
@@ -1656,8 +1658,9 @@ Module modDB
             LookForMeetingType = CInt(rsMeetingType("ID"))
         Else
             Dim syn As New clsSync
-            DBExecute("insert into MeetingTypes (Description" & syn.SaveNewRecordHeader & ") Values ('" & pstrType.Replace("'", "''") & "'" & syn.SaveNewRecordData(IDTypes.MeetingType) & ")")
-            LookForMeetingType = LookForMeetingType(pstrType)
+            If DBExecute("insert into MeetingTypes (Description" & syn.SaveNewRecordHeader & ") Values ('" & pstrType.Replace("'", "''") & "'" & syn.SaveNewRecordData(IDTypes.MeetingType) & ")") <> 0 Then
+                LookForMeetingType = LookForMeetingType(pstrType)
+            End If
         End If
         rsMeetingType.Close()
 
@@ -1677,8 +1680,9 @@ Module modDB
         If rsMeetingType.Read Then
             LookForMeetingType_Sync = CInt(rsMeetingType("ID"))
         Else
-            DBExecute("insert into _sync_MeetingTypes (Description) Values ('" & pstrType.Replace("'", "''") & "')")
-            LookForMeetingType_Sync = LookForMeetingType_Sync(pstrType)
+            If DBExecute("insert into _sync_MeetingTypes (Description) Values ('" & pstrType.Replace("'", "''") & "')") <> 0 Then
+                LookForMeetingType_Sync = LookForMeetingType_Sync(pstrType)
+            End If
         End If
         rsMeetingType.Close()
 
@@ -1699,8 +1703,9 @@ Module modDB
             LookForRoleType = CInt(rsMeetingType("ID"))
         Else
             Dim sync As New clsSync
-            DBExecute("insert into RoleTypes (Description" & sync.SaveNewRecordHeader & ") Values ('" & pstrType.Replace("'", "''") & "'" & sync.SaveNewRecordData(IDTypes.RoleType) & ")")
-            LookForRoleType = LookForRoleType(pstrType)
+            If DBExecute("insert into RoleTypes (Description" & sync.SaveNewRecordHeader & ") Values ('" & pstrType.Replace("'", "''") & "'" & sync.SaveNewRecordData(IDTypes.RoleType) & ")") <> 0 Then
+                LookForRoleType = LookForRoleType(pstrType)
+            End If
         End If
         rsMeetingType.Close()
 
@@ -1720,8 +1725,9 @@ Module modDB
         If rsMeetingType.Read Then
             LookForRoleType_Sync = CInt(rsMeetingType("ID"))
         Else
-            DBExecute("insert into _sync_RoleTypes (Description) Values ('" & pstrType.Replace("'", "''") & "')")
-            LookForRoleType_Sync = LookForRoleType_Sync(pstrType)
+            If DBExecute("insert into _sync_RoleTypes (Description) Values ('" & pstrType.Replace("'", "''") & "')") <> 0 Then
+                LookForRoleType_Sync = LookForRoleType_Sync(pstrType)
+            End If
         End If
         rsMeetingType.Close()
 
@@ -1742,8 +1748,9 @@ Module modDB
             LookForResourceType = CInt(rsResourceType("ID"))
         Else
             Dim syn As New clsSync
-            DBExecute("insert into ResourceTypes (Description" & syn.SaveNewRecordHeader & ") Values ('" & pstrType.Replace("'", "''") & "'" & syn.SaveNewRecordData(IDTypes.ResourceType) & ")")
-            LookForResourceType = LookForResourceType(pstrType)
+            If DBExecute("insert into ResourceTypes (Description" & syn.SaveNewRecordHeader & ") Values ('" & pstrType.Replace("'", "''") & "'" & syn.SaveNewRecordData(IDTypes.ResourceType) & ")") <> 0 Then
+                LookForResourceType = LookForResourceType(pstrType)
+            End If
         End If
         rsResourceType.Close()
 
@@ -1763,8 +1770,9 @@ Module modDB
         If rsResourceType.Read Then
             LookForResourceType_Sync = CInt(rsResourceType("ID"))
         Else
-            DBExecute("insert into _sync_ResourceTypes (Description) Values ('" & pstrType.Replace("'", "''") & "')")
-            LookForResourceType_Sync = LookForResourceType_Sync(pstrType)
+            If DBExecute("insert into _sync_ResourceTypes (Description) Values ('" & pstrType.Replace("'", "''") & "')") <> 0 Then
+                LookForResourceType_Sync = LookForResourceType_Sync(pstrType)
+            End If
         End If
         rsResourceType.Close()
 
