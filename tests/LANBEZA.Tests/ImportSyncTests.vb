@@ -634,6 +634,17 @@ Public Class ImportSyncTests
         Return New clsSyncProcess().DoProcess()
     End Function
 
+    ''' <summary>Makes the open database a sync database with its baseline in the shared folder, and returns a second database copied from that baseline.</summary>
+    Private Shared Function MakeSyncCopy(ByVal pstrFolder As String, ByVal pstrShared As String) As String
+        Dim strA As String = Path.Combine(gstrDBPath, gstrDBName)
+        Assert.True(New modCreateDB.clsUpdateSyncDB().UpgradeDatabase(True, True, pstrShared, "baseline.db"))
+        UseDatabase(strA)
+        Dim strB As String = Path.Combine(pstrFolder, "b.db")
+        File.Copy(Path.Combine(pstrShared, "baseline.db"), strB)
+        Threading.Thread.Sleep(1100)
+        Return strB
+    End Function
+
     <Fact>
     Public Sub EditOnOneSyncDatabaseReachesItsCopyAndTheSyncFileConverts()
         StartProgram()
@@ -642,14 +653,9 @@ Public Class ImportSyncTests
         Directory.CreateDirectory(strShared)
         Try
             Dim intSong As Integer = AddSong("Sync Song")
-            Dim strA As String = Path.Combine(gstrDBPath, gstrDBName)
-            Assert.True(New modCreateDB.clsUpdateSyncDB().UpgradeDatabase(True, True, strShared, "baseline.db"))
-            UseDatabase(strA)
+            Dim strB As String = MakeSyncCopy(strFolder, strShared)
             Assert.True(INIFile.SyncDBSettings.SyncDB)
             Assert.Equal("0", ReturnKeyValue("select count(*) from Songs where ifnull(SyncID, '') = ''"))
-            Dim strB As String = Path.Combine(strFolder, "b.db")
-            File.Copy(Path.Combine(strShared, "baseline.db"), strB)
-            Threading.Thread.Sleep(1100)
 
             Dim objSong As New clsSong
             Assert.True(objSong.LoadRecord(intSong))
@@ -701,12 +707,7 @@ Public Class ImportSyncTests
             Dim intMorning As Integer = LookForMeetingType("Morning")
             Dim objRoster As New clsRoster With {.RosterName = "Team"}
             Assert.True(objRoster.SaveRecords())
-            Dim strA As String = Path.Combine(gstrDBPath, gstrDBName)
-            Assert.True(New modCreateDB.clsUpdateSyncDB().UpgradeDatabase(True, True, strShared, "baseline.db"))
-            UseDatabase(strA)
-            Dim strB As String = Path.Combine(strFolder, "b.db")
-            File.Copy(Path.Combine(strShared, "baseline.db"), strB)
-            Threading.Thread.Sleep(1100)
+            Dim strB As String = MakeSyncCopy(strFolder, strShared)
 
             ' A renames the roster and gives it a morning group; B, on the same day, an evening group
             Dim dteDay As New Date(2026, 3, 1)
