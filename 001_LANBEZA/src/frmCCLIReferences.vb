@@ -357,7 +357,7 @@ Public Class frmCCLIReferences
 
     Public Sub StartSearching()
 
-        ' These counters are reset per song. The result arrays are overwritten from index 0 as new
+        ' These counters are reset per search. The result arrays are overwritten from index 0 as new
         ' items arrive.
         mintItems = 0
         mintPagesFound = 0
@@ -454,8 +454,11 @@ Public Class frmCCLIReferences
         lblStatus.Text = "Extracting song information..."
 
         If mstrHTML.Contains("No Search Results") Then
-            ' With no results, try the next search type. If none remain, go on to the next song.
-            If NextSearchType() = False Then Processing()
+            ' With no results, try the next search type. If none remain, a run goes on to the next
+            ' song and a single review ends.
+            If NextSearchType() = False Then
+                If mblnSingle = True Then grdSongs.Enabled = True Else Processing()
+            End If
         Else
 
             If mstrHTML.Contains("<h4>Song Number</h4>") Then
@@ -505,7 +508,7 @@ Public Class frmCCLIReferences
                 intStart = 0
                 Do
                     intStart = strHTML.IndexOf("<div class=""songTitle"">", intStart, StringComparison.OrdinalIgnoreCase)
-                    If intStart > 0 Then
+                    If intStart >= 0 Then
                         '// Bump up array sizes
                         ReDim Preserve mstrTitle(mintItems)
                         ReDim Preserve mintID(mintItems)
@@ -596,6 +599,9 @@ Public Class frmCCLIReferences
 
         ' Only true after a CCLI-number search, which clears mblnSearchTitle. Returning True means
         ' a new search was submitted and the caller must stop and wait for the page.
+        ' The next search's results start again from index 0.
+        mintItems = 0
+        mintPagesFound = 0
         If mblnSearchTitle = False And mblnSearchFirstLine = False Then
             '// A search for the title has yet to be done, so let's add that ..
             mblnSearchTitle = True
