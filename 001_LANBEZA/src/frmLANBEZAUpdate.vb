@@ -54,7 +54,10 @@ Public Class frmLANBEZAUpdate
 
             Process.Start(Path.Combine(Path.GetTempPath(), strFile))
          Catch ex As Exception
-
+            MessageBox.Show("An error occurred while launching the installation package: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            DialogResult = Windows.Forms.DialogResult.Cancel
+            Close()
+            Exit Sub
          End Try
 
          DialogResult = Windows.Forms.DialogResult.OK

@@ -415,6 +415,17 @@ Public Class AdminTests
             End Using
             Assert.Equal(DialogResult.Cancel, dlgResult)
             Assert.Contains("download the new version", mlstMessages.Last())
+            ' a downloaded package that can't be unpacked is reported, and the program is not closed for it
+            Dim strZip As String = Path.Combine(Path.GetTempPath(), "lanbeza.zip")
+            File.WriteAllText(strZip, "not a zip file")
+            Using frmUpdate As New frmLANBEZAUpdate
+                frmUpdate.tmrStart.Enabled = False
+                AddHandler frmUpdate.Shown, Sub() CallPrivate(frmUpdate, "WC_DownloadFileCompleted", Nothing, New ComponentModel.AsyncCompletedEventArgs(Nothing, False, Nothing))
+                Answering(Sub() dlgResult = frmUpdate.ShowDialog())
+            End Using
+            File.Delete(strZip)
+            Assert.Equal(DialogResult.Cancel, dlgResult)
+            Assert.Contains("launching the installation package", mlstMessages.Last())
 
             Answering(Sub() MainForm.mnuHelpInstallSampleSongs.PerformClick())
             Assert.Contains("download the sample songs", mlstMessages.Last())
