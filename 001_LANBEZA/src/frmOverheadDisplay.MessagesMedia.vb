@@ -499,6 +499,7 @@ Partial Public Class frmOverheadDisplay
         If objDeleter.DeleteRecord(mintMsgID, False) Then
             ' Deletion was confirmed and successful
             ClearMessage()
+            UpdateMessageList()
             DisableMessage()
             SetMessageToolbar()
         End If

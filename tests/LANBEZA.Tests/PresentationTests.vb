@@ -266,6 +266,23 @@ Public Class PresentationTests
     End Sub
 
     <Fact>
+    Public Sub CustomMessageSavedInTheOperatorWindowIsListedAndLeavesTheListWhenDeleted()
+        StartProgram()
+        Try
+            Dim frmOHD As frmOverheadDisplay = OpenOperator()
+            frmOHD.txtName.Text = "Notices"
+            CallPrivate(frmOHD, "cmdSave_Click", Nothing, Nothing)
+            Assert.Equal({"Notices"}, frmOHD.lstItems.Items.Cast(Of clsListItem)().Select(Function(i) i.DisplayText))
+            Using New DialogAnswerer("Yes")
+                CallPrivate(frmOHD, "cmdDelete_Click", Nothing, Nothing)
+            End Using
+            Assert.Empty(frmOHD.lstItems.Items)
+        Finally
+            CloseProgram()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PowerPointEntryRunsItsSlideShowAndTheNextPageFollowsItsEnd()
         StartProgram()
         Try
