@@ -389,7 +389,7 @@ Module modDB
     ''' <param name="pstrSeparator">The separator used between fields.</param>
     ''' <param name="pstrIDArray">An array to be populated with the IDs.</param>
     ''' -------------------------------------------------------------------------------
-    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ComboBox, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByVal pstrIDArray() As String)
+    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ComboBox, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByRef pstrIDArray() As String)
         Dim rsData As SQLiteDataReader
         Dim iLoop As Integer, lngID As Integer, pstrText As String, iIDLooper As Integer
 
@@ -484,7 +484,7 @@ Module modDB
     ''' <param name="pstrSeparator">The separator.</param>
     ''' <param name="pstrIDArray">An array to be populated with the IDs.</param>
     ''' -------------------------------------------------------------------------------
-    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ctlComboPlus, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByVal pstrIDArray() As String)
+    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ctlComboPlus, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByRef pstrIDArray() As String)
         Dim rsData As SQLiteDataReader
         Dim iLoop As Integer, lngID As Integer, pstrText As String, iIDLooper As Integer
 
@@ -579,7 +579,7 @@ Module modDB
     ''' <param name="pstrSeparator">The separator.</param>
     ''' <param name="pstrIDArray">An array to be populated with the IDs.</param>
     ''' -------------------------------------------------------------------------------
-    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ListBox, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByVal pstrIDArray() As String)
+    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ListBox, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByRef pstrIDArray() As String)
         Dim rsData As SQLiteDataReader
         Dim iLoop As Integer, lngID As Integer, pstrText As String, iIDLooper As Integer
 
@@ -674,7 +674,7 @@ Module modDB
     ''' <param name="pstrSeparator">The separator.</param>
     ''' <param name="pstrIDArray">An array to be populated with the IDs</param>
     ''' -------------------------------------------------------------------------------
-    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ctlListBoxPlus, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByVal pstrIDArray() As String)
+    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ctlListBoxPlus, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByRef pstrIDArray() As String)
         Dim rsData As SQLiteDataReader
         Dim iLoop As Integer, lngID As Integer, pstrText As String, iIDLooper As Integer
 
@@ -769,7 +769,7 @@ Module modDB
     ''' <param name="pstrSeparator">The separator.</param>
     ''' <param name="pstrIDArray">An array to be populated with the IDs.</param>
     ''' -------------------------------------------------------------------------------
-    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ToolStripComboBox, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByVal pstrIDArray() As String)
+    Public Sub PopulateList(ByVal pstrSQL As String, ByVal objList As ToolStripComboBox, ByVal pstrIndexField As String, ByVal pintNumDisplayFields As Short, ByVal pstrSeparator As String, ByRef pstrIDArray() As String)
         Dim rsData As SQLiteDataReader
         Dim iLoop As Integer, lngID As Integer, pstrText As String, iIDLooper As Integer
 

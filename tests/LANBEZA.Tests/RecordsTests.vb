@@ -47,6 +47,10 @@ Public Class RecordsTests
             Assert.True(GetUnspecifiedItemTypeID() > 0)
             Assert.Equal(8, intReports)
             Assert.Equal(intReports, GetTableCount("Reports"))
+            ' a list filled with an ID array hands the IDs back to its caller
+            Dim astrIDs(0) As String
+            PopulateList("select Description, ID from ItemTypes order by ID", New ListBox, "ID", 1S, vbTab, astrIDs)
+            Assert.Equal({intItemTypes, 1}, {astrIDs.Length, CInt(astrIDs(0))})
             ' every report the Reports window lists runs on the schema
             Dim rsReports = DBDataReader("select ReportName, [SQL] from Reports", False)
             Dim lstReports As New List(Of String())
