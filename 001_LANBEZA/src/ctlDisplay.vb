@@ -931,7 +931,9 @@ SkipCopyright:
             pTSFLyrics.Dispose()
             pfonLyrics.Dispose()
         End If
+        Dim imgOldBack As Image = Me.BackgroundImage
         Me.BackgroundImage = pbmpBackground
+        If imgOldBack IsNot Nothing Then imgOldBack.Dispose()
 
         If mintDisplayType = DisplayTypes.Foldback Then
             Call FoldbackDisplayOptions()
@@ -1263,7 +1265,9 @@ SkipCopyright:
         Dim scaledbmp As New Bitmap(Me.Width, Me.Height)
         Dim bmpGraph As Graphics = Graphics.FromImage(scaledbmp)
         bmpGraph.DrawImage(newbmp, 0, 0, Me.Width, Me.Height)
+        Dim imgOldBack As Image = Me.BackgroundImage
         Me.BackgroundImage = scaledbmp
+        If imgOldBack IsNot Nothing Then imgOldBack.Dispose()
         bmpGraph.Dispose()
         newbmp.Dispose()
         miGCCounter += 1

@@ -135,8 +135,11 @@ Public Class PresentationTests
             Dim frmShow As frmDisplay = Display(frmOHD)
             Assert.Equal(1, frmShow.ScreenIndex)
             Assert.Equal(intSong1, frmShow.Destination)
+            Dim imgPageOne As Image = frmShow.CtlDisplay1.BackgroundImage
             frmOHD.cmdNextPage.PerformClick()
             Assert.Equal(New Object() {intSong1, 1}, New Object() {frmShow.Destination, frmShow.CtlDisplay1.Page})
+            ' the replaced page's bitmap is freed (a disposed bitmap has no size)
+            Assert.Throws(Of ArgumentException)(Function() imgPageOne.Width)
             frmOHD.cmdNextPage.PerformClick()
             Assert.Equal(New Object() {intSong2, 0}, New Object() {frmShow.Destination, frmShow.CtlDisplay1.Page})
             frmOHD.cmdStop.PerformClick()
