@@ -450,7 +450,10 @@ Module modBible
                             End If
 
                             ' And and Or here do not short-circuit, so Substring runs on every
-                            ' token and each token has to be at least one character long.
+                            ' token and each token has to be at least one character long. An empty
+                            ' token, left by a colon with no verse after it as in John 3:, makes
+                            ' the reference invalid.
+                            If arVerseSelectData(k) = "" Then blnNumbersValid = False : Exit For
                             If strChapter.Trim() <> "" _
                     And blnToFound = False _
                     And (arVerseSelectData(k).StartsWith(",") And Not arVerseSelectData(k).EndsWith("-") _

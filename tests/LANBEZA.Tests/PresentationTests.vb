@@ -371,6 +371,8 @@ Public Class PresentationTests
             Assert.True(BiblesPresent)
             Assert.Equal("For God so loved the world, that he gave his one and only Son," & NL & "that whoever believes in him should not perish.",
                          ProcessReference("John 3:16", True, False, "WEB", False, True).Trim())
+            ' a chapter and colon with no verse is an invalid reference
+            Assert.Contains("Invalid Bible reference encountered", ProcessReference("John 3:", True, False, "WEB", False, True))
             ' a missing verse in the last part of a reading is refused and left out
             CurrentBible = "WEB"
             Dim frmOHD As frmOverheadDisplay = OpenOperator()
