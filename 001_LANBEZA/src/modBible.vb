@@ -701,7 +701,7 @@ Module modBible
             iEmpty = arVerseSelect.Length
             ' The loop below stops before the last slot, so that slot's verse lookup is done here. A
             ' last part left blank by a closing semicolon is not looked up, so it is no error.
-            If Not String.IsNullOrWhiteSpace(arVerseSelect(arVerseSelect.Length - 1)) AndAlso ProcessReference(arVerseSelect(arVerseSelect.Length - 1), True, False, "", False, True).Trim().Length = 0 Then
+            If Not String.IsNullOrWhiteSpace(arVerseSelect(arVerseSelect.Length - 1)) AndAlso ProcessReference(arVerseSelect(arVerseSelect.Length - 1), True, False, "", False, True).Replace("{\cf10\b Invalid Bible reference encountered\b0}\par", "").Trim().Length = 0 Then
                 arVerseSelect(arVerseSelect.Length - 1) = ""
                 mblnErrors = True
             End If
@@ -710,9 +710,10 @@ Module modBible
                 blnRepeat = False
                 For i = 0 To arVerseSelect.Length - 2
                     If arVerseSelect(i) <> "" Then
-                        ' Only a completely empty result blanks the entry. ProcessReference runs
-                        ' again for each non-blank entry on every pass.
-                        strResult = ProcessReference(arVerseSelect(i), True, False, "", False, True).Trim()
+                        ' Only a result with no verse text, empty or just the invalid reference
+                        ' line, blanks the entry. ProcessReference runs again for each non-blank
+                        ' entry on every pass.
+                        strResult = ProcessReference(arVerseSelect(i), True, False, "", False, True).Replace("{\cf10\b Invalid Bible reference encountered\b0}\par", "").Trim()
                         If strResult.Trim().Length = 0 Then
                             arVerseSelect(i) = ""
                         End If
@@ -753,7 +754,7 @@ Module modBible
             If arVerseSelect(0) = "" Then
                 mblnErrors = True
             Else
-                strResult = ProcessReference(arVerseSelect(0), True, False, "", False, True).Trim()
+                strResult = ProcessReference(arVerseSelect(0), True, False, "", False, True).Replace("{\cf10\b Invalid Bible reference encountered\b0}\par", "").Trim()
                 If strResult.Trim().Length = 0 Then
                     arVerseSelect(0) = ""
                     mblnErrors = True

@@ -383,6 +383,13 @@ Public Class PresentationTests
             End Using
             Assert.Empty(frmOHD.lstOverheads.Items)
             Assert.Equal({"John 3:16"}, ExtractReferences(frmOHD.txtBibleReference.Text))
+            ' a chapter and colon with no verse is refused as well
+            frmOHD.txtBibleReference.Text = "John 3:"
+            Using objAnswers As New DialogAnswerer("OK")
+                CallPrivate(frmOHD, "cmdBibleReference_Click", Nothing, Nothing)
+                Assert.Equal({"Reference Error"}, objAnswers.Titles)
+            End Using
+            Assert.Empty(frmOHD.lstOverheads.Items)
         Finally
             CloseProgram()
         End Try
