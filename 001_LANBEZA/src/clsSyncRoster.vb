@@ -72,21 +72,22 @@ Public Class clsSyncRoster
 
         ''' <summary>
         ''' Maps staging IDs to local ones: the contact is matched by SyncID, the role and meeting
-        ''' type by Description. The role is mapped only for contact items.
+        ''' type by Description. The role is mapped only for contact items. An ID with no local match
+        ''' becomes 0, so AddItem leaves out a contact item whose contact or role is not found.
         ''' </summary>
         Public Sub LoadLocalValues()
             Dim strSQL As String
 
             If Me.ContactID <> 0 Then 'get local contact ID
                 strSQL = "select Contacts.ID from Contacts where SyncID = (select A.SyncID from _sync_Contacts as A where A.ID = " & Me.ContactID & ")"
-                Me.ContactID = ReturnKeyValue(strSQL)
+                Me.ContactID = ValInt(ReturnKeyValue(strSQL))
                 'get local role id
                 strSQL = "select RoleTypes.ID from RoleTypes where Description = (select A.Description from _sync_RoleTypes as A where A.ID = " & Me.RoleID & ")"
-                Me.RoleID = ReturnKeyValue(strSQL)
+                Me.RoleID = ValInt(ReturnKeyValue(strSQL))
             End If
             'get local meeting type
             strSQL = "select MeetingTypes.ID from MeetingTypes where Description = (select A.Description from _sync_MeetingTypes as A where A.ID = " & Me.MeetingTypeID & ")"
-            Me.MeetingTypeID = ReturnKeyValue(strSQL)
+            Me.MeetingTypeID = ValInt(ReturnKeyValue(strSQL))
         End Sub
 
         ''' <summary>

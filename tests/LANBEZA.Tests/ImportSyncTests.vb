@@ -758,6 +758,38 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub SyncedRosterWhoseRoleWasDeletedArrivesWithoutTheItemsOfThatRole()
+        StartProgram()
+        Dim strFolder As String = NewFolder("rolesync")
+        Dim strShared As String = Path.Combine(strFolder, "shared")
+        Directory.CreateDirectory(strShared)
+        Try
+            Dim intReader As Integer = LookForRoleType("Reader")
+            Dim strB As String = MakeSyncCopy(strFolder, strShared)
+            ' A rosters a contact as Reader beside a group; B deletes the Reader role in List Maintenance
+            Dim objContact As New clsContact With {.Surname = "Keeper", .FirstName = "Kim"}
+            Assert.True(objContact.SaveRecord())
+            Dim objRoster As New clsRoster With {.RosterName = "Team"}
+            objRoster.AddItem(New Date(2026, 3, 1), LookForMeetingType("Morning"), objContact.ContactID, intReader)
+            objRoster.AddItem(New Date(2026, 3, 1), LookForMeetingType("Morning"), "A group")
+            Assert.True(objRoster.SaveRecords())
+            Assert.True(Synchronise())
+            modDB.OverrideSyncFolder = strShared
+            UseDatabase(strB)
+            Using frmList As New frmListMaintenance With {.ListType = ListTypes.RoleTypes}
+                CallPrivate(frmList, "DeleteEntry", intReader.ToString)
+            End Using
+            Assert.True(Synchronise())
+            Assert.Equal("Team:A group", ReturnKeyValue("select R.RosterName || ':' || group_concat(I.GroupTitle) from Rosters R join RosterItems I on I.RosterID = R.ID"))
+        Finally
+            modDB.OverrideSyncFolder = ""
+            CloseProgram()
+            System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PopularityReportCountsMeetingUseAndCcliResetZeroesTheCounters()
         StartProgram()
         Try
