@@ -727,7 +727,7 @@ Public Class frmSyncConflict
         ' Environment.NewLine to run the insert alone. The insert skips sync files whose FileName
         ' and Added already appear in Files for this SourceIDType.
         Return "delete from Files where SourceIDType = '" & pstrType & "' and SourceID = " & ResolutionInfo.RecordID.ToString & ";" & Environment.NewLine _
-                                & "insert into Files (SourceIDType, SourceID, FileName, FileData, Added) select '" & pstrType & "' as SourceIDType, " & ResolutionInfo.RecordID.ToString & " as SourceID, FileName, FileData, Added from _sync_Files where SourceID = (select ID from _sync_" & ResolutionInfo.Table & " where SyncID = '" & EscapedSyncID() & "') and (select count(*) from Files as A where A.SourceIDType = '" & pstrType & "' and A.FileName = _sync_Files.FileName and A.Added = _sync_Files.Added) = 0;"
+                                & "insert into Files (SourceIDType, SourceID, FileName, FileData, Added) select '" & pstrType & "' as SourceIDType, " & ResolutionInfo.RecordID.ToString & " as SourceID, FileName, FileData, Added from _sync_Files where SourceIDType = '" & pstrType & "' and SourceID = (select ID from _sync_" & ResolutionInfo.Table & " where SyncID = '" & EscapedSyncID() & "') and (select count(*) from Files as A where A.SourceIDType = '" & pstrType & "' and A.FileName = _sync_Files.FileName and A.Added = _sync_Files.Added) = 0;"
     End Function
 
     Private Sub SetCellColors()

@@ -790,6 +790,64 @@ Public Class ImportSyncTests
     End Sub
 
     <Fact>
+    Public Sub SongSyncConflictTakingTheSyncFilesCopiesOnlyTheSongsFiles()
+        StartProgram()
+        Dim strFolder As String = NewFolder("filesync")
+        Dim strShared As String = Path.Combine(strFolder, "shared")
+        Directory.CreateDirectory(strShared)
+        Try
+            Dim intSong As Integer = AddSong("Filed Song")
+            Dim strB As String = MakeSyncCopy(strFolder, strShared)
+            ' A attaches a file to the song and adds a contact with a file; both are the first of their kind in the sync data
+            File.WriteAllText(Path.Combine(strFolder, "score.txt"), "score")
+            File.WriteAllText(Path.Combine(strFolder, "letter.txt"), "letter")
+            Dim objSong As New clsSong
+            Assert.True(objSong.LoadRecord(intSong))
+            objSong.Title = "Filed Song (A)"
+            Assert.True(objSong.SaveRecord())
+            Assert.True(objSong.AddFile(Path.Combine(strFolder, "score.txt")))
+            Dim objContact As New clsContact With {.Surname = "Keeper", .FirstName = "Kim"}
+            Assert.True(objContact.SaveRecord())
+            Assert.True(objContact.AddFile(Path.Combine(strFolder, "letter.txt")))
+            Assert.True(Synchronise())
+            modDB.OverrideSyncFolder = strShared
+            UseDatabase(strB)
+            objSong = New clsSong
+            Assert.True(objSong.LoadRecord(intSong))
+            objSong.Title = "Filed Song (B)"
+            Assert.True(objSong.SaveRecord())
+
+            ' the user takes the sync side of every row, files included, then merges
+            Dim strSyncIDs As String = ""
+            Dialogs.Answering(Sub() Assert.True(Synchronise()), "",
+                Function(frm)
+                    If Not TypeOf frm Is frmSyncConflict Then Return False
+                    Dim frmConflict As frmSyncConflict = CType(frm, frmSyncConflict)
+                    strSyncIDs = ReturnKeyValue("select (select ID from _sync_Songs) || '/' || (select ID from _sync_Contacts)")
+                    For Each drRow As DataGridViewRow In frmConflict.grdData.Rows
+                        CallPrivate(frmConflict, "grdData_CellClick", frmConflict.grdData, New DataGridViewCellEventArgs(2, drRow.Index))
+                    Next
+                    frm.BeginInvoke(Sub()
+                                        Try
+                                            frmConflict.cmdChangeMerge.PerformClick()
+                                        Finally
+                                            frmConflict.Close()
+                                        End Try
+                                    End Sub)
+                    Return True
+                End Function, New List(Of String))
+            Assert.Equal("1/1", strSyncIDs) ' the song and the contact share their ID in the sync data
+            Assert.Equal("Filed Song (A)", SongTitles())
+            Assert.Equal("score.txt", ReturnKeyValue("select group_concat(Filename) from Files where SourceIDType = 'SONG'"))
+        Finally
+            modDB.OverrideSyncFolder = ""
+            CloseProgram()
+            System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PopularityReportCountsMeetingUseAndCcliResetZeroesTheCounters()
         StartProgram()
         Try
