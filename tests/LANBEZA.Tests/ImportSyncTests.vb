@@ -645,6 +645,30 @@ Public Class ImportSyncTests
         Return strB
     End Function
 
+    ''' <summary>Synchronises and, as the user does in the conflict window, takes the sync side of every row, then merges.</summary>
+    Private Shared Function SynchroniseTakingTheSyncSide() As Boolean
+        Dim blnShown As Boolean = False
+        Dialogs.Answering(Sub() Assert.True(Synchronise()), "",
+            Function(frm)
+                If Not TypeOf frm Is frmSyncConflict Then Return False
+                Dim frmConflict As frmSyncConflict = CType(frm, frmSyncConflict)
+                For Each drRow As DataGridViewRow In frmConflict.grdData.Rows
+                    CallPrivate(frmConflict, "grdData_CellClick", frmConflict.grdData, New DataGridViewCellEventArgs(2, drRow.Index))
+                Next
+                blnShown = True
+                ' closed in any case, so that a failing merge fails the test rather than leaving it waiting
+                frm.BeginInvoke(Sub()
+                                    Try
+                                        frmConflict.cmdChangeMerge.PerformClick()
+                                    Finally
+                                        frmConflict.Close()
+                                    End Try
+                                End Sub)
+                Return True
+            End Function, New List(Of String))
+        Return blnShown
+    End Function
+
     <Fact>
     Public Sub EditOnOneSyncDatabaseReachesItsCopyAndTheSyncFileConverts()
         StartProgram()
@@ -726,27 +750,7 @@ Public Class ImportSyncTests
             objRoster.AddItem(dteDay, intEvening, "B group")
             Assert.True(objRoster.SaveRecords())
 
-            ' the user takes the sync side of every row that differs, then merges
-            Dim blnShown As Boolean = False
-            Dialogs.Answering(Sub() Assert.True(Synchronise()), "",
-                Function(frm)
-                    If Not TypeOf frm Is frmSyncConflict Then Return False
-                    Dim frmConflict As frmSyncConflict = CType(frm, frmSyncConflict)
-                    For Each drRow As DataGridViewRow In frmConflict.grdData.Rows
-                        CallPrivate(frmConflict, "grdData_CellClick", frmConflict.grdData, New DataGridViewCellEventArgs(2, drRow.Index))
-                    Next
-                    blnShown = True
-                    ' closed in any case, so that a failing merge fails the test rather than leaving it waiting
-                    frm.BeginInvoke(Sub()
-                                        Try
-                                            frmConflict.cmdChangeMerge.PerformClick()
-                                        Finally
-                                            frmConflict.Close()
-                                        End Try
-                                    End Sub)
-                    Return True
-                End Function, New List(Of String))
-            Assert.True(blnShown)
+            Assert.True(SynchroniseTakingTheSyncSide())
             Assert.Equal("Team (A)", ReturnKeyValue("select RosterName from Rosters"))
             Assert.Equal("Morning|A group", ReturnKeyValue("select group_concat(T.Description || '|' || I.GroupTitle) from RosterItems I join MeetingTypes T on T.ID = I.MeetingTypeID"))
         Finally
@@ -809,6 +813,7 @@ Public Class ImportSyncTests
             Dim objContact As New clsContact With {.Surname = "Keeper", .FirstName = "Kim"}
             Assert.True(objContact.SaveRecord())
             Assert.True(objContact.AddFile(Path.Combine(strFolder, "letter.txt")))
+            Assert.Equal({1, 1}, {intSong, objContact.ContactID})
             Assert.True(Synchronise())
             modDB.OverrideSyncFolder = strShared
             UseDatabase(strB)
@@ -817,26 +822,7 @@ Public Class ImportSyncTests
             objSong.Title = "Filed Song (B)"
             Assert.True(objSong.SaveRecord())
 
-            ' the user takes the sync side of every row, files included, then merges
-            Dim strSyncIDs As String = ""
-            Dialogs.Answering(Sub() Assert.True(Synchronise()), "",
-                Function(frm)
-                    If Not TypeOf frm Is frmSyncConflict Then Return False
-                    Dim frmConflict As frmSyncConflict = CType(frm, frmSyncConflict)
-                    strSyncIDs = ReturnKeyValue("select (select ID from _sync_Songs) || '/' || (select ID from _sync_Contacts)")
-                    For Each drRow As DataGridViewRow In frmConflict.grdData.Rows
-                        CallPrivate(frmConflict, "grdData_CellClick", frmConflict.grdData, New DataGridViewCellEventArgs(2, drRow.Index))
-                    Next
-                    frm.BeginInvoke(Sub()
-                                        Try
-                                            frmConflict.cmdChangeMerge.PerformClick()
-                                        Finally
-                                            frmConflict.Close()
-                                        End Try
-                                    End Sub)
-                    Return True
-                End Function, New List(Of String))
-            Assert.Equal("1/1", strSyncIDs) ' the song and the contact share their ID in the sync data
+            Assert.True(SynchroniseTakingTheSyncSide())
             Assert.Equal("Filed Song (A)", SongTitles())
             Assert.Equal("score.txt", ReturnKeyValue("select group_concat(Filename) from Files where SourceIDType = 'SONG'"))
         Finally
