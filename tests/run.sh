@@ -11,10 +11,11 @@ log=$(mktemp)
 # The X server keeps running when its last client leaves (-noreset): a viewer that starts and ends between tests
 # would otherwise reset it under the runner.
 # Mono now and then dies of a native crash before the runner prints its totals, and its crash reporter may then hang:
-# a try is stopped after 15 minutes, and without totals the run is made once more.
+# its try is stopped after 15 minutes (the timeout sits on Mono itself, whose open output would otherwise keep tee
+# waiting), and without totals the run is made once more.
 for try in 1 2; do
-  timeout -k 30 900 xvfb-run -a -s "-noreset +xinerama -screen 0 1024x768x24 -screen 1 800x600x24" \
-    mono bin/xunit.console.exe bin/LANBEZA.Tests.dll -noshadow -parallel none 2>&1 | tee "$log"
+  xvfb-run -a -s "-noreset +xinerama -screen 0 1024x768x24 -screen 1 800x600x24" \
+    timeout -k 30 900 mono bin/xunit.console.exe bin/LANBEZA.Tests.dll -noshadow -parallel none 2>&1 | tee "$log"
   status=${PIPESTATUS[0]}
   grep -q 'Total: [0-9]' "$log" && break
 done
