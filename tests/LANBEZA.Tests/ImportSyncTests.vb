@@ -634,6 +634,14 @@ Public Class ImportSyncTests
         Return New clsSyncProcess().DoProcess()
     End Function
 
+    ''' <summary>Ends a two-database sync test: the sync folder goes back to the setting's, the program closes and the test's folder is removed.</summary>
+    Private Shared Sub EndSyncTest(ByVal pstrFolder As String)
+        modDB.OverrideSyncFolder = ""
+        CloseProgram()
+        System.Data.SQLite.SQLiteConnection.ClearAllPools()
+        Directory.Delete(pstrFolder, True)
+    End Sub
+
     ''' <summary>Makes the open database a sync database with its baseline in the shared folder, and returns a second database copied from that baseline.</summary>
     Private Shared Function MakeSyncCopy(ByVal pstrFolder As String, ByVal pstrShared As String) As String
         Dim strA As String = Path.Combine(gstrDBPath, gstrDBName)
@@ -713,10 +721,7 @@ Public Class ImportSyncTests
             objImport.ListEntries(lstItems)
             Assert.Equal({"Sync Song (edited on A)"}, lstItems.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
         Finally
-            modDB.OverrideSyncFolder = ""
-            CloseProgram()
-            System.Data.SQLite.SQLiteConnection.ClearAllPools()
-            Directory.Delete(strFolder, True)
+            EndSyncTest(strFolder)
         End Try
     End Sub
 
@@ -754,10 +759,7 @@ Public Class ImportSyncTests
             Assert.Equal("Team (A)", ReturnKeyValue("select RosterName from Rosters"))
             Assert.Equal("Morning|A group", ReturnKeyValue("select group_concat(T.Description || '|' || I.GroupTitle) from RosterItems I join MeetingTypes T on T.ID = I.MeetingTypeID"))
         Finally
-            modDB.OverrideSyncFolder = ""
-            CloseProgram()
-            System.Data.SQLite.SQLiteConnection.ClearAllPools()
-            Directory.Delete(strFolder, True)
+            EndSyncTest(strFolder)
         End Try
     End Sub
 
@@ -786,10 +788,7 @@ Public Class ImportSyncTests
             Assert.True(Synchronise())
             Assert.Equal("Team:A group", ReturnKeyValue("select R.RosterName || ':' || group_concat(I.GroupTitle) from Rosters R join RosterItems I on I.RosterID = R.ID"))
         Finally
-            modDB.OverrideSyncFolder = ""
-            CloseProgram()
-            System.Data.SQLite.SQLiteConnection.ClearAllPools()
-            Directory.Delete(strFolder, True)
+            EndSyncTest(strFolder)
         End Try
     End Sub
 
@@ -826,10 +825,7 @@ Public Class ImportSyncTests
             Assert.Equal("Filed Song (A)", SongTitles())
             Assert.Equal("score.txt", ReturnKeyValue("select group_concat(Filename) from Files where SourceIDType = 'SONG'"))
         Finally
-            modDB.OverrideSyncFolder = ""
-            CloseProgram()
-            System.Data.SQLite.SQLiteConnection.ClearAllPools()
-            Directory.Delete(strFolder, True)
+            EndSyncTest(strFolder)
         End Try
     End Sub
 
